@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtItemGross As eDock.iTextBox
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents txtDiameter As eDock.iTextBox
+    Friend WithEvents txtRollWidth As eDock.iTextBox
+    Friend WithEvents txtCoreSize As eDock.iTextBox
+    Friend WithEvents PanelRcvItemDefault As eDock.DBPanel
+    Friend WithEvents Label131 As System.Windows.Forms.Label
+    Friend WithEvents cboConditionDefault As eDock.tlDropDown
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents cboInvClassDefault As eDock.tlDropDown
+    Friend WithEvents Label169 As System.Windows.Forms.Label
+    Friend WithEvents txtCommentDefault As eDock.iTextBox
+    Friend WithEvents cboColorDefault As eDock.tlDropDown
+    Friend WithEvents Label142 As System.Windows.Forms.Label
+    Friend WithEvents cboTruckScaleReceiving As eDock.iCombo
+    Friend WithEvents txtScaleReceiving As System.Windows.Forms.Label
+    Friend WithEvents cmdPRItemScale As System.Windows.Forms.Button
+    Friend WithEvents cmdShipImages As BorderlessButton
+    Friend WithEvents cmdImages As BorderlessButton
+    Friend WithEvents cmdPRItemImages As BorderlessButton
+    Friend WithEvents cmdPSItemImages As BorderlessButton
+    Friend WithEvents cmdClearLocks As eDockButton
+    Friend WithEvents cmdClearAllLocks As eDockButton
+    Friend WithEvents imgLock As System.Windows.Forms.PictureBox
+    Friend WithEvents imgLock1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtPessimistic As System.Windows.Forms.Label
+    Friend WithEvents txtRecordLock As System.Windows.Forms.Label
+    Friend WithEvents cmdCheck As System.Windows.Forms.Button
+    Friend WithEvents chkCheckTab As System.Windows.Forms.CheckBox
+    Friend WithEvents pnlCheck As System.Windows.Forms.Panel
+    Friend WithEvents Label217 As System.Windows.Forms.Label
+    Friend WithEvents txtChkRollRW As eDock.iTextBox
+    Friend WithEvents txtChkRollDiameter As eDock.iTextBox
+    Friend WithEvents cboChkRollRWUOM As eDock.tlDropDown
+    Friend WithEvents cboChkRollDiameterUOM As eDock.tlDropDown
+    Friend WithEvents cboChkRollBWUOM As eDock.tlDropDown
+    Friend WithEvents txtChkLoc As eDock.iTextBox
+    Friend WithEvents txtChkRollCaliper As eDock.iTextBox
+    Friend WithEvents txtChkRollBW As eDock.iTextBox
+    Friend WithEvents Label211 As System.Windows.Forms.Label
+    Friend WithEvents Label213 As System.Windows.Forms.Label
+    Friend WithEvents Label214 As System.Windows.Forms.Label
+    Friend WithEvents Label215 As System.Windows.Forms.Label
+    Friend WithEvents Label216 As System.Windows.Forms.Label
+    Friend WithEvents Label192 As System.Windows.Forms.Label
+    Friend WithEvents Label193 As System.Windows.Forms.Label
+    Friend WithEvents cmdChkSave As System.Windows.Forms.Button
+    Friend WithEvents Label202 As System.Windows.Forms.Label
+End Class

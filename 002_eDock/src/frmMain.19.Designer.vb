@@ -1,0 +1,56 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboChkGrade As tlDropDown
+    Friend WithEvents txtChkNet As iTextBox
+    Friend WithEvents cboChkUnitType As tlDropDown
+    Friend WithEvents lblChkNetWtUOM As System.Windows.Forms.Label
+    Friend WithEvents txtChkUnits As iTextBox
+    Friend WithEvents txtChkRollNo As iTextBox
+    Friend WithEvents lblChkComments As System.Windows.Forms.Label
+    Friend WithEvents txtChkComments As iTextBox
+    Friend WithEvents pnlChkRoll As System.Windows.Forms.Panel
+    Friend WithEvents pnlChkSheet As System.Windows.Forms.Panel
+    Friend WithEvents Label236 As System.Windows.Forms.Label
+    Friend WithEvents cboChkSheetCondition As tlComboBox
+    Friend WithEvents cboChkSheetSheetSizeUOM As tlDropDown
+    Friend WithEvents Label235 As System.Windows.Forms.Label
+    Friend WithEvents txtChkSheetCaliper As iTextBox
+    Friend WithEvents Label234 As System.Windows.Forms.Label
+    Friend WithEvents cboChkSheetBWUOM As tlDropDown
+    Friend WithEvents Label233 As System.Windows.Forms.Label
+    Friend WithEvents txtChkSheetBW As iTextBox
+    Friend WithEvents Label232 As System.Windows.Forms.Label
+    Friend WithEvents Label227 As System.Windows.Forms.Label
+    Friend WithEvents txtChkPJLoc As iTextBox
+    Friend WithEvents Label220 As System.Windows.Forms.Label
+    Friend WithEvents Label219 As System.Windows.Forms.Label
+    Friend WithEvents cboChkPhysicalJob As tlDropDown
+    Friend WithEvents cmdChkSearch As System.Windows.Forms.Button
+    Friend WithEvents txtChkItemId As iTextBox
+    Friend WithEvents Label218 As System.Windows.Forms.Label
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents cboChkRollCondition As tlDropDown
+    Friend WithEvents txtChkTarePer As iTextBox
+    Friend WithEvents txtChkWt_Adj As iTextBox
+    Friend WithEvents txtChkItemGross As iTextBox
+    Friend WithEvents cmdChkClear As System.Windows.Forms.Button
+    Friend WithEvents txtChkMode As iTextBox
+    Friend WithEvents txtChkSearchDisabled As DBLabel
+    Friend WithEvents cmdChkCheck As System.Windows.Forms.Button
+    Friend WithEvents DbLabel1 As DBLabel
+    Friend WithEvents pnlSession As System.Windows.Forms.Panel
+    Friend WithEvents txtSessionQuantity As iTextBox
+    Friend WithEvents txtSessionWeight As iTextBox
+    Friend WithEvents Label191 As System.Windows.Forms.Label
+    Friend WithEvents lblSessionQuantity As System.Windows.Forms.Label
+    Friend WithEvents txtSessionID As iTextBox
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents cmdSessionItems As System.Windows.Forms.Button
+    Friend WithEvents txtChkMWeight As iTextBox
+    Friend WithEvents Label183 As System.Windows.Forms.Label
+    Friend WithEvents txtChkSaveDisabled As DBLabel
+    Friend WithEvents lblItemScale As System.Windows.Forms.Label
+    Friend WithEvents lblItemScaleTitle As System.Windows.Forms.Label
+    Friend WithEvents lblItemScaleS As System.Windows.Forms.Label
+End Class

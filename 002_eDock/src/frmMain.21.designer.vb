@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboChkRollClass As tlDropDown
+    Friend WithEvents txtChkRollFinish As iTextBox
+    Friend WithEvents Label198 As System.Windows.Forms.Label
+    Friend WithEvents cboChkRollFinish As tlDropDown
+    Friend WithEvents txtChkRollLen As iTextBox
+    Friend WithEvents cboChkRollLenUOM As tlDropDown
+    Friend WithEvents Length As System.Windows.Forms.Label
+    Friend WithEvents txtChkRollColor As iTextBox
+    Friend WithEvents Label212 As System.Windows.Forms.Label
+    Friend WithEvents cboChkRollColor As tlDropDown
+    Friend WithEvents cboRPrinterList As iCombo
+    Friend WithEvents cboSTPrinterList As iCombo
+    Friend WithEvents Label204 As System.Windows.Forms.Label
+    Friend WithEvents cmdSearchPOSO As BorderlessButton
+    Friend WithEvents lblOrderNo As System.Windows.Forms.Label
+    Friend WithEvents cboActivity As tlDropDown
+    Friend WithEvents Label225 As System.Windows.Forms.Label
+    Friend WithEvents cboOrderNo As tlDropDown
+    Friend WithEvents Label226 As System.Windows.Forms.Label
+    Friend WithEvents Label222 As System.Windows.Forms.Label
+    Friend WithEvents cboPrintFormat As iCombo
+    Friend WithEvents Label221 As System.Windows.Forms.Label
+    Friend WithEvents Label228 As System.Windows.Forms.Label
+    Friend WithEvents cboLabelFormat As iCombo
+    Friend WithEvents Label229 As System.Windows.Forms.Label
+    Friend WithEvents cboReportPrinterList As iCombo
+    Friend WithEvents cboWarehouse As tlDropDown
+    Friend WithEvents chkWhseGrp As System.Windows.Forms.CheckBox
+    Friend WithEvents Label230 As System.Windows.Forms.Label
+    Friend WithEvents cboWhseGrp As iCombo
+    Friend WithEvents imRcvItm As System.Windows.Forms.ImageList
+    Friend WithEvents cmdRcvCheckItems As eDockButton
+    Friend WithEvents lblRcvRollNo As System.Windows.Forms.Label
+    Friend WithEvents chkDisplaySerial As System.Windows.Forms.CheckBox
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents lblConfirmed As System.Windows.Forms.Label
+    Friend WithEvents lblUnits As System.Windows.Forms.Label
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents txtScanned As iTextBox
+    Friend WithEvents chkDisableClear As System.Windows.Forms.CheckBox
+    Friend WithEvents chkScanToPrinter As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdScanMode As eDockButton
+    Friend WithEvents cmdSetLocShip As eDockButton
+    Friend WithEvents txtSealNo As iTextBox
+    Friend WithEvents Label179 As System.Windows.Forms.Label
+    Friend WithEvents cmdBreak As eDockButton
+    Friend WithEvents txtShipUnits As iTextBox
+    Friend WithEvents Label181 As System.Windows.Forms.Label
+    Friend WithEvents cboSheetSizeUOM As tlDropDown
+    Friend WithEvents cboConditionRoll As tlDropDown
+    Friend WithEvents cboFinishRoll As tlDropDown
+End Class
