@@ -342,8 +342,8 @@ Module Check
                 Call Declarations.cn.Close()
 
                 'Retrieve previously entered session
-                cn2 = "EXEC q_eDock_GetSession @SessionID, @ItemId, @JobID"
-                c = New SqlCommand(cn2, Declarations.cn)
+                cmdString = "EXEC q_eDock_GetSession @SessionID, @ItemId, @JobID"
+                c = New SqlCommand(cmdString, Declarations.cn)
                 c.Parameters.AddWithValue("@SessionID", f.txtSessionID.Text)
                 c.Parameters.AddWithValue("@ItemId", f.txtChkItemId.Text)
                 c.Parameters.AddWithValue("@JobID", IIf(IsNothing(f.cboChkPhysicalJob.SelectedValue), "", GetField(CType(f.cboChkPhysicalJob.SelectedValue, String), 1, vbTab)))

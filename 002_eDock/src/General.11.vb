@@ -177,7 +177,7 @@ Partial Module General
             ' is a control character or a space must therefore be set up in its token form, such
             ' as "<2STX>" or "<13CR>", or it never matches. The tokens also make the raw buffer
             ' readable in the error messages.
-            Buffer = Buffer.Replace(ControlChars.Null, "<0NULL>")       '0        00
+            Buffer = Buffer.Replace(ControlChars.NullChar, "<0NULL>")       '0        00
             Buffer = Buffer.Replace(Chr(1), "<1SOH>")   '1        01
             Buffer = Buffer.Replace(Chr(2), "<2STX>")   '2        02
             Buffer = Buffer.Replace(Chr(3), "<3ETX>")   '3        03

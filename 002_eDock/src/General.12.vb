@@ -134,7 +134,7 @@ Partial Module General
         Try
             ' A blank password box falls back to the default password. SaveConnection uses the
             ' same rule.
-            Dim connString As String = "Data Source=" & f.txtConnServer.Text & ";Initial Catalog=" & f.txtConnDB.Text & ";User ID=valnefenuser;Password=" & IIf(f.txtConnPassword.Text = "", "YOUR_DEFAULT_DB_PASSWORD", f.txtConnPassword.Text) & _
+            Dim connString As String = "Data Source=" & f.txtConnServer.Text & ";Initial Catalog=" & f.txtConnDB.Text & ";User ID=valnefenuser;Password=" & IIf(f.txtConnPassword.Text = "", "DEFAULT_DB_PASSWORD_PLACEHOLDER", f.txtConnPassword.Text) & _
             ";Persist Security Info=True"
             Dim cn As New SqlClient.SqlConnection(connString)
             Dim msg As String
@@ -165,9 +165,9 @@ Partial Module General
             SaveSetting("eDock", "Connection", "DatabaseNm", f.txtConnDB.Text)
             If f.txtConnPassword.Text = "" Then
                 ' The password is stored encrypted in the registry, never as plain text.
-                SaveSetting("eDock", "Connection", "Password", EnCrypt("YOUR_DEFAULT_DB_PASSWORD", "YOUR_ENCRYPTION_KEY"))
+                SaveSetting("eDock", "Connection", "Password", EnCrypt("DEFAULT_DB_PASSWORD_PLACEHOLDER", "ENCRYPTION_KEY_PLACEHOLDER"))
             Else
-                SaveSetting("eDock", "Connection", "Password", EnCrypt(f.txtConnPassword.Text, "YOUR_ENCRYPTION_KEY"))
+                SaveSetting("eDock", "Connection", "Password", EnCrypt(f.txtConnPassword.Text, "ENCRYPTION_KEY_PLACEHOLDER"))
             End If
 
             ' If the user declines, the new settings stay saved but are not used until the next

@@ -176,7 +176,7 @@ Partial Module General
             ' The query returns a row only for an (INV) address of that type in the current
             ' warehouse group. NOLOCK can read uncommitted rows.
             Dim sSql As String = "SELECT 1 FROM Address WITH(NOLOCK) LEFT JOIN Counterparty ON Address.CpId = Counterparty.CpID WHERE WarehouseGroup=@WarehouseGroup AND [Address].CpID = '(INV)' AND  Address.Type = @WarehouseNm"
-            Dim loadsescmd As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSql, cn)
+            Dim loadsescmd As SqlCommand = New SqlCommand(sSql, cn)
             ' A Nothing value is sent as SQL NULL, which matches no row, so the function returns
             ' False.
             loadsescmd.Parameters.AddWithValue("@WarehouseGroup", If(CObj(GWAREHOUSEGROUP), DBNull.Value))

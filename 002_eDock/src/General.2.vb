@@ -345,10 +345,10 @@ Partial Module General
             f.txtConnDB.Text = GetSetting("eDock", "Connection", "DatabaseNm", "")
             ' The password is decrypted twice. When it matches the fixed marker text, the box is
             ' shown empty instead.
-            If DeCrypt(GetSetting("eDock", "Connection", "Password", ""), "<decrypt-key>") = "hello" Then
+            If DeCrypt(GetSetting("eDock", "Connection", "Password", ""), "ENCRYPTION_KEY_PLACEHOLDER") = "hello" Then
                 f.txtConnPassword.Text = ""
             Else
-                f.txtConnPassword.Text = DeCrypt(GetSetting("eDock", "Connection", "Password", ""), "<decrypt-key>")
+                f.txtConnPassword.Text = DeCrypt(GetSetting("eDock", "Connection", "Password", ""), "ENCRYPTION_KEY_PLACEHOLDER")
             End If
             ' The form keeps the connection values as loaded, not as later edited in the text
             ' boxes.

@@ -162,7 +162,7 @@ Partial Module General
         If ConvertingType <> "" Then
             ' -1 means the type is not in the combo's current list. The entry is then looked up in
             ' ConvertingType_Array and put at the top.
-            x = Find_ComboField(c, ConvertingType)
+            x = Find_ComboField(c, ConvertingType, 1)
             If x = -1 Then
                 For Each aRec In ConvertingType_Array
                     If aRec.TypeName = ConvertingType Then

@@ -428,4 +428,57 @@ LeaveRoutine:
             ErrorHandler("General", "Setup_Warehouses", "", 1, ex)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Error numbers that ErrorHandler reports: wOutputFile is a failure to write an output file.
+    ''' </summary>
+    Public Enum FileHandlerMode
+        wOutputFile = 75
+    End Enum
+
+    ''' <summary>
+    ''' Checks the user and password against UserDef. An unknown or inactive user, or a wrong
+    ''' password, is refused with a message and gives False. On success GUSERID, GUSERNM and GADMIN
+    ''' (the user's Admin permission is "1") are set.
+    ''' </summary>
+    Public Function Logon(ByVal UserID As String, ByVal Password As String) As Boolean
+        Logon = False
+        Try
+            Dim cmd As New SqlCommand("SELECT UserDef.UserID, UserNm, Active, [Value] FROM UserDef LEFT JOIN UserPermissions ON UserPermissions.UserID = UserDef.UserID AND Permission = 'Admin' WHERE UserDef.UserID = @UserID AND Password = @Password", cn)
+            cmd.Parameters.AddWithValue("@UserID", Trim(UserID))
+            cmd.Parameters.AddWithValue("@Password", If(Password, ""))
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim dr As SqlDataReader = cmd.ExecuteReader
+            If Not dr.Read Then
+                MsgBox("Unknown user or wrong password.", MsgBoxStyle.Exclamation, "Login")
+            ElseIf CnvNum(dr.Item("Active")) = 0 Then
+                MsgBox("This user is inactive.", MsgBoxStyle.Exclamation, "Login")
+            Else
+                GUSERID = CnvText(dr.Item("UserID"))
+                GUSERNM = CnvText(dr.Item("UserNm"))
+                GADMIN = (CnvText(dr.Item("Value")) = "1")
+                Logon = True
+            End If
+            dr.Close()
+            cn.Close()
+        Catch ex As Exception
+            ErrorHandler("General", "Logon", ex.Message, 1, ex)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Releases what the program holds before it ends: the user's locks, the webcam of any open
+    ''' photo window, the on-screen keyboard and the connections. It never throws.
+    ''' </summary>
+    Public Sub Shutdown()
+        On Error Resume Next
+        If GLOGGEDIN Then ReleaseUserLocks()
+        For Each frm As frmPictureHomevb In Application.OpenForms.OfType(Of frmPictureHomevb).ToList()
+            WebcamDisconnect(frm.picItemCapture)
+        Next
+        CloseOSK()
+        For Each c As SqlConnection In {cn, cn2, cn3, cnBS, cnSys}
+            If c IsNot Nothing Then c.Close()
+        Next
+    End Sub
 End Module

@@ -175,9 +175,9 @@ Module PlantShipping
 
                 TmpWt = CnvNum(dr.Item("sWeight")) 'gets cut off at the decimal point - DO NOT KNOCK OFF DECIMAL HERE!
                 TmpSPO_ID = IIf(IsDBNull(dr.Item("SPO_ID")), "", dr.Item("SPO_ID"))
-                If InStr(1, TmpWt, ".") > 0 Then
+                If InStr(1, CStr(TmpWt), ".") > 0 Then
                     'cleanup decimals using whole numbers
-                    TmpWt = CnvNum(Mid(TmpWt, 1, InStr(1, TmpWt, ".") - 1))
+                    TmpWt = CnvNum(Mid(TmpWt, 1, InStr(1, CStr(TmpWt), ".") - 1))
                 End If
                 If TmpBuySellNo <> "" Then TmpDesc = TmpBuySellNo
                 TmpTareWt = CnvNum(dr.Item("TareWt"))

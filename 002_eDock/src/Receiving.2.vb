@@ -441,7 +441,7 @@ Partial Module Receiving
 						.Parameters.AddWithValue("@DsgSONo", sys_DsgSONo)
 						.Parameters.AddWithValue("@LinearLen", sys_LinearLen)
 						.Parameters.AddWithValue("@NoSheets", 0)
-						.Parameters.AddWithValue("@SPo ", "")
+						.Parameters.AddWithValue("@SPo", "")
 						.Parameters.AddWithValue("@PPo", sys_PPO)
 						.Parameters.AddWithValue("@SaveSMSFPrc", 0)
 						.Parameters.AddWithValue("@SavePMSFPrc", 0)

@@ -3,7 +3,7 @@ Partial Module Receiving
     Public Sub Item_BuildRcvList(ByVal f As frmMain)
 
         Dim i As Integer, lvwCount As Integer
-        Dim lvwItem As ListViewDataItem
+        Dim lvwItem As Telerik.WinControls.UI.ListViewDataItem
         Dim lstItem As iListItem
         Dim lstArray() As Control
         Try
@@ -290,7 +290,7 @@ Partial Module Receiving
     Public Sub Item_Delete(ByVal pf As frmMain)
         Dim DetailID As Long
         Dim lotno As String, strPrinted As String
-        Dim lvwItem As ListViewDataItem
+        Dim lvwItem As Telerik.WinControls.UI.ListViewDataItem
         Dim j As Integer
         Try
             ' Works only while the item is in edit mode.
@@ -349,7 +349,7 @@ Partial Module Receiving
     End Sub
     Public Sub Item_Clear(ByVal pf As frmMain)
         Dim DetailID As Long
-        Dim lvwItem As ListViewDataItem
+        Dim lvwItem As Telerik.WinControls.UI.ListViewDataItem
         Dim j As Integer
         Try
 

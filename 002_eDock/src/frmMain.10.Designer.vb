@@ -6,15 +6,15 @@ Partial Class frmMain
     Friend WithEvents cmdShipLkup As eDockButton
     Friend WithEvents cmdBOL As eDockButton
     Friend WithEvents cmdShipAdd As eDockButton
-    Friend WithEvents cmdShipRefresh As Telerik.WinControls.UI.BorderlessButton
-    Friend WithEvents cmdShipSave As Telerik.WinControls.UI.BorderlessButton
+    Friend WithEvents cmdShipRefresh As eDock.BorderlessButton
+    Friend WithEvents cmdShipSave As eDock.BorderlessButton
     Friend WithEvents Label64 As System.Windows.Forms.Label
     Friend WithEvents Label66 As System.Windows.Forms.Label
     Friend WithEvents Label67 As System.Windows.Forms.Label
     Friend WithEvents Label68 As System.Windows.Forms.Label
     Friend WithEvents Label70 As System.Windows.Forms.Label
     Friend WithEvents cmdPackingList As eDockButton
-    Friend WithEvents cmdOpenRefresh As Telerik.WinControls.UI.BorderlessButton
+    Friend WithEvents cmdOpenRefresh As eDock.BorderlessButton
     Friend WithEvents mnuShip As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mnuShipDelete As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuRcv As System.Windows.Forms.ContextMenuStrip

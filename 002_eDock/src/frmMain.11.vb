@@ -92,7 +92,7 @@ Partial Public Class frmMain
 
 
             ' Persists the new confirmed flags only after at least one row changed.
-            Save(Me)
+            Receiving.Save(Me)
 
 
         Catch ex As Exception
@@ -148,7 +148,7 @@ Partial Public Class frmMain
                     ' UI updates are suppressed during the reload and re-enabled on both the
                     ' success and failure paths.
                     GCANUPDATEUI = False
-                    Properties(Me, ID.ToString())
+                    Receiving.Properties(Me, ID.ToString())
                     cmdSettings.PerformClick()
                     GCANUPDATEUI = True
                 Catch ex As Exception
@@ -204,7 +204,7 @@ Partial Public Class frmMain
                 SaveSetting("eDock", "Settings", "DisplaySerial", GUSEROLLNORECEIVING)
                 Try
                     GCANUPDATEUI = False
-                    Properties(Me, ID.ToString())
+                    Receiving.Properties(Me, ID.ToString())
                     cmdSettings.PerformClick()
                     GCANUPDATEUI = True
                 Catch ex As Exception

@@ -24,19 +24,14 @@ Partial Public Class frmMain
     Dim pItemChanged As Boolean = False
     Dim pItemChkChanged As Boolean = False   ' signal change in check boxes and update from them versus event 
     Dim isUserUpdate As Boolean = True ' suppress events if Updating the receiving label field
-    Dim scanMode As Boolean = False
-    Dim ID As String = ""
-    Dim ShipID As String = ""
-    Dim ShipRelNo As String = ""
-    Dim arrShipRemove As New List(Of String)
-    Dim PlantWksDeleteList As New Collections.Generic.List(Of String)
-    Dim PlantBinDeleteList As New Collections.Generic.List(Of String)
-    Dim TextColorUnselected As System.Drawing.Color = Color.Black
-    Dim TextColorSelected As System.Drawing.Color = Color.White
-    Dim BackgroundColorUnselected As System.Drawing.Color = Color.White
-    Dim BackgroundColorSelected As System.Drawing.Color = Color.DimGray
-    Dim TimeStampReceive As Long
-    Dim TimeStampShip As Long
+    Public scanMode As Boolean = False
+    Public arrShipRemove As New List(Of String)
+    Public PlantWksDeleteList As New Collections.Generic.List(Of String)
+    Public PlantBinDeleteList As New Collections.Generic.List(Of String)
+    Public TextColorUnselected As System.Drawing.Color = Color.Black
+    Public TextColorSelected As System.Drawing.Color = Color.White
+    Public BackgroundColorUnselected As System.Drawing.Color = Color.White
+    Public BackgroundColorSelected As System.Drawing.Color = Color.DimGray
 #End Region
 
 #Region " Form Events "

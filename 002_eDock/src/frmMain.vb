@@ -23,6 +23,7 @@ Partial Public Class frmMain
     ''' String properties start as Nothing until assigned. The VB = operator treats Nothing as equal
     ''' to an empty string, but calling a member such as Trim or Length on Nothing throws a
     ''' NullReferenceException.
+    ''' ID, ShipID and ShipRelNo are the exception: they start as an empty string.
     ''' </summary>
     Property Dept As String
     Property TradeType As String
@@ -32,8 +33,8 @@ Partial Public Class frmMain
     ''' before comparing or sorting, because text order is not date order.
     ''' </summary>
     Property JobDt As String
-    Property ID As String
-    Property ShipID As String
+    Property ID As String = ""
+    Property ShipID As String = ""
     Property KeyedText As String
     Property TicketType As String
     Property BuySellNo As String
@@ -86,7 +87,7 @@ Partial Public Class frmMain
     Property ShipCarrierPaid As Boolean
 
     Property ShipWeighedBy As String
-    Property ShipRelNo As String
+    Property ShipRelNo As String = ""
 
     Property PrevInvoiced As Boolean
     Property ReceivingCurrency As String
@@ -170,6 +171,7 @@ Partial Public Class frmMain
 
     Property WeightUOM As String
 
+    'to store if the grade is from PO Detail
     ''' <summary>
     ''' Boolean properties start False, so an unset flag reads the same as one set to False.
     ''' </summary>
@@ -190,6 +192,7 @@ Partial Public Class frmMain
     Property IsManualTare As Boolean
     Property RouteID As String
 
+    'for check cmdCheck and Checkbox click event
     ''' <summary>
     ''' Both start False. They hold state only between the assignments made by other code, so they
     ''' read False until one of those runs.

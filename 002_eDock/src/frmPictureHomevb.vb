@@ -216,6 +216,15 @@ Public Class frmPictureHomevb
 
     End Sub
 
+    ''' <summary>
+    ''' Deletes the selected photo from the database, then shows the list again.
+    ''' </summary>
+    Private Sub cmdDelete_Click(sender As Object, e As EventArgs)
+        If ListView1.SelectedIndices.Count = 0 Then Exit Sub
+        DeleteImage(imageFileLocations(1, ListView1.SelectedIndices(0)))
+        GetImages()
+    End Sub
+
     Private Sub cmdPicCapClear_Click(sender As Object, e As EventArgs) Handles cmdPicCapClear.Click
         Me.pbEnlarge.Visible = True
         Me.picItemCapture.Visible = False
