@@ -1,0 +1,277 @@
+-- Main eDock database of the SQL Server stand-in (MariaDB dialect): the tables and procedures that
+-- start-up, login, SetUp and logout use, written from what eDock's callers send and read.
+-- Procedure parameters are named p_<T-SQL name> (p_UserID for @UserID); the stand-in maps eDock's
+-- @names onto them and passes NULL for parameters not sent.
+USE eDock;
+
+-- Users, permissions and security groups (UserPermissions / GROUPPERMISSIONS are read by ordinal:
+-- 1 = Permission, 2 = Value).
+CREATE TABLE IF NOT EXISTS UserDef (
+  UserID VARCHAR(30) NOT NULL PRIMARY KEY,
+  UserNm VARCHAR(60) NOT NULL,
+  Password VARCHAR(60) NOT NULL DEFAULT '',
+  Active BOOLEAN NOT NULL DEFAULT 1,
+  DefDept VARCHAR(10) NOT NULL DEFAULT '',
+  DeptLocked BOOLEAN NOT NULL DEFAULT 0,
+  DefaultTradeType VARCHAR(20) NOT NULL DEFAULT '',
+  DefaultWhseID VARCHAR(20) NOT NULL DEFAULT '',
+  SecurityGroupID INT NOT NULL DEFAULT 0
+);
+CREATE TABLE IF NOT EXISTS UserPermissions (
+  UserID VARCHAR(30) NOT NULL,
+  Permission VARCHAR(30) NOT NULL,
+  Value VARCHAR(50) NOT NULL DEFAULT '',
+  PRIMARY KEY (UserID, Permission)
+);
+CREATE TABLE IF NOT EXISTS GroupPermissions (
+  GroupID INT NOT NULL,
+  Permission VARCHAR(30) NOT NULL,
+  Value VARCHAR(50) NOT NULL DEFAULT '',
+  PRIMARY KEY (GroupID, Permission)
+);
+
+-- System settings: option codes (q_GetSystemOptions RS0) and the system row (currency, closing flag).
+CREATE TABLE IF NOT EXISTS SystemOptions (
+  OptionCd VARCHAR(50) NOT NULL PRIMARY KEY,
+  OptionValue VARCHAR(100) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS SystemInfo (
+  ID CHAR(2) NOT NULL PRIMARY KEY,
+  CurrCode CHAR(3) NOT NULL DEFAULT 'USD',
+  DoClosing BOOLEAN NOT NULL DEFAULT 0
+);
+-- Companies / departments (COID); CompanyNm is also checked for customer-specific names.
+CREATE TABLE IF NOT EXISTS CompanyInfo (
+  COID VARCHAR(10) NOT NULL PRIMARY KEY,
+  CompanyNm VARCHAR(100) NOT NULL,
+  CompanyDesc VARCHAR(100) NOT NULL
+);
+
+-- Counterparties (customers, suppliers, carriers, warehouses) and their addresses. A warehouse is a
+-- counterparty plus an Address row with CpID '(INV)', Type = warehouse name, WarehouseID = its CpID.
+CREATE TABLE IF NOT EXISTS Counterparty (
+  CpID VARCHAR(20) NOT NULL PRIMARY KEY,
+  CompanyNm VARCHAR(100) NOT NULL,
+  Role CHAR(1) NOT NULL DEFAULT 'C',
+  ActiveStatus CHAR(1) NOT NULL DEFAULT 'A',
+  COID VARCHAR(10),
+  UserDefined1 VARCHAR(50)
+);
+CREATE TABLE IF NOT EXISTS Address (
+  CpID VARCHAR(20) NOT NULL,
+  Type VARCHAR(100) NOT NULL,
+  WarehouseID VARCHAR(20),
+  WarehouseGroup VARCHAR(50),
+  Address1 VARCHAR(100), City VARCHAR(50), State VARCHAR(20), Zip VARCHAR(20),
+  PRIMARY KEY (CpID, Type)
+);
+
+-- Lists loaded at SetUp.
+CREATE TABLE IF NOT EXISTS Grade (
+  GradeID VARCHAR(20) NOT NULL PRIMARY KEY,
+  Description VARCHAR(100) NOT NULL
+);
+CREATE TABLE IF NOT EXISTS UnitType (
+  TypeID VARCHAR(20) NOT NULL PRIMARY KEY,
+  UnitType VARCHAR(50) NOT NULL,
+  TareWtUOM VARCHAR(5) NOT NULL DEFAULT 'LBS',
+  TareWt DECIMAL(18,4) NOT NULL DEFAULT 0,
+  PropertySet VARCHAR(20) NOT NULL DEFAULT ''
+);
+CREATE TABLE IF NOT EXISTS UnitTypeWarehouse (
+  TypeID VARCHAR(20) NOT NULL,
+  WarehouseID VARCHAR(20) NOT NULL,
+  TareWt DECIMAL(18,4) NOT NULL DEFAULT 0,
+  PRIMARY KEY (TypeID, WarehouseID)
+);
+CREATE TABLE IF NOT EXISTS ConvertingEquipment (EquipmentNm VARCHAR(50) NOT NULL PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS Colors (Color VARCHAR(30) NOT NULL PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS InvClass (InvClass VARCHAR(20) NOT NULL PRIMARY KEY, Description VARCHAR(100));
+CREATE TABLE IF NOT EXISTS TradeType (TradeType VARCHAR(20) NOT NULL PRIMARY KEY, Description VARCHAR(100));
+CREATE TABLE IF NOT EXISTS Drivers (DriverNm VARCHAR(50) NOT NULL PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS EquipmentType (EqType VARCHAR(30) NOT NULL PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS SheetSize (SheetSize VARCHAR(30) NOT NULL PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS `Condition` (`Condition` VARCHAR(30) NOT NULL PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS Finish (Finish VARCHAR(30) NOT NULL PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS Grain (Grain VARCHAR(30) NOT NULL PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS Trucks (TruckNo VARCHAR(20) NOT NULL PRIMARY KEY, WarehouseCpID VARCHAR(20));
+CREATE TABLE IF NOT EXISTS Inventory_PhysicalJob (
+  JobID VARCHAR(20) NOT NULL PRIMARY KEY,
+  Date DATETIME NOT NULL,
+  WarehouseLocation VARCHAR(50),
+  Status VARCHAR(10) NOT NULL DEFAULT 'OPEN',
+  WarehouseCPID VARCHAR(20)
+);
+
+-- Scales (q_GetScaleList; q_insertScaleSetting / q_UpdateScaleSetting write the same columns).
+CREATE TABLE IF NOT EXISTS ScaleSetting (
+  ScaleID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  ScaleNm VARCHAR(100) NOT NULL, ScaleType VARCHAR(20), BaudRate VARCHAR(10), Parity VARCHAR(10),
+  StopBits INT, DataBits INT, IPAddress VARCHAR(50), IPPort VARCHAR(10), StartChar VARCHAR(10),
+  EndChar VARCHAR(10), ComPort VARCHAR(10), StringLength INT NOT NULL DEFAULT 0, WarehouseNm VARCHAR(100)
+);
+
+-- Pessimistic locks on tickets (ObjectNm BUYSELL / SCALETICKET); Object is the application.
+CREATE TABLE IF NOT EXISTS SystemLocking (
+  Object VARCHAR(20) NOT NULL DEFAULT 'EDOCK',
+  ObjectNm VARCHAR(20) NOT NULL,
+  ObjectID VARCHAR(30) NOT NULL,
+  UserID VARCHAR(30) NOT NULL,
+  LockDt DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  PRIMARY KEY (ObjectNm, ObjectID)
+);
+
+-- Worksheets (tickets), as far as the open-ticket list needs them. WksStatus 'W' = work in progress;
+-- ShippingOK: 'S' scaled, 'A' started, 'R' completed, 'G' graded, '(' open.
+CREATE TABLE IF NOT EXISTS BuySell (
+  BuySellNo VARCHAR(20) NOT NULL PRIMARY KEY,
+  OrderType VARCHAR(10) NOT NULL DEFAULT 'RECEIVING',
+  OrderNo VARCHAR(30), CreateDt DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  CpID VARCHAR(20), ShipFromID VARCHAR(20), WarehouseID VARCHAR(20), COID VARCHAR(10),
+  RefPONo VARCHAR(30), RefEquipNo VARCHAR(30), Comment VARCHAR(255), Notes VARCHAR(1000),
+  WksStatus CHAR(1) NOT NULL DEFAULT 'W', ShippingOK CHAR(1) NOT NULL DEFAULT '('
+);
+
+DELIMITER //
+
+CREATE OR REPLACE PROCEDURE q_GetSystemOptions()
+BEGIN
+  SELECT OptionCd, OptionValue FROM SystemOptions;
+  SELECT CurrCode, DoClosing FROM SystemInfo WHERE ID = '00';
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetUserList()
+BEGIN
+  SELECT UserID, UserNm, Active FROM UserDef ORDER BY UserNm;
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetCompanyInfo()
+BEGIN
+  SELECT COID, CompanyDesc, CompanyNm FROM CompanyInfo ORDER BY COID;
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetCounterpartyList(p_Dept VARCHAR(10))
+BEGIN
+  SELECT CpID, CompanyNm, Role, ActiveStatus FROM Counterparty
+  WHERE IFNULL(p_Dept, '') = '' OR IFNULL(COID, '') IN ('', p_Dept)
+  ORDER BY CompanyNm;
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetGradeList()
+BEGIN
+  SELECT Description, GradeID FROM Grade ORDER BY Description;
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetUnitTypeList()
+BEGIN
+  SELECT TypeID, UnitType, TareWtUOM, TareWt, PropertySet FROM UnitType ORDER BY UnitType;
+END//
+
+CREATE OR REPLACE PROCEDURE q_eDock_GetUnitTypeListPR()
+BEGIN
+  SELECT u.TypeID, u.UnitType, u.TareWtUOM, w.TareWt, u.PropertySet, c.CompanyNm, w.WarehouseID
+  FROM UnitTypeWarehouse w JOIN UnitType u ON u.TypeID = w.TypeID
+  LEFT JOIN Counterparty c ON c.CpID = w.WarehouseID
+  ORDER BY u.UnitType, c.CompanyNm;
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetConvertingEquipment()
+BEGIN
+  SELECT EquipmentNm FROM ConvertingEquipment ORDER BY EquipmentNm;
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetInvClassList()
+BEGIN
+  SELECT InvClass, Description FROM InvClass ORDER BY InvClass;
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetTradeTypes()
+BEGIN
+  SELECT TradeType, Description FROM TradeType ORDER BY TradeType;
+END//
+
+-- p_ScaleID '0' = all scales; p_WarehouseNm '' = every warehouse (a scale with no warehouse shows everywhere).
+CREATE OR REPLACE PROCEDURE q_GetScaleList(p_ScaleID VARCHAR(10), p_WarehouseNm VARCHAR(100))
+BEGIN
+  SELECT ScaleNm, ScaleType, BaudRate, Parity, StopBits, DataBits, IPAddress, IPPort, StartChar, EndChar,
+         StringLength, ScaleID
+  FROM ScaleSetting
+  WHERE (IFNULL(p_ScaleID, '0') IN ('', '0') OR ScaleID = p_ScaleID)
+    AND (IFNULL(p_WarehouseNm, '') = '' OR IFNULL(WarehouseNm, '') IN ('', p_WarehouseNm))
+  ORDER BY ScaleNm;
+END//
+
+-- Warehouses: (WarehouseID, CompanyNm) for the "Warehouse" table of DSCommonInfo.
+CREATE OR REPLACE PROCEDURE q_eDock_GetWarehouseList()
+BEGIN
+  SELECT a.WarehouseID, c.CompanyNm, a.WarehouseGroup
+  FROM Address a JOIN Counterparty c ON c.CpID = a.WarehouseID
+  WHERE a.CpID = '(INV)' ORDER BY c.CompanyNm;
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetWarehouseGroups()
+BEGIN
+  SELECT DISTINCT WarehouseGroup FROM Address
+  WHERE CpID = '(INV)' AND IFNULL(WarehouseGroup, '') <> '' ORDER BY WarehouseGroup;
+END//
+
+-- Warehouse pick lists: [0] name, [1] id, [2] status ('I' = inactive, left out by the caller).
+CREATE OR REPLACE PROCEDURE q_eDock_GetWarehouses(p_Group VARCHAR(50), p_Dept VARCHAR(10))
+BEGIN
+  SELECT a.Type AS CompanyNm, a.WarehouseID, c.ActiveStatus, a.WarehouseGroup
+  FROM Address a LEFT JOIN Counterparty c ON c.CpID = a.WarehouseID
+  WHERE a.CpID = '(INV)'
+    AND (IFNULL(p_Group, '') IN ('', 'ALL') OR a.WarehouseGroup = p_Group)
+    AND (IFNULL(p_Dept, '') = '' OR IFNULL(c.COID, '') IN ('', p_Dept))
+  ORDER BY a.Type;
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetWarehouseList()
+BEGIN
+  CALL q_eDock_GetWarehouses(NULL, NULL);
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetWarehouseLockList(p_Dept VARCHAR(10))
+BEGIN
+  CALL q_eDock_GetWarehouses(NULL, p_Dept);
+END//
+
+-- Open tickets for the Open tab. p_QueryBegin holds the wanted status words (Open, Scaled, Started,
+-- Completed, Graded); p_Type is '', 'Receiving', 'Shipping' or 'None'; empty dates mean no date limit.
+CREATE OR REPLACE PROCEDURE q_eDock_GetLoads(p_QueryBegin VARCHAR(100), p_FromDate VARCHAR(30), p_ToDate VARCHAR(30),
+  p_Type VARCHAR(20), p_Warehouse VARCHAR(100), p_Recycling INT, p_DirectInv INT, p_OrderNo VARCHAR(30))
+BEGIN
+  SELECT * FROM (
+    SELECT b.BuySellNo AS LoadNo, b.CreateDt AS CreateDate, b.CpID AS ShipFromID, c.CompanyNm AS ShipFromCo,
+           a.City AS FromCity, w.Type AS SiteName, b.OrderNo, b.OrderType,
+           IFNULL(b.RefPONo, '') AS Reference, IFNULL(b.RefEquipNo, '') AS Juris, IFNULL(b.OrderNo, '') AS LoadDesc,
+           IFNULL(b.Comment, '') AS Comment,
+           CASE b.ShippingOK WHEN 'S' THEN 'Scaled' WHEN 'A' THEN 'Started' WHEN 'R' THEN 'Completed'
+                             WHEN 'G' THEN 'Graded' ELSE 'Open' END AS Status
+    FROM BuySell b
+    LEFT JOIN Counterparty c ON c.CpID = b.CpID
+    LEFT JOIN Address a ON a.CpID = b.CpID AND a.Type = 'MAIN'
+    LEFT JOIN Address w ON w.CpID = '(INV)' AND w.WarehouseID = b.WarehouseID
+    WHERE b.WksStatus = 'W'
+      AND (IFNULL(p_Type, '') = '' OR b.OrderType = p_Type)
+      AND (IFNULL(p_Warehouse, '') = '' OR w.Type = p_Warehouse)
+      AND (IFNULL(p_FromDate, '') = '' OR b.CreateDt >= p_FromDate)
+      AND (IFNULL(p_ToDate, '') = '' OR b.CreateDt < DATE_ADD(p_ToDate, INTERVAL 1 DAY))
+      AND (IFNULL(p_OrderNo, '') = '' OR b.OrderNo = p_OrderNo)
+  ) t
+  WHERE INSTR(IFNULL(p_QueryBegin, ''), Status) > 0
+  ORDER BY LoadNo;
+END//
+
+-- Locks: release one ticket lock, or all locks of a user.
+CREATE OR REPLACE PROCEDURE q_ReleaseObject(p_ObjectNm VARCHAR(20), p_ObjectID VARCHAR(30))
+BEGIN
+  DELETE FROM SystemLocking WHERE ObjectNm = p_ObjectNm AND ObjectID = p_ObjectID;
+END//
+
+CREATE OR REPLACE PROCEDURE q_ClearUserLocks(p_UserID VARCHAR(30))
+BEGIN
+  DELETE FROM SystemLocking WHERE UserID = p_UserID;
+END//
+
+DELIMITER ;
