@@ -1,0 +1,12 @@
+#!/usr/bin/env bash
+# Starts eDock with every stand-in it needs: MariaDB and the SQL Server stand-in
+# (stubs/SqlServer/db.sh), then eDock under Mono on the current display ($DISPLAY).
+# The database side is stopped again when eDock ends.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build 002_eDock/src/eDock.vbproj -v q -nologo > /dev/null
+dotnet build stubs/SqlServer/SqlServer.vbproj -v q -nologo > /dev/null
+bash stubs/SqlServer/db.sh start
+trap 'bash stubs/SqlServer/db.sh stop' EXIT
+cd 002_eDock/src/bin/Debug/net48
+MONO_IOMAP=all mono eDock.exe "$@"
