@@ -4,9 +4,10 @@
 # The database side is stopped again when eDock ends.
 set -euo pipefail
 cd "$(dirname "$0")"
+root=$(pwd)
 dotnet build 002_eDock/src/eDock.vbproj -v q -nologo > /dev/null
 dotnet build stubs/SqlServer/SqlServer.vbproj -v q -nologo > /dev/null
 bash stubs/SqlServer/db.sh start
-trap 'bash stubs/SqlServer/db.sh stop' EXIT
+trap 'bash "$root/stubs/SqlServer/db.sh" stop' EXIT
 cd 002_eDock/src/bin/Debug/net48
-MONO_IOMAP=all mono eDock.exe "$@"
+LANG=en_US.UTF-8 MONO_IOMAP=all mono eDock.exe "$@"
