@@ -55,7 +55,7 @@ Module Declarations
     Public NTUSERNAME As String
     Public SYSCURRENCY As String
     Public GDEFDEPT As String
-    Public GDEFAULTWAREHOUSE As String
+    Public GDEFAULTWAREHOUSE As String = ""
     Public GDEFTRADETYPE As String
     Public GDATESEPARATOR As String
 
