@@ -438,13 +438,13 @@ LeaveRoutine:
 
     ''' <summary>
     ''' Checks the user and password against UserDef. An unknown or inactive user, or a wrong
-    ''' password, is refused with a message and gives False. On success GUSERID, GUSERNM and GADMIN
-    ''' (the user's Admin permission is "1") are set.
+    ''' password, is refused with a message and gives False. On success GUSERID and GUSERNM are set,
+    ''' and GetUserDefaultWhse gives the user's default warehouse (GWAREHOUSENM) and Admin flag.
     ''' </summary>
     Public Function Logon(ByVal UserID As String, ByVal Password As String) As Boolean
         Logon = False
         Try
-            Dim cmd As New SqlCommand("SELECT UserDef.UserID, UserNm, Active, [Value] FROM UserDef LEFT JOIN UserPermissions ON UserPermissions.UserID = UserDef.UserID AND Permission = 'Admin' WHERE UserDef.UserID = @UserID AND Password = @Password", cn)
+            Dim cmd As New SqlCommand("SELECT UserID, UserNm, Active FROM UserDef WHERE UserID = @UserID AND Password = @Password", cn)
             cmd.Parameters.AddWithValue("@UserID", Trim(UserID))
             cmd.Parameters.AddWithValue("@Password", If(Password, ""))
             If cn.State <> ConnectionState.Open Then cn.Open()
@@ -456,11 +456,15 @@ LeaveRoutine:
             Else
                 GUSERID = CnvText(dr.Item("UserID"))
                 GUSERNM = CnvText(dr.Item("UserNm"))
-                GADMIN = (CnvText(dr.Item("Value")) = "1")
                 Logon = True
             End If
             dr.Close()
             cn.Close()
+            If Logon Then
+                Dim whse As String = GetUserDefaultWhse(GUSERID)
+                GWAREHOUSENM = GetField(whse, 1, vbTab)
+                GADMIN = (GetField(whse, 2, vbTab) = "1")
+            End If
         Catch ex As Exception
             ErrorHandler("General", "Logon", ex.Message, 1, ex)
         End Try

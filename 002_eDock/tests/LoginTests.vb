@@ -16,6 +16,7 @@ Public Class LoginTests
 
         General.SetUp(f)
         Assert.Equal("Dock Admin", f.lblUser.Text)
+        Assert.Equal("Main Warehouse", f.lblWarehouse.Text)
         Assert.NotEmpty(DSCommonInfo.Tables("Warehouse").Rows)
         Assert.True(f.cboWarehouse.Items.Count > 0)
         f.Dispose()
