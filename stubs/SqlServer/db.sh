@@ -24,7 +24,8 @@ start)
     [ -f "$here/bin/Debug/net48/SqlServer.exe" ] || dotnet build "$here/SqlServer.vbproj" -v q > /dev/null
     mono "$here/bin/Debug/net48/SqlServer.exe" 1433 "Server=$S;Protocol=Unix;User ID=$(id -un)" > "$D/sqlserver.log" 2>&1 &
     echo $! > "$D/sqlserver.pid"
-    for i in $(seq 40); do (echo > /dev/tcp/127.0.0.1/1433) 2> /dev/null && break; sleep 0.25; done
+    for i in $(seq 40); do (echo > /dev/tcp/127.0.0.1/1433) 2> /dev/null && exit 0; sleep 0.25; done
+    echo "the SQL Server stand-in did not start: see $D/sqlserver.log" >&2; exit 1
     ;;
 stop)
     [ -f "$D/sqlserver.pid" ] && kill "$(cat "$D/sqlserver.pid")" 2> /dev/null || true
