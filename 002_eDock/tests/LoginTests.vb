@@ -4,10 +4,7 @@ Imports Xunit
 Public Class LoginTests
     <Fact>
     Public Sub SeedUserLogsOnAndSetUpLoadsTheUsersScreen()
-        SaveSetting("eDock", "Connection", "ServerNm", "127.0.0.1")
-        SaveSetting("eDock", "Connection", "DatabaseNm", "eDock")
-        SaveSetting("eDock", "Connection", "Password", PublicFunctions.EnCrypt("DEFAULT_DB_PASSWORD_PLACEHOLDER", "ENCRYPTION_KEY_PLACEHOLDER"))
-        SaveSetting("eDock", "Settings", "GSETRECYCLINGONSTART", "False")
+        TestSession.SaveConnectionSettings()
 
         Dim f As New frmMain()
         Assert.True(General.Logon("admin", "admin"))

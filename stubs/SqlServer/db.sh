@@ -1,10 +1,11 @@
 #!/usr/bin/env bash
 # Starts or stops the database side of eDock's stand-ins: MariaDB with a data folder of its own
 # (the first start installs the schema and seed from schema/*.sql) and the SQL Server stand-in
-# on 127.0.0.1:1433. Usage: db.sh start|stop   (data folder: $EDOCK_DB, default ~/.edock/mariadb)
+# on 127.0.0.1:1433 (or $EDOCK_PORT). Usage: db.sh start|stop   (data folder: $EDOCK_DB, default ~/.edock/mariadb)
 set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
 D=${EDOCK_DB:-$HOME/.edock/mariadb}
+P=${EDOCK_PORT:-1433}
 S=$D/mysqld.sock
 case "${1:-}" in
 start)
@@ -22,9 +23,9 @@ start)
         for f in "$here"/schema/*.sql; do mariadb -S "$S" < "$f"; done
     fi
     [ -f "$here/bin/Debug/net48/SqlServer.exe" ] || dotnet build "$here/SqlServer.vbproj" -v q > /dev/null
-    mono "$here/bin/Debug/net48/SqlServer.exe" 1433 "Server=$S;Protocol=Unix;User ID=$(id -un)" > "$D/sqlserver.log" 2>&1 &
+    mono "$here/bin/Debug/net48/SqlServer.exe" "$P" "Server=$S;Protocol=Unix;User ID=$(id -un)" > "$D/sqlserver.log" 2>&1 &
     echo $! > "$D/sqlserver.pid"
-    for i in $(seq 40); do (echo > /dev/tcp/127.0.0.1/1433) 2> /dev/null && exit 0; sleep 0.25; done
+    for i in $(seq 40); do (echo > /dev/tcp/127.0.0.1/$P) 2> /dev/null && exit 0; sleep 0.25; done
     echo "the SQL Server stand-in did not start: see $D/sqlserver.log" >&2; exit 1
     ;;
 stop)

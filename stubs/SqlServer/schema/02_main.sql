@@ -38,7 +38,20 @@ CREATE TABLE IF NOT EXISTS SystemOptions (
 CREATE TABLE IF NOT EXISTS SystemInfo (
   ID CHAR(2) NOT NULL PRIMARY KEY,
   CurrCode CHAR(3) NOT NULL DEFAULT 'USD',
-  DoClosing BOOLEAN NOT NULL DEFAULT 0
+  DoClosing BOOLEAN NOT NULL DEFAULT 0,
+  OpenPeriodDt DATETIME NOT NULL DEFAULT '2000-01-01' -- first day of the open accounting period
+);
+-- Counters of q_GetNextSystemIDXP (TableNm DocID, PlasticLotNo, Dispatch, ReceivingWrk).
+CREATE TABLE IF NOT EXISTS SystemID (
+  TableNm VARCHAR(30) NOT NULL PRIMARY KEY,
+  LastID INT NOT NULL DEFAULT 0
+);
+-- Audit trail written by LogEvent.
+CREATE TABLE IF NOT EXISTS EventLog (
+  EventID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  EventDt DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  UserID VARCHAR(30), NTUserName VARCHAR(60), Object VARCHAR(30), ObjectKey VARCHAR(30),
+  EventType VARCHAR(30), Comment VARCHAR(1000), ObjStatus VARCHAR(20), Flag INT
 );
 -- Companies / departments (COID); CompanyNm is also checked for customer-specific names.
 CREATE TABLE IF NOT EXISTS CompanyInfo (
@@ -54,6 +67,7 @@ CREATE TABLE IF NOT EXISTS Counterparty (
   CompanyNm VARCHAR(100) NOT NULL,
   Role CHAR(1) NOT NULL DEFAULT 'C',
   ActiveStatus CHAR(1) NOT NULL DEFAULT 'A',
+  GLAcct VARCHAR(30), -- a carrier's freight GL account (q_eDock_CheckCarrierGL)
   COID VARCHAR(10),
   UserDefined1 VARCHAR(50)
 );
@@ -129,7 +143,8 @@ CREATE TABLE IF NOT EXISTS BuySell (
   OrderNo VARCHAR(30), CreateDt DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
   CpID VARCHAR(20), ShipFromID VARCHAR(20), WarehouseID VARCHAR(20), COID VARCHAR(10),
   RefPONo VARCHAR(30), RefEquipNo VARCHAR(30), Comment VARCHAR(255), Notes VARCHAR(1000),
-  WksStatus CHAR(1) NOT NULL DEFAULT 'W', ShippingOK CHAR(1) NOT NULL DEFAULT '('
+  WksStatus CHAR(1) NOT NULL DEFAULT 'W', ShippingOK CHAR(1) NOT NULL DEFAULT '(',
+  EditStamp INT NOT NULL DEFAULT 1 -- the load stamp; each save checks it (q_GetTimeStamp) and moves it on
 );
 
 DELIMITER //
@@ -269,9 +284,67 @@ BEGIN
   DELETE FROM SystemLocking WHERE ObjectNm = p_ObjectNm AND ObjectID = p_ObjectID;
 END//
 
+-- Lock state of a ticket: ('1', holder) when it is free or the caller's own, else ('0', holder).
+CREATE OR REPLACE PROCEDURE q_CheckObjectOpen(p_ObjectNm VARCHAR(20), p_ObjectID VARCHAR(30))
+BEGIN
+  IF EXISTS (SELECT 1 FROM SystemLocking WHERE ObjectNm = p_ObjectNm AND ObjectID = p_ObjectID) THEN
+    SELECT '0' AS LockFlag, UserID AS LockedBy FROM SystemLocking WHERE ObjectNm = p_ObjectNm AND ObjectID = p_ObjectID;
+  ELSE
+    SELECT '1' AS LockFlag, '' AS LockedBy;
+  END IF;
+END//
+
+-- Takes the lock for p_UserID unless another user holds it: ('1', p_UserID) granted, ('0', holder) refused.
+CREATE OR REPLACE PROCEDURE q_RequestWritableObject(p_ObjectNm VARCHAR(20), p_ObjectID VARCHAR(30), p_UserID VARCHAR(30))
+BEGIN
+  INSERT IGNORE INTO SystemLocking (Object, ObjectNm, ObjectID, UserID) VALUES ('EDOCK', p_ObjectNm, p_ObjectID, p_UserID);
+  SELECT IF(UserID = p_UserID, '1', '0') AS LockFlag, UserID AS LockedBy
+  FROM SystemLocking WHERE ObjectNm = p_ObjectNm AND ObjectID = p_ObjectID;
+END//
+
 CREATE OR REPLACE PROCEDURE q_ClearUserLocks(p_UserID VARCHAR(30))
 BEGIN
   DELETE FROM SystemLocking WHERE UserID = p_UserID;
+END//
+
+-- Counters: each call gives the next number of p_TableNm.
+CREATE OR REPLACE PROCEDURE q_GetNextSystemIDXP(p_TableNm VARCHAR(30), OUT p_ReturnID VARCHAR(15))
+BEGIN
+  INSERT INTO SystemID (TableNm, LastID) VALUES (p_TableNm, 1) ON DUPLICATE KEY UPDATE LastID = LastID + 1;
+  SELECT LastID INTO p_ReturnID FROM SystemID WHERE TableNm = p_TableNm;
+END//
+
+CREATE OR REPLACE PROCEDURE LogEvent(p_UserID VARCHAR(30), p_NTUserName VARCHAR(60), p_Object VARCHAR(30), p_ID VARCHAR(30),
+  p_EventType VARCHAR(30), p_Comment VARCHAR(1000), p_ObjStatus VARCHAR(20), p_Flag INT)
+BEGIN
+  INSERT INTO EventLog (UserID, NTUserName, Object, ObjectKey, EventType, Comment, ObjStatus, Flag)
+  VALUES (p_UserID, p_NTUserName, p_Object, p_ID, p_EventType, p_Comment, p_ObjStatus, p_Flag);
+END//
+
+-- Worksheet edit stamp and status, checked before a save.
+CREATE OR REPLACE PROCEDURE q_GetTimeStamp(p_BuySellNo VARCHAR(20), OUT p_EditStamp INT)
+BEGIN
+  SELECT EditStamp INTO p_EditStamp FROM BuySell WHERE BuySellNo = p_BuySellNo;
+  SET p_EditStamp = IFNULL(p_EditStamp, 0);
+END//
+
+CREATE OR REPLACE PROCEDURE q_GetWksStatus(p_BuySellNo VARCHAR(20))
+BEGIN
+  SELECT WksStatus FROM BuySell WHERE BuySellNo = p_BuySellNo;
+END//
+
+-- First day of the open accounting period: dates before it are closed.
+CREATE OR REPLACE PROCEDURE q_GetOpenPeriod()
+BEGIN
+  SELECT OpenPeriodDt FROM SystemInfo WHERE ID = '00';
+END//
+
+-- A carrier chosen for a ticket must have a freight GL account: (1, message) refuses the save.
+CREATE OR REPLACE PROCEDURE q_eDock_CheckCarrierGL(p_BuySellNo VARCHAR(20), p_CarrierID VARCHAR(20))
+BEGIN
+  SELECT IF(IFNULL(GLAcct, '') = '', 1, 0) AS Flag,
+         IF(IFNULL(GLAcct, '') = '', CONCAT('Carrier ', CompanyNm, ' has no freight GL account.'), '') AS Msg
+  FROM Counterparty WHERE CpID = p_CarrierID;
 END//
 
 DELIMITER ;

@@ -16,9 +16,9 @@ INSERT IGNORE INTO SystemOptions (OptionCd, OptionValue) VALUES
 INSERT IGNORE INTO SystemInfo (ID, CurrCode, DoClosing) VALUES ('00', 'USD', 0);
 INSERT IGNORE INTO CompanyInfo (COID, CompanyNm, CompanyDesc) VALUES ('01', 'Demo Recycling Inc', 'Main Department');
 
-INSERT IGNORE INTO Counterparty (CpID, CompanyNm, Role, ActiveStatus, COID) VALUES
-  ('WH01', 'Main Warehouse', 'W', 'A', '01'), ('CUST01', 'Demo Customer', 'C', 'A', '01'),
-  ('SUPP01', 'Demo Supplier', 'S', 'A', '01'), ('CARR01', 'Demo Carrier', 'D', 'A', '01');
+INSERT IGNORE INTO Counterparty (CpID, CompanyNm, Role, ActiveStatus, COID, GLAcct) VALUES
+  ('WH01', 'Main Warehouse', 'W', 'A', '01', NULL), ('CUST01', 'Demo Customer', 'C', 'A', '01', NULL),
+  ('SUPP01', 'Demo Supplier', 'S', 'A', '01', NULL), ('CARR01', 'Demo Carrier', 'D', 'A', '01', '5100');
 INSERT IGNORE INTO Address (CpID, Type, WarehouseID, WarehouseGroup, Address1, City, State, Zip) VALUES
   ('(INV)', 'Main Warehouse', 'WH01', 'MAIN', '1 Dock Road', 'Springfield', 'IL', '62701'),
   ('CUST01', 'MAIN', NULL, NULL, '2 Market St', 'Springfield', 'IL', '62702'),
