@@ -147,6 +147,21 @@ CREATE TABLE IF NOT EXISTS BuySell (
   EditStamp INT NOT NULL DEFAULT 1 -- the load stamp; each save checks it (q_GetTimeStamp) and moves it on
 );
 
+-- Shared by several issues' files (schema/NN_*.sql): each of them adds the columns it uses with
+-- ALTER TABLE ... ADD COLUMN IF NOT EXISTS. BuySell also gets NetWt here (q_UpdateBuySellBuckets).
+ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS NetWt DECIMAL(18,4) NOT NULL DEFAULT 0;
+-- Worksheet lines: PWeight on receiving (purchase) lines, SWeight on shipping (sale) lines.
+CREATE TABLE IF NOT EXISTS WksDetail (
+  DetailID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  BuySellNo VARCHAR(20) NOT NULL,
+  PWeight DECIMAL(18,4), SWeight DECIMAL(18,4),
+  KEY (BuySellNo)
+);
+-- Inventory lots (a received item; shipped when picked onto a shipping ticket).
+CREATE TABLE IF NOT EXISTS Inventory (
+  LotNo VARCHAR(30) NOT NULL PRIMARY KEY
+);
+
 DELIMITER //
 
 CREATE OR REPLACE PROCEDURE q_GetSystemOptions()
@@ -331,6 +346,14 @@ END//
 CREATE OR REPLACE PROCEDURE q_GetWksStatus(p_BuySellNo VARCHAR(20))
 BEGIN
   SELECT WksStatus FROM BuySell WHERE BuySellNo = p_BuySellNo;
+END//
+
+-- The ticket's totals follow its lines: net weight of the receiving or shipping lines.
+CREATE OR REPLACE PROCEDURE q_UpdateBuySellBuckets(p_BuySellNo VARCHAR(20))
+BEGIN
+  UPDATE BuySell b SET NetWt = (SELECT IFNULL(SUM(IF(b.OrderType = 'SHIPPING', d.SWeight, d.PWeight)), 0)
+                                FROM WksDetail d WHERE d.BuySellNo = b.BuySellNo)
+  WHERE b.BuySellNo = p_BuySellNo;
 END//
 
 -- First day of the open accounting period: dates before it are closed.
