@@ -339,6 +339,8 @@ Partial Module PlantReceiving
                           "" & vbTab &
                           ""
                 f.lvwPRItems.Items.Add(lvi)
+                ' The new line is the selected one that the list text below is written to.
+                f.lvwPRItems.SelectedItem = lvi
             Else
                 lvi = f.lvwPRItems.SelectedItems(0)
 

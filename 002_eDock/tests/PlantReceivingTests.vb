@@ -1,0 +1,408 @@
+Imports Xunit
+
+' Plant receiving in bulk mode (issue 14), against the stand-in with the seed of
+' stubs/SqlServer/schema/14_plant_receiving.sql: supplier S14-SUPP with contract PO14-001, dispatch
+' jobs 1401-1403 (1402 held by ticket 1499), routes 1451-1452 (1452 held by 1499), ticket 1400.
+Public Class PlantReceivingTests
+
+    ' Answers the dialogs a routine opens while a test waits in it: each step gets the open dialog
+    ' and returns True when it answered it. An error report (frmErrorHandler) or any other
+    ' unexpected window is closed and recorded, so a test fails instead of waiting.
+    Private Class DialogDriver
+        Implements IDisposable
+        Private ReadOnly steps As New Queue(Of Func(Of System.Windows.Forms.Form, Boolean))
+        Private WithEvents tmr As New System.Windows.Forms.Timer With {.Interval = 300}
+        Public ReadOnly Unexpected As New List(Of String)
+        Public Sub New(ParamArray answers() As Func(Of System.Windows.Forms.Form, Boolean))
+            For Each a In answers
+                steps.Enqueue(a)
+            Next
+            tmr.Start()
+        End Sub
+        Public ReadOnly Property Pending As Integer
+            Get
+                Return steps.Count
+            End Get
+        End Property
+        Private Sub Tick(sender As Object, e As EventArgs) Handles tmr.Tick
+            For Each frm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
+                If Not frm.Visible OrElse TypeOf frm Is frmMain Then Continue For
+                If TypeOf frm Is frmErrorHandler Then
+                    Unexpected.Add(String.Join(" ", frm.Controls.Cast(Of System.Windows.Forms.Control).Select(Function(c) c.Text)))
+                    frm.Close()
+                ElseIf steps.Count > 0 AndAlso steps.Peek()(frm) Then
+                    steps.Dequeue()
+                ElseIf frm.Modal Then
+                    Unexpected.Add(frm.GetType().Name & ": " & MessageText(frm))
+                    frm.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Stop()
+            tmr.Dispose()
+        End Sub
+    End Class
+
+    ' Bulk mode from the registry, as frmSetRecyclingMode / the Settings tab leave it; put back after.
+    Private Function BulkMain(ByRef oldMode As String) As frmMain
+        oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", "")
+        SaveSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", "1")
+        Dim f As frmMain = TestSession.LoggedOnMain()
+        Assert.True(GEDOCKRECYCLINGMODE)
+        Return f
+    End Function
+
+    Private Sub RestoreMode(f As frmMain, oldMode As String)
+        SaveSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", If(oldMode = "", "0", oldMode))
+        GEDOCKRECYCLINGMODE = False
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Valnefen\eDock", "RestoreHeader", "")
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Valnefen\eDock", "RestoreItemList", "")
+        If f IsNot Nothing Then f.Dispose()
+    End Sub
+
+    Private Shared Function Scalar(sql As String) As Object
+        Using c As New SqlClient.SqlConnection(cn.ConnectionString)
+            c.Open()
+            Return New SqlClient.SqlCommand(sql, c).ExecuteScalar()
+        End Using
+    End Function
+
+    ' A new ticket for S14-SUPP's MAIN yard: the account change fills the locations and the contract.
+    ' (SetUp's supplier list selects its first row, which marks the panel unsaved: a user answers
+    ' NewTicket's prompt Yes; here the panel is marked saved first.)
+    Private Sub NewSupplierTicket(f As frmMain)
+        FormatSave(f.cmdPRSave, True)
+        PlantReceiving.NewTicket(f)
+        f.cboPRAccount.SelectedIndex = Find_ComboValueField(f.cboPRAccount, "S14-SUPP", 1)
+    End Sub
+
+    ' The item editor as the buttons leave it: grade from the contract, floor weight and units typed.
+    Private Sub EnterItem(f As frmMain, grade As String, weight As Integer, units As Integer)
+        f.cboPRItemGrade.SelectedIndex = Find_ComboValueField(f.cboPRItemGrade, grade, 1)
+        f.txtPRItemUnit.Text = CStr(units)
+        f.txtPRItemWt.Text = CStr(weight)
+    End Sub
+
+    Private Shared Function ClickOn(name As String, Optional setUp As Action(Of System.Windows.Forms.Form) = Nothing) As Func(Of System.Windows.Forms.Form, Boolean)
+        Return Function(frm)
+                   Dim b = frm.Controls.Find(name, True)
+                   If b.Length = 0 Then Return False
+                   If setUp IsNot Nothing Then setUp(frm)
+                   CType(b(0), System.Windows.Forms.Button).PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ' A message box's text (Mono's MessageBoxForm keeps it in a field of its own).
+    Private Shared Function MessageText(frm As System.Windows.Forms.Form) As String
+        Dim fld = frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(fld Is Nothing, frm.Text, CStr(fld.GetValue(frm)))
+    End Function
+
+    Private Shared Function Answer(text As String, result As System.Windows.Forms.DialogResult, seen As List(Of String)) As Func(Of System.Windows.Forms.Form, Boolean)
+        Return Function(frm)
+                   If Not MessageText(frm).Contains(text) Then Return False
+                   seen.Add(text)
+                   frm.DialogResult = result
+                   Return True
+               End Function
+    End Function
+
+    <Fact>
+    Public Sub NewTicketIsSavedAndOpensAgainFromTheOpenList()
+        Dim oldMode As String = "", f As frmMain = Nothing
+        Try
+            f = BulkMain(oldMode)
+            Using d As New DialogDriver()
+                NewSupplierTicket(f)
+                Dim id As String = f.ID
+                Assert.True(CInt(id) > 0)
+                Assert.True(f.IsNewTicket)
+                Assert.Equal("1", f.TicketType)
+                Assert.Equal("PO14-001", f.lblPROrder.Text)
+                f.txtPRRefNo.Text = "REF-14A"
+
+                PlantReceiving.Save(f, True)
+                Assert.Equal(id, f.ID)
+                Assert.Equal("OPEN", CStr(Scalar("SELECT Status FROM PlantRcvTicket WHERE ScaleTicketNo = " & id)))
+                Assert.Equal("S14-SUPP", CStr(Scalar("SELECT CpID FROM BuySell WHERE BuySellNo = 'PR" & id & "'")))
+
+                ' Opened as the Open Tickets list opens a receiving row in bulk mode.
+                PlantReceiving.NewTicket(f)
+                Assert.NotEqual(id, f.ID)
+                PlantReceiving.Properties(f, id, True, True)
+                Assert.Equal(id, f.lblPRTicketNo.Text)
+                Assert.False(f.IsNewTicket)
+                Assert.Equal("S14-SUPP", CStr(f.cboPRAccount.SelectedValue))
+                Assert.Equal("MAIN", f.cboPRLocation.Text)
+                Assert.Equal("REF-14A", f.txtPRRefNo.Text)
+                Assert.Equal("PO14-001", f.lblPROrder.Text)
+                Assert.Equal("PR" & id, f.BuySellNo)
+                Assert.True(f.PanelPlantRcv.Visible)
+
+                ' The seed ticket with its two items and truck weights.
+                PlantReceiving.Properties(f, "1400", True, True)
+                Assert.Equal(2, f.lvwPRItems.Items.Count)
+                Assert.Equal("45,000 LBS", f.lblPRGrossWt.Text)
+                Assert.Equal("30,000 LBS", f.lblPRTotalNetWt.Text)
+                Assert.Equal("1403", f.txtPRDispatchNo.Text)
+                Assert.Empty(d.Unexpected)
+            End Using
+        Finally
+            RestoreMode(f, oldMode)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DispatchNumberFillsTheHeaderAndAHeldJobOrRouteIsRefused()
+        Dim oldMode As String = "", f As frmMain = Nothing
+        Dim seen As New List(Of String)
+        Try
+            f = BulkMain(oldMode)
+            Using d As New DialogDriver(Answer("already linked", System.Windows.Forms.DialogResult.OK, seen),
+                                        Answer("No results were found", System.Windows.Forms.DialogResult.OK, seen),
+                                        Answer("already assigned to Receiving Ticket# 1499", System.Windows.Forms.DialogResult.OK, seen))
+                FormatSave(f.cmdPRSave, True)
+                PlantReceiving.NewTicket(f)
+                f.txtPRDispatchNo.Text = "1401"
+                PlantReceiving.DispatchNoChange(f)
+                Assert.Equal("S14-SUPP", CStr(f.cboPRAccount.SelectedValue))
+                Assert.Equal("MAIN", f.cboPRLocation.Text)
+                Assert.Equal("C14-CARR", CStr(f.cboPRCarrier.SelectedValue))
+                Assert.Equal("TR-1401", f.cboPREquipNo.Text)
+                Assert.Equal("REQ-1401", f.txtPRRefNo.Text)
+                Assert.Equal("PO14-001", f.lblPROrder.Text)
+
+                ' Job 1402 is on ticket 1499: refused and cleared; an unknown job finds nothing.
+                f.txtPRDispatchNo.Text = "1402"
+                PlantReceiving.DispatchNoChange(f)
+                Assert.Equal("", f.txtPRDispatchNo.Text)
+                f.txtPRDispatchNo.Text = "1498"
+                PlantReceiving.DispatchNoChange(f)
+
+                ' A route: the "(Route)" account, then the route's stops become the items.
+                f.cboPRAccount.SelectedIndex = Find_ComboValueField(f.cboPRAccount, "(Route)", 1)
+                Assert.Equal("M", f.TicketType)
+                f.txtPRDispatchNo.Text = "1452"
+                PlantReceiving.DispatchNoChange(f)
+                Assert.Equal("", f.txtPRDispatchNo.Text)
+                f.txtPRDispatchNo.Text = "1451"
+                PlantReceiving.DispatchNoChange(f)
+                Assert.Equal(2, f.lvwPRItems.Items.Count)
+                Assert.Equal("C14-CARR", CStr(f.cboPRCarrier.SelectedValue))
+                Assert.Equal(1451, f.OldJobNo)
+
+                Assert.Equal({"already linked", "No results were found", "already assigned to Receiving Ticket# 1499"}, seen.ToArray())
+                Assert.Equal(0, d.Pending)
+                Assert.Empty(d.Unexpected)
+            End Using
+        Finally
+            RestoreMode(f, oldMode)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ItemsAreAddedEditedAndDeletedWithTheirTotalsAndSaved()
+        Dim oldMode As String = "", f As frmMain = Nothing
+        Dim seen As New List(Of String)
+        Try
+            f = BulkMain(oldMode)
+            Using d As New DialogDriver(Answer("Remove item?", System.Windows.Forms.DialogResult.Yes, seen))
+                NewSupplierTicket(f)
+                Dim id As String = f.ID
+
+                PlantReceiving.Item_Add(f)
+                Assert.True(f.bGradeFromPO)
+                EnterItem(f, "OCC", 12000, 12)
+                Assert.Equal("12000", f.txtPRItemNetWt.Text)
+                PlantReceiving.Item_Insert(f, False, False)
+                EnterItem(f, "ONP", 8000, 8)
+                ' The floor weight less two bins of 45 LBS (the Calc button's percent is beside it).
+                f.txtPRItemEquipWt.Text = "45"
+                f.txtPRItemEquipUnit.Text = "2"
+                PlantReceiving.CalcDetail(f)
+                Assert.Equal("7910", f.txtPRItemNetWt.Text)
+                PlantReceiving.Item_Insert(f, True, False)
+                Assert.Equal(2, f.lvwPRItems.Items.Count)
+                Assert.Equal("19,910 LBS", f.lblPRTotalNetWt.Text)
+                Assert.Equal("90 LBS", f.lblPRAdjustment.Text)
+
+                ' A row click opens the item; its weight is changed and saved.
+                f.lvwPRItems.SelectedItem = f.lvwPRItems.Items(0)
+                PlantReceiving.Item_Properties(f, False)
+                Assert.Equal("EDIT", CStr(f.cmdPRItemSave.Tag))
+                Assert.Equal("12000", f.txtPRItemWt.Text.Replace(",", ""))
+                f.txtPRItemWt.Text = "13000"
+                PlantReceiving.Item_Insert(f, True, False)
+                Assert.Equal("20,910 LBS", f.lblPRTotalNetWt.Text)
+
+                ' Deleted after the prompt.
+                f.lvwPRItems.SelectedItem = f.lvwPRItems.Items(1)
+                PlantReceiving.Item_Properties(f, False)
+                PlantReceiving.Item_Remove(f)
+                Assert.Equal(1, f.lvwPRItems.Items.Count)
+                Assert.Equal("13,000 LBS", f.lblPRTotalNetWt.Text)
+                PlantReceiving.Item_Cancel(f)
+                Assert.True(f.PanelPlantRcv.Visible)
+
+                PlantReceiving.Save(f, True)
+                Assert.Equal(13000, CInt(Scalar("SELECT SUM(Weight) FROM PlantRcvLine WHERE ScaleTicketNo = " & id)))
+                Assert.Equal("PR" & id, CStr(Scalar("SELECT MIN(BuySellNo) FROM PlantRcvLine WHERE ScaleTicketNo = " & id)))
+                PlantReceiving.Properties(f, id, True, True)
+                Assert.Equal(1, f.lvwPRItems.Items.Count)
+                Assert.Equal("13,000 LBS", f.lblPRTotalNetWt.Text)
+                Assert.Equal({"Remove item?"}, seen.ToArray())
+                Assert.Empty(d.Unexpected)
+            End Using
+        Finally
+            RestoreMode(f, oldMode)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BalanceGivesTheRestToAGradeAndBreakdownTotalsTheWeights()
+        Dim oldMode As String = "", f As frmMain = Nothing
+        Try
+            f = BulkMain(oldMode)
+            Using d As New DialogDriver(
+                    ClickOn("cmdSave", Sub(frm)
+                                           Dim g = CType(frm, frmBalanceGrade)
+                                           g.cboGrade.SelectedIndex = Find_ComboValueField(g.cboGrade, "ONP", 1)
+                                       End Sub),
+                    ClickOn("cmdApply", Sub(frm)
+                                            Dim b = CType(frm, frmBreakdown)
+                                            b.txtWeight1.Text = "1200"
+                                            b.txtWeight2.Text = "300"
+                                            b.txtWeight3.Text = "450"
+                                            b.GetType().GetMethod("txtWeight1_KeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {b.txtWeight3, EventArgs.Empty})
+                                        End Sub))
+                ' Ticket 1401: net 26,000, one item of 20,000.
+                PlantReceiving.Properties(f, "1401", True, True)
+                Assert.Equal("6,000 LBS", f.lblPRDiffNetWt.Text)
+                PlantReceiving.BalanceGrade(f)
+                Assert.Equal(2, f.lvwPRItems.Items.Count)
+                Dim tag As String = CStr(f.lvwPRItems.Items(1).Tag)
+                Assert.Equal("ONP", GetField(tag, 4, vbTab))
+                Assert.Equal("6000", GetField(tag, 5, vbTab))
+                Assert.Equal("60", GetField(tag, 9, vbTab))
+                Assert.Equal("0 LBS", f.lblPRDiffNetWt.Text)
+
+                PlantReceiving.Item_Add(f)
+                PlantReceiving.Breakdown(f)
+                Assert.Equal("1,950", f.txtPRItemWt.Text)
+                Assert.Equal("3", f.txtPRItemUnit.Text)
+                Assert.Equal("1950", f.txtPRItemNetWt.Text)
+                Assert.Equal(0, d.Pending)
+                Assert.Empty(d.Unexpected)
+            End Using
+        Finally
+            RestoreMode(f, oldMode)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NoteIsKeptWithTheTicket()
+        Dim oldMode As String = "", f As frmMain = Nothing
+        Try
+            f = BulkMain(oldMode)
+            Using d As New DialogDriver(ClickOn("cmdOK", Sub(frm) CType(frm, frmNote).txtNote.Text = "Wet bales, 14"))
+                NewSupplierTicket(f)
+                Dim id As String = f.ID
+                PlantReceiving.EditNote(f)
+                Assert.Equal("Wet bales, 14", f.PRNotes)
+                Assert.Equal(23, f.cmdPRNote.ImageIndex)
+                PlantReceiving.Save(f, True)
+                PlantReceiving.NewTicket(f)
+                Assert.Equal("", f.PRNotes)
+                PlantReceiving.Properties(f, id, True, True)
+                Assert.Equal("Wet bales, 14", f.PRNotes)
+                Assert.Equal(23, f.cmdPRNote.ImageIndex)
+                Assert.Equal(0, d.Pending)
+                Assert.Empty(d.Unexpected)
+            End Using
+        Finally
+            RestoreMode(f, oldMode)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnsavedTicketIsRestoredFromWhatItemInsertLeftAndLocked()
+        Dim oldMode As String = "", f As frmMain = Nothing, g As frmMain = Nothing
+        Dim id As String = ""
+        Try
+            f = BulkMain(oldMode)
+            Using d As New DialogDriver()
+                NewSupplierTicket(f)
+                id = f.ID
+                PlantReceiving.Item_Add(f)
+                EnterItem(f, "OCC", 5000, 5)
+                PlantReceiving.Item_Insert(f, False, False)
+                EnterItem(f, "G14-SOP", 2500, 0)
+                PlantReceiving.Item_Insert(f, True, False)
+                Assert.StartsWith(id & "~", CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Valnefen\eDock", "RestoreHeader", "")))
+                f.Dispose()
+                f = Nothing
+
+                ' The next session (the login prompt answered Yes), with ticket locking on.
+                g = TestSession.LoggedOnMain()
+                GPESSLOCKING = True
+                PlantReceiving.RestoreProperties(g, True, True)
+                Assert.Equal(id, g.ID)
+                Assert.Equal(id, g.lblPRTicketNo.Text)
+                Assert.Equal("S14-SUPP", CStr(g.cboPRAccount.SelectedValue))
+                Assert.Equal("PO14-001", g.lblPROrder.Text)
+                Assert.Equal(2, g.lvwPRItems.Items.Count)
+                Assert.Equal("7,500 LBS", g.lblPRTotalNetWt.Text)
+                Assert.Equal("admin", CStr(Scalar("SELECT UserID FROM SystemLocking WHERE ObjectNm = 'SCALETICKET' AND ObjectID = '" & id & "'")))
+
+                ' Saved as a new ticket under the number it had.
+                PlantReceiving.Save(g, True)
+                Assert.Equal(7500, CInt(Scalar("SELECT SUM(Weight) FROM PlantRcvLine WHERE ScaleTicketNo = " & id)))
+                Assert.Equal("", CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Valnefen\eDock", "RestoreHeader", "")))
+                Assert.Empty(d.Unexpected)
+            End Using
+        Finally
+            GPESSLOCKING = False
+            If id <> "" Then Scalar("DELETE FROM SystemLocking WHERE ObjectNm = 'SCALETICKET' AND ObjectID = '" & id & "'")
+            If g IsNot Nothing Then g.Dispose()
+            RestoreMode(f, oldMode)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClosedPeriodRefusesTheSaveAndAPaidTicketTooAndAStaleStamp()
+        Dim oldMode As String = "", f As frmMain = Nothing
+        Dim seen As New List(Of String)
+        Dim oldPeriod As Object = Nothing
+        Try
+            f = BulkMain(oldMode)
+            oldPeriod = Scalar("SELECT OpenPeriodDt FROM SystemInfo WHERE ID = '00'")
+            Scalar("UPDATE SystemInfo SET OpenPeriodDt = '2021-01-01' WHERE ID = '00'")
+            Using d As New DialogDriver(Answer("closed periods cannot be changed", System.Windows.Forms.DialogResult.OK, seen),
+                                        Answer("already been changed by another user", System.Windows.Forms.DialogResult.OK, seen),
+                                        Answer("Account has already been paid", System.Windows.Forms.DialogResult.OK, seen))
+                ' Ticket 1402 was graded 2020-01-15, before the open period.
+                PlantReceiving.Properties(f, "1402", True, True)
+                Dim stamp = Scalar("SELECT EditStamp FROM PlantRcvTicket WHERE ScaleTicketNo = 1402")
+                f.txtPRRefNo.Text = "CHANGED"
+                PlantReceiving.Save(f, True)
+                Assert.Equal(stamp, Scalar("SELECT EditStamp FROM PlantRcvTicket WHERE ScaleTicketNo = 1402"))
+                Assert.Equal("", f.txtPRRefNo.Text)
+
+                ' Ticket 1401, changed elsewhere after it was opened, then paid after it was opened.
+                PlantReceiving.Properties(f, "1401", True, True)
+                Scalar("UPDATE PlantRcvTicket SET EditStamp = EditStamp + 1 WHERE ScaleTicketNo = 1401")
+                PlantReceiving.Save(f, True)
+                Scalar("UPDATE PlantRcvTicket SET SupplierPaid = 1 WHERE ScaleTicketNo = 1401")
+                PlantReceiving.Save(f, True)
+                Assert.Equal({"closed periods cannot be changed", "already been changed by another user", "Account has already been paid"}, seen.ToArray())
+                Assert.Empty(d.Unexpected)
+            End Using
+        Finally
+            Scalar("UPDATE PlantRcvTicket SET SupplierPaid = 0 WHERE ScaleTicketNo = 1401")
+            If oldPeriod IsNot Nothing Then Scalar("UPDATE SystemInfo SET OpenPeriodDt = '" & CDate(oldPeriod).ToString("yyyy-MM-dd") & "' WHERE ID = '00'")
+            RestoreMode(f, oldMode)
+        End Try
+    End Sub
+End Class
