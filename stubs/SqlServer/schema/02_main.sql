@@ -224,7 +224,7 @@ END//
 CREATE OR REPLACE PROCEDURE q_GetScaleList(p_ScaleID VARCHAR(10), p_WarehouseNm VARCHAR(100))
 BEGIN
   SELECT ScaleNm, ScaleType, BaudRate, Parity, StopBits, DataBits, IPAddress, IPPort, StartChar, EndChar,
-         StringLength, ScaleID
+         ScaleID, ComPort
   FROM ScaleSetting
   WHERE (IFNULL(p_ScaleID, '0') IN ('', '0') OR ScaleID = p_ScaleID)
     AND (IFNULL(p_WarehouseNm, '') = '' OR IFNULL(WarehouseNm, '') IN ('', p_WarehouseNm))
