@@ -268,12 +268,13 @@ END//
 
 -- Open tickets for the Open tab. p_QueryBegin holds the wanted status words (Open, Scaled, Started,
 -- Completed, Graded); p_Type is '', 'Receiving', 'Shipping' or 'None'; empty dates mean no date limit.
+-- Read by ordinal: 5 is the Equipment# (Truck No in bulk mode) column, 7 the type, 8 the reference.
 CREATE OR REPLACE PROCEDURE q_eDock_GetLoads(p_QueryBegin VARCHAR(100), p_FromDate VARCHAR(30), p_ToDate VARCHAR(30),
   p_Type VARCHAR(20), p_Warehouse VARCHAR(100), p_Recycling INT, p_DirectInv INT, p_OrderNo VARCHAR(30))
 BEGIN
   SELECT * FROM (
     SELECT b.BuySellNo AS LoadNo, b.CreateDt AS CreateDate, b.CpID AS ShipFromID, c.CompanyNm AS ShipFromCo,
-           a.City AS FromCity, w.Type AS SiteName, b.OrderNo, b.OrderType,
+           a.City AS FromCity, IFNULL(b.RefEquipNo, '') AS EquipNo, b.OrderNo, b.OrderType,
            IFNULL(b.RefPONo, '') AS Reference, IFNULL(b.RefEquipNo, '') AS Juris, IFNULL(b.OrderNo, '') AS LoadDesc,
            IFNULL(b.Comment, '') AS Comment,
            CASE b.ShippingOK WHEN 'S' THEN 'Scaled' WHEN 'A' THEN 'Started' WHEN 'R' THEN 'Completed'
@@ -288,6 +289,7 @@ BEGIN
       AND (IFNULL(p_FromDate, '') = '' OR b.CreateDt >= p_FromDate)
       AND (IFNULL(p_ToDate, '') = '' OR b.CreateDt < DATE_ADD(p_ToDate, INTERVAL 1 DAY))
       AND (IFNULL(p_OrderNo, '') = '' OR b.OrderNo = p_OrderNo)
+      AND NOT (p_Recycling = 1 AND b.OrderType = 'RECEIVING') -- bulk mode: receiving rows are plant receiving tickets
   ) t
   WHERE INSTR(IFNULL(p_QueryBegin, ''), Status) > 0
   ORDER BY LoadNo;
