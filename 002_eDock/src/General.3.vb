@@ -476,9 +476,9 @@ exitfunction:
                             ' With no stored name, one is built from ticket and document. Ticket
                             ' 57, column 0 "12" and extension "jpg" give
                             ' %TEMP%\~57_eDockImg12.jpg.
-                            filePath = Environment.GetEnvironmentVariable("TEMP") & "\" & "~" & Trim(CStr(TicketNo)) & "_eDockImg" & Trim(CnvText(dr(0))) & "." & Trim(CnvText(dr(12)))
+                            filePath = System.IO.Path.GetTempPath & "~" & Trim(CStr(TicketNo)) & "_eDockImg" & Trim(CnvText(dr(0))) & "." & Trim(CnvText(dr(12)))
                         Else
-                            filePath = Environment.GetEnvironmentVariable("TEMP") & "\" & fileName
+                            filePath = System.IO.Path.GetTempPath & fileName
                         End If
                         ' BlobToFile swallows every error, so a failed extraction shows up only as
                         ' the missing file checked below.
