@@ -55,8 +55,8 @@ Partial Module General
 
             'Get the Decimal and Thousand separators
             Dim oKey As Microsoft.Win32.RegistryKey
-            ' The key is opened read-only. Where it is missing (Mono keeps no such key), the
-            ' current culture's separators are used.
+            ' The key is opened read-only. If it is missing (Mono has none), the current culture's
+            ' separators are used.
             oKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("CONTROL PANEL\INTERNATIONAL", False)
             If Not oKey Is Nothing Then
                 GDECIMALFORMAT = oKey.GetValue("sDecimal")

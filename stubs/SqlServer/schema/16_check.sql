@@ -3,13 +3,13 @@
 USE eDock;
 
 -- Inventory (02_main.sql holds only LotNo): the columns the check reads and writes.
-ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS RollNo VARCHAR(50) NULL;
+ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS RollNo VARCHAR(30) NULL;
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS GradeID VARCHAR(20) NULL;
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS Description VARCHAR(100) NULL;
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS UnitType VARCHAR(20) NULL;
-ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS Units INT NULL;
-ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS Weight DECIMAL(18,4) NULL;
-ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS WeightUOM VARCHAR(5) NULL;
+ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS Units INT NOT NULL DEFAULT 0;
+ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS NetWt DECIMAL(18,4) NOT NULL DEFAULT 0;
+ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS WtUOM VARCHAR(5) NOT NULL DEFAULT 'LBS';
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS BuySellNo VARCHAR(20) NULL;
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS RcvDt DATETIME NULL;
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS WarehouseCpID VARCHAR(20) NULL;
@@ -112,7 +112,7 @@ BEGIN
   ELSE
     SELECT i.LotNo, i.GradeID, IFNULL(i.Description, g.Description) AS Description, i.UnitType AS UnitTypeName,
            i.RollNo AS SerialNo, IFNULL(i.Units, 0) AS Units, i.UnitType, i.WarehouseLocation, i.BuySellNo,
-           CAST(IFNULL(i.Weight, 0) AS DOUBLE) AS NetWt, IFNULL(i.WeightUOM, 'LBS') AS WeightUOM, i.Comment,
+           CAST(IFNULL(i.NetWt, 0) AS DOUBLE) AS NetWt, IFNULL(i.WtUOM, 'LBS') AS WtUOM, i.Comment,
            CAST(i.CoreSize AS DOUBLE) AS CoreSize, CAST(i.BasisWt AS DOUBLE) AS BasisWt, i.InvClass, i.`Condition`,
            i.Finish, i.Color, IFNULL(i.Description, g.Description) AS InvoiceDesc,
            DATE_FORMAT(i.RcvDt, '%m/%d/%Y') AS DateReceived, i.NoOfSheets AS SheetCount,
@@ -151,7 +151,7 @@ BEGIN
     DiameterUOM = p_DiameterUOM, RollWd = NULLIF(TRIM(p_RollWd), ''), RollWdUOM = p_RollWdUOM,
     Caliper = NULLIF(TRIM(p_Caliper), ''), NoOfSheets = p_SheetCount, SheetSize = p_SheetSize, SheetSizeUOM = p_SheetSizeUOM,
     WarehouseLocation = p_WarehouseLocation, UnitType = p_UnitType, Units = p_Units, `Condition` = p_Condition,
-    Comment = p_Comment, Weight = p_NetWt, MWeight = p_MWeight, Color = p_Color, LinearLen = NULLIF(TRIM(p_Len), ''),
+    Comment = p_Comment, NetWt = p_NetWt, MWeight = p_MWeight, Color = p_Color, LinearLen = NULLIF(TRIM(p_Len), ''),
     LengthUOM = p_LenUOM, CoreSize = NULLIF(TRIM(p_CoreSize), ''), CoreSizeUOM = p_CoreSizeUOM, Finish = p_Finish,
     InvClass = p_Class, IsChecked = IF(IFNULL(p_IsChecked, 1) = 0, 0, 1), IsReceived = IFNULL(p_IsReceived, 1),
     CheckedDt = NOW(), CheckedBy = p_UserID
@@ -270,7 +270,7 @@ DELIMITER ;
 
 -- Seed: two rolls and a bale of inventory in WH01 (R16-0001, R16-0002, R16-0003), an open physical
 -- job J16-0001 at location AISLE-16, and count session S16-0001 holding R16-0003 and a missing item.
-INSERT IGNORE INTO Inventory (LotNo, RollNo, GradeID, Description, UnitType, Units, Weight, WeightUOM, RcvDt,
+INSERT IGNORE INTO Inventory (LotNo, RollNo, GradeID, Description, UnitType, Units, NetWt, WtUOM, RcvDt,
   WarehouseCpID, WarehouseLocation, Comment, BasisWt, BasisWtUOM, Diameter, DiameterUOM, RollWd, RollWdUOM,
   CoreSize, CoreSizeUOM, Caliper, LinearLen, LengthUOM, Color, InvClass, Finish, `Condition`, WksDetailID) VALUES
   ('16001', 'R16-0001', 'ONP', 'Old Newsprint', 'ROLL', 1, 1850, 'LBS', '2026-12-01 08:00:00', 'WH01', 'A-16-01',
