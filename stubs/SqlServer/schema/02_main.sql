@@ -276,7 +276,7 @@ BEGIN
     SELECT b.BuySellNo AS LoadNo, b.CreateDt AS CreateDate, b.CpID AS ShipFromID, c.CompanyNm AS ShipFromCo,
            a.City AS FromCity, IFNULL(b.RefEquipNo, '') AS EquipNo, b.OrderNo, b.OrderType,
            IFNULL(b.RefPONo, '') AS Reference, IFNULL(b.RefEquipNo, '') AS Juris, IFNULL(b.OrderNo, '') AS LoadDesc,
-           IFNULL(b.Comment, '') AS Comment,
+           eDock_TicketImageCount(b.BuySellNo) AS Images, -- photos of the ticket (19_photos.sql)
            CASE b.ShippingOK WHEN 'S' THEN 'Scaled' WHEN 'A' THEN 'Started' WHEN 'R' THEN 'Completed'
                              WHEN 'G' THEN 'Graded' ELSE 'Open' END AS Status
     FROM BuySell b
