@@ -405,4 +405,85 @@ Public Class PlantReceivingTests
             RestoreMode(f, oldMode)
         End Try
     End Sub
+
+    ' The scale stand-in (stubs/Scale) on $SCALE_PORT, or a free port, weighing what the file holds.
+    Private Shared Function StartScale(weightFile As String, ByRef port As Integer) As Process
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not IO.Directory.Exists(IO.Path.Combine(dir, "stubs", "Scale"))
+            dir = IO.Path.GetDirectoryName(dir.TrimEnd("/"c))
+        End While
+        port = CInt(Val(Environ("SCALE_PORT")))
+        If port = 0 Then
+            Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            l.Start()
+            port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+            l.Stop()
+        End If
+        Dim p = Process.Start(New ProcessStartInfo("mono", IO.Path.Combine(dir, "stubs/Scale/bin/Debug/net48/Scale.exe") & " " & port & " " & weightFile) With {.UseShellExecute = False})
+        For i = 1 To 50
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(200)
+            End Try
+        Next
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub TruckAndFloorScalesAreReadIntoTheTicketAndTheItem()
+        Dim oldMode As String = "", f As frmMain = Nothing, scale As Process = Nothing
+        Dim weightFile As String = IO.Path.GetTempFileName(), port As Integer
+        Dim oldTruck As Integer = GTRUCKSCALEID, oldFloor As Integer = GFLOORSCALEID, oldIntegration As String = GetSetting("eDock", "Settings", "ScaleIntegration", "")
+        Try
+            scale = StartScale(weightFile, port)
+            f = BulkMain(oldMode)
+            Scalar("INSERT INTO ScaleSetting (ScaleID, ScaleNm, ScaleType, IPAddress, IPPort, StartChar, EndChar, ComPort) VALUES " &
+                   "(1401, 'PR TRUCK SCALE 14', 'IP', '127.0.0.1', '" & port & "', '<2STX>', '<13CR>', ''), " &
+                   "(1402, 'PR FLOOR SCALE 14', 'IP', '127.0.0.1', '" & port & "', '<2STX>', '<13CR>', '')")
+            Scale_Fill(f)
+            ' Settings: scale integration on (chkScale, kept in the registry), the truck and floor scales picked.
+            SaveSetting("eDock", "Settings", "ScaleIntegration", "True")
+            GSCALEINTEGRATION = True
+            GTRUCKSCALEID = 1401
+            GFLOORSCALEID = 1402
+            Dim click = Function(handler As String, sender As Object) f.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {sender, EventArgs.Empty})
+            Using d As New DialogDriver()
+                NewSupplierTicket(f)
+                IO.File.WriteAllText(weightFile, "41250")
+                click("cmdPRTare_Click", f.cmdPRGross)
+                IO.File.WriteAllText(weightFile, "15250")
+                click("cmdPRTare_Click", f.cmdPRTare)
+                Assert.Equal("41250", f.txtPRGross.Text)
+                Assert.Equal("15250", f.txtPRTare.Text)
+                Assert.Equal("26000", f.txtPRNet.Text)
+                Assert.True(f.GrossDtRcv.HasValue AndAlso f.TareDtRcv.HasValue)
+                Assert.False(f.SavedReceive)
+
+                ' The floor scale weighs an item; Calc takes a percent of the truck's net instead.
+                PlantReceiving.Item_Add(f)
+                EnterItem(f, "OCC", 0, 4)
+                IO.File.WriteAllText(weightFile, "3120")
+                click("cmdPRItemRead_Click", f.cmdPRItemRead)
+                Assert.Equal("3120", f.txtPRItemWt.Text)
+                Assert.Equal("3120", f.txtPRItemNetWt.Text)
+                f.txtPRItemAlloc.Text = "12.5"
+                click("cmdPRItemCalc_Click", f.cmdPRItemCalc)
+                Assert.Equal("3250", f.txtPRItemWt.Text)
+                Assert.Equal("3250", f.txtPRItemNetWt.Text)
+                Assert.Empty(d.Unexpected)
+            End Using
+        Finally
+            SaveSetting("eDock", "Settings", "ScaleIntegration", If(oldIntegration = "", "False", oldIntegration))
+            GSCALEINTEGRATION = (oldIntegration = "True")
+            GTRUCKSCALEID = oldTruck
+            GFLOORSCALEID = oldFloor
+            If f IsNot Nothing Then Scalar("DELETE FROM ScaleSetting WHERE ScaleID IN (1401, 1402)")
+            If scale IsNot Nothing AndAlso Not scale.HasExited Then scale.Kill()
+            IO.File.Delete(weightFile)
+            RestoreMode(f, oldMode)
+        End Try
+    End Sub
 End Class

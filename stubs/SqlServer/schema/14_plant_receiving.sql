@@ -185,7 +185,6 @@ CREATE OR REPLACE PROCEDURE q_ReceivingSave(p_SessionID INT, p_ScaleTicketNo VAR
 BEGIN
   DECLARE v_No INT DEFAULT CAST(IFNULL(NULLIF(p_ScaleTicketNo, ''), '0') AS SIGNED);
   DECLARE v_BS VARCHAR(20);
-  DECLARE v_Whse VARCHAR(20);
   IF IFNULL(p_IsClosedPeriod, 0) = 1 THEN
     SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Receiving tickets in closed periods cannot be changed.';
   END IF;
@@ -200,7 +199,6 @@ BEGIN
       SET v_No = CAST(v_BS AS SIGNED);
     END IF;
   END IF;
-  SELECT WarehouseID INTO v_Whse FROM Address WHERE CpID = '(INV)' AND Type = p_WarehouseNm LIMIT 1;
 
   -- The ticket's own worksheet: the single-stop one it had, else PR<ticket>.
   SET v_BS = IFNULL(NULLIF(p_SingleStopBuySellno, ''), (SELECT BuySellNo FROM PlantRcvTicket WHERE ScaleTicketNo = v_No));
@@ -251,8 +249,10 @@ BEGIN
   DELETE FROM PlantRcvStage WHERE SessionID = p_SessionID;
 
   -- Worksheets: the ticket's own, and one per route line group; each carries its lines' weight.
-  INSERT INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, WarehouseID, COID, RefPONo, RefEquipNo, Notes, ScaleTicketNo)
-  SELECT DISTINCT x.BS, 'RECEIVING', x.CpID, x.CpID, v_Whse, p_COID, x.PONo, p_EquipmentNo, p_Notes, v_No
+  -- They belong to the ticket (ScaleTicketNo), whose warehouse is the ticket's: they have none of
+  -- their own, so the serial mode's lists (by warehouse) leave them out.
+  INSERT INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, COID, RefPONo, RefEquipNo, Notes, ScaleTicketNo)
+  SELECT DISTINCT x.BS, 'RECEIVING', x.CpID, x.CpID, p_COID, x.PONo, p_EquipmentNo, p_Notes, v_No
   FROM (SELECT v_BS AS BS, p_CpID AS CpID, p_PONumber AS PONo FROM DUAL WHERE IFNULL(NULLIF(p_ScaleTicketType, ''), '1') = '1'
         UNION SELECT BuySellNo, CpID, PONumber FROM PlantRcvLine WHERE ScaleTicketNo = v_No AND IFNULL(BuySellNo, '') <> '') x
   ON DUPLICATE KEY UPDATE CpID = VALUES(CpID), ShipFromID = VALUES(ShipFromID), COID = VALUES(COID),
@@ -461,16 +461,16 @@ INSERT IGNORE INTO PlantRcvLine (DetailID, ScaleTicketNo, SeqNo, BuySellNo, Allo
   Amount, PONumber, POID, Units, UnitType, GradeID, GradeDesc, Weight, UserID) VALUES
   (1400, 1400, 1, 'PR1400', 0, 'S14-SUPP', 'MAIN', 85, 'S', 850, 'PO14-001', 1401, 20, 'BALE', 'OCC', 'Old Corrugated Containers', 20000, 'admin'),
   (1401, 1400, 2, 'PR1400', 0, 'S14-SUPP', 'MAIN', 60, 'S', 300, 'PO14-001', 1402, 10, 'BALE', 'ONP', 'Old Newsprint', 10000, 'admin');
-INSERT IGNORE INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, WarehouseID, COID, RefPONo, RefEquipNo, Notes, NetWt, ScaleTicketNo) VALUES
-  ('PR1400', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', 'WH01', '01', 'PO14-001', 'TR-1403', 'Seed ticket of issue 14', 30000, 1400);
+INSERT IGNORE INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, COID, RefPONo, RefEquipNo, Notes, NetWt, ScaleTicketNo) VALUES
+  ('PR1400', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 'TR-1403', 'Seed ticket of issue 14', 30000, 1400);
 -- Ticket 1499 (COMPLETED, one item) holds job 1402 and route 1452, so they show as linked elsewhere.
 INSERT IGNORE INTO PlantRcvTicket (ScaleTicketNo, ScaleTicketType, Status, COID, ReceiveDtTm, UserID, CpID, CpLocation,
   DispatchJobNo, WarehouseNm, GrossWt, TareWt, NetWt, WeightUOM, BuySellNo) VALUES
   (1499, '1', 'COMPLETED', '01', CURDATE(), 'admin', 'S14-SUPP', 'YARD', 1402, 'Main Warehouse', 25000, 10000, 15000, 'L', 'PR1499');
 INSERT IGNORE INTO PlantRcvLine (DetailID, ScaleTicketNo, SeqNo, BuySellNo, CpID, Location, GradeID, GradeDesc, Weight, UserID) VALUES
   (1499, 1499, 1, 'PR1499', 'S14-SUPP', 'YARD', 'ONP', 'Old Newsprint', 15000, 'admin');
-INSERT IGNORE INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, WarehouseID, COID, NetWt, ShippingOK, ScaleTicketNo) VALUES
-  ('PR1499', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', 'WH01', '01', 15000, 'R', 1499);
+INSERT IGNORE INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, COID, NetWt, ShippingOK, ScaleTicketNo) VALUES
+  ('PR1499', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', '01', 15000, 'R', 1499);
 -- Ticket 1401 (OPEN): weighed 40,000 / 14,000 with one item of 20,000, so 6,000 are left to balance.
 -- Ticket 1402 (GRADED): graded (invoiced) 2020-01-15, in a closed period once the open period is later.
 INSERT IGNORE INTO PlantRcvTicket (ScaleTicketNo, ScaleTicketType, Status, COID, TradeType, ReceiveDtTm, UserID, CpID,
@@ -481,8 +481,8 @@ INSERT IGNORE INTO PlantRcvLine (DetailID, ScaleTicketNo, SeqNo, BuySellNo, CpID
   PONumber, POID, Units, UnitType, GradeID, GradeDesc, Weight, UserID) VALUES
   (1402, 1401, 1, 'PR1401', 'S14-SUPP', 'MAIN', 85, 'S', 850, 'PO14-001', 1401, 20, 'BALE', 'OCC', 'Old Corrugated Containers', 20000, 'admin'),
   (1403, 1402, 1, 'PR1402', 'S14-SUPP', 'MAIN', 60, 'S', 600, 'PO14-001', 1402, 20, 'BALE', 'ONP', 'Old Newsprint', 20000, 'admin');
-INSERT IGNORE INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, WarehouseID, COID, RefPONo, NetWt, ShippingOK, InvoiceDt, ScaleTicketNo) VALUES
-  ('PR1401', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', 'WH01', '01', 'PO14-001', 20000, '(', NULL, 1401),
-  ('PR1402', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', 'WH01', '01', 'PO14-001', 20000, 'G', '2020-01-15', 1402);
+INSERT IGNORE INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, COID, RefPONo, NetWt, ShippingOK, InvoiceDt, ScaleTicketNo) VALUES
+  ('PR1401', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 20000, '(', NULL, 1401),
+  ('PR1402', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 20000, 'G', '2020-01-15', 1402);
 INSERT IGNORE INTO EquipmentNo (EqNum, EqType, WarehouseCpID) VALUES
   ('TR-1401', 'Trailer', 'WH01'), ('TR-1402', 'Trailer', 'WH01'), ('TR-1403', 'Trailer', 'WH01');
