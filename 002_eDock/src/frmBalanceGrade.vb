@@ -54,9 +54,10 @@ Public Class frmBalanceGrade
         ' Tag carries the dialog result. The constructor sets it to Cancel, so only a Save that
         ' passes every check reports Ok.
         Me.Tag = MsgBoxResult.Ok
-        ' The form is hidden rather than closed, so the caller can still read OrderNo, PPO_ID,
-        ' Price, UnitCount and the weight properties after it returns.
-        Me.Hide()
+        ' Ending the dialog through DialogResult leaves the form undisposed, so the caller can
+        ' still read OrderNo, PPO_ID, Price, UnitCount and the weight properties after it returns
+        ' (a hidden modal form leaves eDock's window disabled under Mono).
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub cmdCancel_Click(sender As System.Object, e As System.EventArgs) Handles cmdCancel.Click

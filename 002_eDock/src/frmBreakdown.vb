@@ -12,15 +12,15 @@ Public Class frmBreakdown
 
     Private Sub cmdApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApply.Click
 
-        ' Callers read Tag after the hidden dialog returns. New starts it at vbCancel.
+        ' Callers read Tag after the dialog returns. New starts it at vbCancel.
         Me.Tag = vbOK
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
 
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
 
     End Sub
 

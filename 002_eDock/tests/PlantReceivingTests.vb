@@ -281,6 +281,7 @@ Public Class PlantReceivingTests
                 PlantReceiving.Properties(f, "1401", True, True)
                 Assert.Equal("6,000 LBS", f.lblPRDiffNetWt.Text)
                 PlantReceiving.BalanceGrade(f)
+                Assert.True(f.Enabled)
                 Assert.Equal(2, f.lvwPRItems.Items.Count)
                 Dim tag As String = CStr(f.lvwPRItems.Items(1).Tag)
                 Assert.Equal("ONP", GetField(tag, 4, vbTab))
@@ -290,6 +291,7 @@ Public Class PlantReceivingTests
 
                 PlantReceiving.Item_Add(f)
                 PlantReceiving.Breakdown(f)
+                Assert.True(f.Enabled)
                 Assert.Equal("1,950", f.txtPRItemWt.Text)
                 Assert.Equal("3", f.txtPRItemUnit.Text)
                 Assert.Equal("1950", f.txtPRItemNetWt.Text)
@@ -310,6 +312,7 @@ Public Class PlantReceivingTests
                 NewSupplierTicket(f)
                 Dim id As String = f.ID
                 PlantReceiving.EditNote(f)
+                Assert.True(f.Enabled)
                 Assert.Equal("Wet bales, 14", f.PRNotes)
                 Assert.Equal(23, f.cmdPRNote.ImageIndex)
                 PlantReceiving.Save(f, True)
