@@ -55,6 +55,16 @@ Namespace Infragistics.Win.UltraWinEditors
             End Set
         End Property
 
+        ''' <summary>An index outside the list (such as 0 on an empty list) selects nothing instead of throwing.</summary>
+        Public Shadows Property SelectedIndex As Integer
+            Get
+                Return MyBase.SelectedIndex
+            End Get
+            Set(value As Integer)
+                MyBase.SelectedIndex = If(value >= 0 AndAlso value < MyBase.Items.Count, value, -1)
+            End Set
+        End Property
+
         Public Shadows Property DropDownStyle As Global.Infragistics.Win.DropDownStyle
             Get
                 If MyBase.DropDownStyle = ComboBoxStyle.DropDownList Then Return Global.Infragistics.Win.DropDownStyle.DropDownList

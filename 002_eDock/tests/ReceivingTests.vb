@@ -1,0 +1,204 @@
+Imports Xunit
+Imports Telerik.WinControls.UI
+
+' Receiving tab (serial mode), against the SQL Server stand-in with the seed of schema/12_receiving.sql:
+' tickets 1201-1203 are these tests' own; each test puts its ticket back as seeded.
+Public Class ReceivingTests
+
+    Private Shared Sub Exec(sql As String, ParamArray args() As Object)
+        Using c As New SqlClient.SqlConnection(cn.ConnectionString)
+            c.Open()
+            Using cmd As New SqlClient.SqlCommand(sql, c)
+                For i = 0 To args.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, args(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(sql As String, ParamArray args() As Object) As Object
+        Using c As New SqlClient.SqlConnection(cn.ConnectionString)
+            c.Open()
+            Using cmd As New SqlClient.SqlCommand(sql, c)
+                For i = 0 To args.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, args(i))
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ' An empty open ticket, as seeded (1202, 1203).
+    Private Shared Sub ResetTicket(no As String)
+        Exec("DELETE FROM WksDetail WHERE BuySellNo = @p0", no)
+        Exec("UPDATE BuySell SET WksStatus = 'W', ShippingOK = '(', CarrierID = NULL, RefEquipNo = NULL, BLNo = NULL, TareWt = 0, " &
+             "GrossWt = 0, GrossDt = NULL, TareDt = NULL, Comment = NULL, InvoiceDesc = NULL, RefPONo = '' WHERE BuySellNo = @p0", no)
+    End Sub
+
+    Private Shared Function Pick(c As tlDropDown, value As String) As Integer
+        For i = 0 To c.Items.Count - 1
+            If PublicFunctions.GetField(CStr(c.Items(i).Value), 1, vbTab).Trim = value Then Return i
+        Next
+        Return -1
+    End Function
+
+    ' Edit the header, save, and refresh: what was saved comes back; a second save takes the new stamp.
+    <Fact>
+    Public Sub HeaderSavesAndRefreshReadsItBack()
+        Dim f = TestSession.LoggedOnMain()
+        Try
+            ResetTicket("1202")
+            Receiving.Properties(f, "1202")
+            Assert.Equal("1202", f.ID)
+            Assert.Equal("OPEN", f.cboStatus.Text)
+
+            f.cboCarrier.SelectedIndex = Find_ComboValueField(f.cboCarrier, "CARR01", 1)
+            f.txtEquipNo.Text = "TRL-1202"
+            f.txtBOL.Text = "BOL-1202"
+            f.txtComments.Text = "checked at the dock"
+            f.txtGross.Text = "32000"
+            f.txtTare.Text = "12000"
+            f.RecalcWt()
+            f.cboStatus.SelectedIndex = Find_ComboItem(f.cboStatus, "SCALED")
+            Receiving.Save(f)
+            Assert.True(f.SavedReceive)
+
+            f.txtEquipNo.Text = "" : f.txtGross.Text = "0"
+            Receiving.Properties(f, "1202")
+            Assert.Equal("TRL-1202", f.txtEquipNo.Text)
+            Assert.Equal("BOL-1202", f.txtBOL.Text)
+            Assert.Equal("checked at the dock", f.txtComments.Text)
+            Assert.Equal("Demo Carrier", f.cboCarrier.Text)
+            Assert.Equal("SCALED", f.cboStatus.Text)
+            Assert.Equal(32000, CnvStgNum(f.txtGross.Text))
+            Assert.Equal(20000, CnvStgNum(f.txtNet.Text))
+
+            f.txtBOL.Text = "BOL-1202-B"
+            Receiving.Save(f)
+            Receiving.Properties(f, "1202")
+            Assert.Equal("BOL-1202-B", f.txtBOL.Text)
+        Finally
+            ResetTicket("1202")
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' Save refuses a ticket whose status is not W (q_GetWksStatus as Save reads it), and a carrier
+    ' without a freight GL account (q_eDock_CheckCarrierGL as Save reads it); the MsgBoxes are not reached.
+    <Fact>
+    Public Sub OnlyOpenWorksheetsAndCarriersWithGLSave()
+        Dim f = TestSession.LoggedOnMain()
+        Try
+            Using cmd As New SqlClient.SqlCommand("EXEC q_GetWksStatus @BuySellNo", cn)
+                cmd.Parameters.AddWithValue("@BuySellNo", "1202")
+                cn.Open()
+                Assert.Equal("W", cmd.ExecuteScalar())
+                cn.Close()
+                Exec("UPDATE BuySell SET WksStatus = 'I' WHERE BuySellNo = '1202'")
+                cn.Open()
+                Assert.NotEqual("W", cmd.ExecuteScalar())
+                cn.Close()
+            End Using
+            ' A posted ticket opens as invoiced, which Save refuses before writing.
+            Receiving.Properties(f, "1202")
+            Assert.True(f.PrevInvoiced)
+
+            For Each carrier In {"CARR01", "C12-CARR"}
+                Using cmd As New SqlClient.SqlCommand("EXEC q_eDock_CheckCarrierGL @BuySellNo, @CarrierID", cn)
+                    cmd.Parameters.AddWithValue("@BuySellNo", "1202")
+                    cmd.Parameters.AddWithValue("@CarrierID", carrier)
+                    cn.Open()
+                    Dim r = cmd.ExecuteReader()
+                    Assert.True(r.Read())
+                    Assert.Equal(If(carrier = "C12-CARR", 1, 0), CInt(r(0)))
+                    r.Close()
+                    cn.Close()
+                End Using
+            Next
+        Finally
+            If cn.State = ConnectionState.Open Then cn.Close()
+            ResetTicket("1202")
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' +ITEM with a grade, unit type and weight, saved; the row edited and saved; then deleted (the
+    ' queue Item_Delete fills after its question) and saved: each save reads back.
+    <Fact>
+    Public Sub ItemIsAddedEditedAndDeleted()
+        Dim f = TestSession.LoggedOnMain()
+        Try
+            ResetTicket("1203")
+            Receiving.Properties(f, "1203")
+            Assert.Empty(f.lvwItems.Items)
+
+            Receiving.Item_Add(f)
+            Dim lot As String = f.lblLotNo.Tag
+            Assert.True(CnvStgNum(lot) > 0)
+            f.cboGrade.SelectedIndex = Pick(f.cboGrade, "OCC")
+            f.cboUnitType.SelectedIndex = Pick(f.cboUnitType, "BALE")
+            f.txtQty.Text = "500"
+            f.txtRollNo.Text = "S12-3001"
+            Assert.True(Receiving.Item_Insert(f, True))
+            Assert.Single(f.lvwItems.Items)
+            Receiving.Save(f)
+            Assert.True(f.SavedReceive)
+
+            Receiving.Properties(f, "1203")
+            Assert.Single(f.lvwItems.Items)
+            Dim row = f.lvwItems.Items(0)
+            Assert.Equal(lot, row.Text)
+            Assert.Equal("OCC", PublicFunctions.GetField(row.Tag, 3, vbTab))
+            Assert.Equal("BALE", PublicFunctions.GetField(row.Tag, 4, vbTab))
+            Assert.Equal(500D, CDec(PublicFunctions.GetField(row.Tag, 9, vbTab)))
+            Assert.Equal("S12-3001", PublicFunctions.GetField(row.Tag, 23, vbTab))
+
+            f.lvwItems.SelectedItem = row
+            Receiving.Item_Properties(f, False)
+            Assert.Equal("EDIT", f.cmdItemSaveClose.Tag)
+            f.txtQty.Text = "650"
+            Assert.True(Receiving.Item_Insert(f, True))
+            Receiving.Save(f)
+            Receiving.Properties(f, "1203")
+            Assert.Single(f.lvwItems.Items)
+            Assert.Equal(650D, CDec(PublicFunctions.GetField(f.lvwItems.Items(0).Tag, 9, vbTab)))
+            Assert.Equal(lot, f.lvwItems.Items(0).Text)
+
+            row = f.lvwItems.Items(0)
+            ReDim Preserve RcvItemsToDelete(RcvItemsToDelete.Length)
+            RcvItemsToDelete(RcvItemsToDelete.Length - 1) = CInt(PublicFunctions.GetField(row.Tag, 1, vbTab))
+            f.lvwItems.Items.Remove(row)
+            Receiving.Save(f)
+            Receiving.Properties(f, "1203")
+            Assert.Empty(f.lvwItems.Items)
+        Finally
+            ResetTicket("1203")
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' A serial number already received under another lot is refused (in the list or in the
+    ' database); the same lot's own serial and a new one pass. Each new lot number is a new number.
+    <Fact>
+    Public Sub RepeatedSerialIsRefusedAndLotNumbersAreNew()
+        Dim f = TestSession.LoggedOnMain()
+        Try
+            Receiving.Properties(f, "1201")
+            Assert.Equal(2, f.lvwItems.Items.Count)
+            ' in the list, under another lot
+            Assert.True(Receiving.Check_SerialNo("S12-1001", "999999", f.lvwItems.Items, "1201"))
+            ' the item's own serial
+            Assert.False(Receiving.Check_SerialNo("S12-1001", "1201001", f.lvwItems.Items, "1201"))
+            ' in the database only (ticket 1200's lot)
+            Assert.True(Receiving.Check_SerialNo("S12-0001", "999999", f.lvwItems.Items, "1201"))
+            Assert.False(Receiving.Check_SerialNo("S12-NEW-9", "999999", f.lvwItems.Items, "1201"))
+
+            Dim a = General.GetNewLotNo(), b = General.GetNewLotNo()
+            Assert.True(CnvStgNum(a) > 0)
+            Assert.True(CnvStgNum(b) > CnvStgNum(a))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+End Class
