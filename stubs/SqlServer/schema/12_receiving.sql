@@ -330,7 +330,7 @@ INSERT IGNORE INTO Address (CpID, Type, WarehouseID, WarehouseGroup, Address1, C
   ('C12-SUPP', 'MAIN', NULL, NULL, '12 Fibre Lane', 'Peoria', 'IL', '61602');
 INSERT IGNORE INTO PurchaseContract (PONumber, VendorID, PODesc) VALUES ('PO12-001', 'C12-SUPP', 'PO12-001');
 INSERT IGNORE INTO PurchaseContractGrade (PO_ID, PONumber, GradeID, UnitType, Price, PriceUOM, Color, Specifications) VALUES
-  (1201, 'PO12-001', 'OCC', 'BALE', 95, 'T', 'Brown', ''), (1202, 'PO12-001', 'ONP', 'BALE', 60, 'T', '', '');
+  (1201, 'PO12-001', 'OCC', 'BALE', 95, 'S', 'Brown', ''), (1202, 'PO12-001', 'ONP', 'BALE', 60, 'S', '', '');
 INSERT IGNORE INTO BuySell (BuySellNo, OrderType, OrderNo, CreateDt, CpID, WarehouseID, COID, RefPONo, WksStatus, ShippingOK, CarrierID) VALUES
   ('1200', 'RECEIVING', 'PO12-001', NOW(), 'C12-SUPP', 'WH01', '01', 'PO12-001', 'W', '(', 'CARR01'),
   ('1201', 'RECEIVING', 'PO12-001', NOW(), 'C12-SUPP', 'WH01', '01', 'PO12-001', 'W', '(', NULL),
@@ -339,7 +339,7 @@ INSERT IGNORE INTO BuySell (BuySellNo, OrderType, OrderNo, CreateDt, CpID, Wareh
 INSERT IGNORE INTO WksExpense (ExpenseID, BuySellNo, VendorID, GLAcct, Cost) VALUES (1200, '1200', 'CARR01', '5100', 150);
 INSERT IGNORE INTO WksDetail (DetailID, BuySellNo, LotNo, GradeID, UnitType, Units, PWeight, PWeightUOM, SWeight, SWeightUOM, PPO, PPO_ID,
   PPrice, PUOM, WarehouseLocation, RollNo, TareWt, GrossWt) VALUES
-  (1200, '1200', '1200001', 'OCC', 'BALE', 1, 1500, 'L', 1500, 'L', 'PO12-001', '1201', 95, 'T', 'A1', 'S12-0001', 0, 1500),
-  (1201, '1200', '1200002', 'ONP', 'BALE', 1, 1200, 'L', 1200, 'L', 'PO12-001', '1202', 60, 'T', 'A1', 'S12-0002', 0, 1200),
-  (1210, '1201', '1201001', 'OCC', 'BALE', 1, 1000, 'L', 1000, 'L', 'PO12-001', '1201', 95, 'T', '', 'S12-1001', 0, 1000),
-  (1211, '1201', '1201002', 'ONP', 'BALE', 1, 800, 'L', 800, 'L', 'PO12-001', '1202', 60, 'T', '', 'S12-1002', 0, 800);
+  (1200, '1200', '1200001', 'OCC', 'BALE', 1, 1500, 'LBS', 1500, 'LBS', 'PO12-001', '1201', 95, 'S', 'A1', 'S12-0001', 0, 1500),
+  (1201, '1200', '1200002', 'ONP', 'BALE', 1, 1200, 'LBS', 1200, 'LBS', 'PO12-001', '1202', 60, 'S', 'A1', 'S12-0002', 0, 1200),
+  (1210, '1201', '1201001', 'OCC', 'BALE', 1, 1000, 'LBS', 1000, 'LBS', 'PO12-001', '1201', 95, 'S', '', 'S12-1001', 0, 1000),
+  (1211, '1201', '1201002', 'ONP', 'BALE', 1, 800, 'LBS', 800, 'LBS', 'PO12-001', '1202', 60, 'S', '', 'S12-1002', 0, 800);
