@@ -201,4 +201,161 @@ Public Class ReceivingTests
             f.Dispose()
         End Try
     End Sub
+    ' A scale stand-in (stubs/Scale) on a free port, its weight read from a file the test writes.
+    Private Shared Function StartScale(weightFile As String, ByRef port As Integer) As Process
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start() : port = CType(l.LocalEndpoint, Net.IPEndPoint).Port : l.Stop()
+        Dim dir As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not IO.Directory.Exists(IO.Path.Combine(dir.FullName, "stubs", "Scale"))
+            dir = dir.Parent
+        End While
+        Dim exe = IO.Path.Combine(dir.FullName, "stubs", "Scale", "bin", "Debug", "net48", "Scale.exe")
+        Dim p = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & port & " """ & weightFile & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True})
+        For i = 1 To 50
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                End Using
+                Exit For
+            Catch
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Return p
+    End Function
+
+    ' GROSS and TARE read the truck scale chosen in cboTruckScaleReceiving (a scale row of the test's
+    ' own pointing at stubs/Scale): gross, tare and net show, the status goes SCALED then COMPLETED;
+    ' the net applied to the ticket's only item, saved and read back.
+    <Fact>
+    Public Sub TruckIsWeighedOnTheScaleStandIn()
+        Dim f = TestSession.LoggedOnMain()
+        Dim weight = IO.Path.GetTempFileName(), port As Integer, scale As Process = Nothing
+        Dim integration = GSCALEINTEGRATION
+        Try
+            scale = StartScale(weight, port)
+            Exec("DELETE FROM ScaleSetting WHERE ScaleID = 1290")
+            Exec("INSERT INTO ScaleSetting (ScaleID, ScaleNm, ScaleType, IPAddress, IPPort, StartChar, EndChar, ComPort) " &
+                 "VALUES (1290, 'TRUCK SCALE 12', 'IP', '127.0.0.1', @p0, '<2STX>', '<13CR>', '')", CStr(port))
+            GSCALEINTEGRATION = True
+            Scale_Fill(f)
+            f.cboTruckScaleReceiving.SelectedIndex = Find_ComboField(f.cboTruckScaleReceiving, "1290", 2)
+            Assert.True(f.cboTruckScaleReceiving.SelectedIndex >= 0)
+
+            ResetTicket("1203")
+            Receiving.Properties(f, "1203")
+            Receiving.Item_Add(f)
+            f.cboGrade.SelectedIndex = Pick(f.cboGrade, "MIX")
+            f.cboUnitType.SelectedIndex = Pick(f.cboUnitType, "BALE")
+            f.txtQty.Text = "100"
+            Assert.True(Receiving.Item_Insert(f, True))
+
+            GSCALEINTEGRATION = True
+            Dim weigh = GetType(frmMain).GetMethod("cmdGross_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            IO.File.WriteAllText(weight, "23450")
+            weigh.Invoke(f, {f.cmdGross, EventArgs.Empty})
+            Assert.Equal(23450, CnvStgNum(f.txtGross.Text))
+            Assert.True(f.GrossDtRcv.HasValue)
+            IO.File.WriteAllText(weight, "8450")
+            weigh.Invoke(f, {f.cmdTare, EventArgs.Empty})
+            Assert.Equal(8450, CnvStgNum(f.txtTare.Text))
+            Assert.Equal(15000, CnvStgNum(f.txtNet.Text))
+            Assert.Equal("COMPLETED", f.cboStatus.Text)
+
+            Receiving.ApplyNetWt(f)
+            Assert.Equal(15000D, CDec(PublicFunctions.GetField(f.lvwItems.Items(0).Tag, 9, vbTab)))
+            Receiving.Save(f)
+            Receiving.Properties(f, "1203")
+            Assert.Equal(23450, CnvStgNum(f.txtGross.Text))
+            Assert.Equal(8450, CnvStgNum(f.txtTare.Text))
+            Assert.Equal("COMPLETED", f.cboStatus.Text)
+            Assert.Equal(15000D, CDec(PublicFunctions.GetField(f.lvwItems.Items(0).Tag, 9, vbTab)))
+        Finally
+            GSCALEINTEGRATION = integration
+            Exec("DELETE FROM ScaleSetting WHERE ScaleID = 1290")
+            If scale IsNot Nothing AndAlso Not scale.HasExited Then scale.Kill()
+            IO.File.Delete(weight)
+            ResetTicket("1203")
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' +BULK: the dialog (answered by the test as a person would: 3 units of BALE) makes three lines
+    ' that share the truck's net; +LOC puts a location and bin on every line; all saved and read back.
+    <Fact>
+    Public Sub BulkLinesGetALocation()
+        Dim f = TestSession.LoggedOnMain()
+        Dim answer As New System.Windows.Forms.Timer With {.Interval = 100}, answer2 As System.Windows.Forms.Timer = Nothing
+        AddHandler answer.Tick,
+            Sub()
+                Dim d = System.Windows.Forms.Application.OpenForms.OfType(Of frmAddBulk)().FirstOrDefault(Function(x) x.Visible)
+                If d Is Nothing Then Return
+                answer.Stop()
+                d.cboUnitType.SelectedIndex = Pick(d.cboUnitType, "BALE")
+                d.cboGrade.SelectedIndex = Pick(d.cboGrade, "ONP")
+                d.txtUnits.Text = "3"
+                d.txtQty.Text = "5000"
+                d.cmdOK.PerformClick()
+            End Sub
+        Try
+            ResetTicket("1203")
+            Receiving.Properties(f, "1203")
+            f.txtGross.Text = "25000" : f.txtTare.Text = "10000"
+            f.RecalcWt()
+            answer.Start()
+            Receiving.Item_AddBulk(f)
+            Assert.Equal(3, f.lvwItems.Items.Count)
+            Assert.All(f.lvwItems.Items.Cast(Of ListViewDataItem), Sub(i) Assert.Equal(5000D, CDec(PublicFunctions.GetField(i.Tag, 9, vbTab))))
+            Assert.Equal(3, f.lvwItems.Items.Select(Function(i) i.Text).Distinct().Count())
+
+            Dim setLoc = GetType(frmMain).GetMethod("cmdSetLoc_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            answer2 = New System.Windows.Forms.Timer With {.Interval = 100}
+            AddHandler answer2.Tick,
+                Sub()
+                    Dim d = System.Windows.Forms.Application.OpenForms.OfType(Of frmSetLocation)().FirstOrDefault(Function(x) x.Visible)
+                    If d Is Nothing Then Return
+                    answer2.Stop()
+                    d.txtWhseLoc.Text = "DOCK-12"
+                    d.txtWhseBin.Text = "B7"
+                    d.cmdCreate.PerformClick()
+                End Sub
+            answer2.Start()
+            setLoc.Invoke(f, {f.cmdSetLoc, EventArgs.Empty})
+            Receiving.Save(f)
+            Receiving.Properties(f, "1203")
+            Assert.Equal(3, f.lvwItems.Items.Count)
+            For Each i As ListViewDataItem In f.lvwItems.Items
+                Assert.Equal("DOCK-12", PublicFunctions.GetField(i.Tag, 7, vbTab))
+                Assert.Equal("B7", PublicFunctions.GetField(i.Tag, 8, vbTab))
+                Assert.Equal("ONP", PublicFunctions.GetField(i.Tag, 3, vbTab))
+            Next
+        Finally
+            answer.Dispose()
+            If answer2 IsNot Nothing Then answer2.Dispose()
+            ResetTicket("1203")
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' A scanned serial (typed by the wedge scanner, ended by Enter) confirms its line: the confirmed
+    ' totals show and the ticket is saved with the line marked.
+    <Fact>
+    Public Sub ScannedItemIsConfirmed()
+        Dim f = TestSession.LoggedOnMain()
+        Try
+            Exec("UPDATE WksDetail SET ChkPrinted = 0 WHERE BuySellNo = '1201'")
+            Receiving.Properties(f, "1201")
+            f.UpdateRcvItemScanned("1201002")
+            Assert.Equal("800 LBS", f.lblConfirmed.Text)
+            Assert.Equal("1-Unit", f.lblUnits.Text)
+            Assert.Equal(1, CInt(Scalar("SELECT ChkPrinted FROM WksDetail WHERE LotNo = '1201002'")))
+            Assert.Equal(0, CInt(Scalar("SELECT ChkPrinted FROM WksDetail WHERE LotNo = '1201001'")))
+            ' by its serial number (tag field 23)
+            f.UpdateRcvItemScanned("S12-1001")
+            Assert.Equal("2-Units", f.lblUnits.Text)
+        Finally
+            Exec("UPDATE WksDetail SET ChkPrinted = 0 WHERE BuySellNo = '1201'")
+            f.Dispose()
+        End Try
+    End Sub
 End Class
