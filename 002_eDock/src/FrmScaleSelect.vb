@@ -60,7 +60,8 @@ Public Class FrmScaleSelect
         End If
 
         pf.lblScale.Text = Trim(GetField(cboScaleReceivingSelect.Text, 1, vbTab))
-        Me.Hide()
+        ' Close ends the modal dialog (it stays undisposed); under Mono, Hide left the main form disabled.
+        Me.Close()
 
     End Sub
 

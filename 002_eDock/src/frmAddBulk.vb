@@ -20,16 +20,16 @@ Public Class frmAddBulk
             MsgBox("Grade required in order to generate items.", MsgBoxStyle.Exclamation, "Checking")
             Return
         End If
-        ' Tag carries the result, and Hide keeps the form and its entered values available to the
-        ' caller.
+        ' Tag carries the result. Closing a modal dialog leaves it undisposed, so its entered values stay
+        ' available to the caller (under Mono, Hide left the main form disabled).
         Tag = MsgBoxResult.Ok
-        Hide()
+        Close()
 
     End Sub
     
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Tag = MsgBoxResult.Cancel
-        Hide()
+        Close()
     End Sub
 
     Private Sub txtUnits_GotFocus(sender As Object, e As EventArgs) Handles txtUnits.GotFocus
