@@ -59,7 +59,7 @@ Public Class frmSetLocation
                         item.Tag = PublicFunctions.ReplaceField(item.Tag, 8, Trim(txtWhseBin.Text), vbTab)
                         ' Receiving shows only the location in a column; the bin lives in Tag
                         ' alone.
-                        item(5) = Trim(txtWhseLoc.Text)
+                        item(IIf(GUSEROLLNORECEIVING, 5, 4)) = Trim(txtWhseLoc.Text)
 
                         If ParentForm.SavedReceive Then
                             ParentForm.SavedReceive = False
@@ -72,7 +72,7 @@ Public Class frmSetLocation
                 For Each item In Me.ParentForm.lvwItems.Items
                     item.Tag = PublicFunctions.ReplaceField(item.Tag, 7, Trim(txtWhseLoc.Text), vbTab)
                     item.Tag = PublicFunctions.ReplaceField(item.Tag, 8, Trim(txtWhseBin.Text), vbTab)
-                    item(5) = Trim(txtWhseLoc.Text)
+                    item(IIf(GUSEROLLNORECEIVING, 5, 4)) = Trim(txtWhseLoc.Text)
 
                     If ParentForm.SavedReceive Then
                         ParentForm.SavedReceive = False

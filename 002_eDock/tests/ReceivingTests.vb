@@ -321,6 +321,9 @@ Public Class ReceivingTests
                 End Sub
             answer2.Start()
             setLoc.Invoke(f, {f.cmdSetLoc, EventArgs.Empty})
+            ' the location shows in its column, the weight stays in its own
+            Assert.Equal("DOCK-12", f.lvwItems.Items(0)(If(GUSEROLLNORECEIVING, 5, 4)))
+            Assert.Equal("5,000", f.lvwItems.Items(0)(If(GUSEROLLNORECEIVING, 6, 5)))
             Receiving.Save(f)
             Receiving.Properties(f, "1203")
             Assert.Equal(3, f.lvwItems.Items.Count)
@@ -337,15 +340,29 @@ Public Class ReceivingTests
         End Try
     End Sub
 
-    ' A scanned serial (typed by the wedge scanner, ended by Enter) confirms its line: the confirmed
-    ' totals show and the ticket is saved with the line marked.
+    ' In scan mode an item number typed by the wedge scanner and ended by Enter confirms its line (also
+    ' by serial number): the confirmed totals show and the ticket is saved with the line marked;
+    ' MARK toggles the checked lines.
     <Fact>
     Public Sub ScannedItemIsConfirmed()
         Dim f = TestSession.LoggedOnMain()
         Try
             Exec("UPDATE WksDetail SET ChkPrinted = 0 WHERE BuySellNo = '1201'")
             Receiving.Properties(f, "1201")
-            f.UpdateRcvItemScanned("1201002")
+            ' SCAN, then the wedge scanner types the item number and Enter into the form
+            Dim form = GetType(frmMain), flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            GLOGGEDIN = True ' as the login button leaves it
+            form.GetMethod("CmdScanMode_Click", flags).Invoke(f, {f.cmdScanMode, EventArgs.Empty})
+            Assert.True(f.scanMode)
+            Dim keyPress = form.GetMethod("frmMain_KeyPress", flags)
+            For Each c In "1201002" & vbCr
+                keyPress.Invoke(f, {f, New System.Windows.Forms.KeyPressEventArgs(c)})
+            Next
+            Dim until = Now.AddSeconds(5)
+            While f.lblUnits.Text <> "1-Unit" AndAlso Now < until
+                System.Windows.Forms.Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            End While
             Assert.Equal("800 LBS", f.lblConfirmed.Text)
             Assert.Equal("1-Unit", f.lblUnits.Text)
             Assert.Equal(1, CInt(Scalar("SELECT ChkPrinted FROM WksDetail WHERE LotNo = '1201002'")))
@@ -353,7 +370,15 @@ Public Class ReceivingTests
             ' by its serial number (tag field 23)
             f.UpdateRcvItemScanned("S12-1001")
             Assert.Equal("2-Units", f.lblUnits.Text)
+            ' MARK on a checked line turns its confirmation back off, and saves
+            f.lvwItems.Items.First(Function(i) i.Text = "1201002").CheckState = Telerik.WinControls.Enumerations.ToggleState.On
+            form.GetMethod("CmdRcvCheckItems_Click", flags).Invoke(f, {f.cmdRcvCheckItems, EventArgs.Empty})
+            Assert.Equal("1-Unit", f.lblUnits.Text)
+            Assert.Equal("1,000 LBS", f.lblConfirmed.Text)
+            Assert.Equal(0, CInt(Scalar("SELECT ChkPrinted FROM WksDetail WHERE LotNo = '1201002'")))
+            Assert.Equal(1, CInt(Scalar("SELECT ChkPrinted FROM WksDetail WHERE LotNo = '1201001'")))
         Finally
+            GLOGGEDIN = False
             Exec("UPDATE WksDetail SET ChkPrinted = 0 WHERE BuySellNo = '1201'")
             f.Dispose()
         End Try
