@@ -325,7 +325,7 @@ DELIMITER ;
 -- Seed: a carrier without a freight GL account (the save refuses it), a purchase contract with two
 -- grades, receiving tickets 1200 (two items, to try by hand) and 1201-1203 (the tests' own).
 INSERT IGNORE INTO Counterparty (CpID, CompanyNm, Role, ActiveStatus, COID, GLAcct) VALUES
-  ('C12-SUPP', 'Receiving Supplier 12', 'S', 'A', '01', NULL), ('C12-CARR', 'Carrier Without GL 12', 'D', 'A', '01', NULL);
+  ('C12-SUPP', 'Receiving Supplier 12', 'S', 'A', '01', NULL), ('C12-CARR', 'No GL Freight 12', 'D', 'A', '01', NULL);
 INSERT IGNORE INTO Address (CpID, Type, WarehouseID, WarehouseGroup, Address1, City, State, Zip) VALUES
   ('C12-SUPP', 'MAIN', NULL, NULL, '12 Fibre Lane', 'Peoria', 'IL', '61602');
 INSERT IGNORE INTO PurchaseContract (PONumber, VendorID, PODesc) VALUES ('PO12-001', 'C12-SUPP', 'PO12-001');
