@@ -383,4 +383,45 @@ Public Class ReceivingTests
             f.Dispose()
         End Try
     End Sub
+    ' With "Receive items directly to inventory" a POSTED save posts the receipt: each line's lot goes
+    ' into Inventory with its share of the freight, the expense is allocated to the lots, and the
+    ' ticket opens as posted (invoiced) afterwards.
+    <Fact>
+    Public Sub PostedReceiptPutsItsLotsInInventory()
+        Dim directInv = GetSetting("eDock", "Settings", "DirectInventory", CStr(False))
+        SaveSetting("eDock", "Settings", "DirectInventory", CStr(True))
+        Dim f = TestSession.LoggedOnMain()
+        Try
+            ResetTicket("1202")
+            Receiving.Properties(f, "1202")
+            For Each line In {New With {.Grade = "OCC", .Wt = "600", .Serial = "S12-3101"}, New With {.Grade = "ONP", .Wt = "400", .Serial = "S12-3102"}}
+                Receiving.Item_Add(f)
+                f.cboGrade.SelectedIndex = Pick(f.cboGrade, line.Grade)
+                f.cboUnitType.SelectedIndex = Pick(f.cboUnitType, "BALE")
+                f.txtQty.Text = line.Wt
+                f.txtRollNo.Text = line.Serial
+                Assert.True(Receiving.Item_Insert(f, True))
+            Next
+            f.cboStatus.SelectedIndex = Find_ComboItem(f.cboStatus, "POSTED")
+            Assert.Equal("POSTED", f.cboStatus.Text)
+            Receiving.Save(f)
+            Assert.True(f.SavedReceive)
+
+            Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM Inventory WHERE BuySellNo = '1202' AND WarehouseCpID = 'WH01'")))
+            Assert.Equal(1000D, CDec(Scalar("SELECT SUM(NetWt) FROM Inventory WHERE BuySellNo = '1202'")))
+            Assert.Equal(54D, CDec(Scalar("SELECT FreightCost FROM Inventory WHERE BuySellNo = '1202' AND GradeID = 'OCC'")))
+            Assert.Equal(90D, CDec(Scalar("SELECT SUM(Amount) FROM BuySell_LotExpAlloc WHERE BuySellNo = '1202'")))
+            Receiving.Properties(f, "1202")
+            Assert.True(f.PrevInvoiced)
+            Assert.Equal("POSTED", f.cboStatus.Text)
+        Finally
+            Exec("DELETE FROM Inventory WHERE BuySellNo = '1202'")
+            Exec("DELETE FROM BuySell_LotExpAlloc WHERE BuySellNo = '1202'")
+            Exec("UPDATE BuySell SET InvoiceDt = NULL, PFreightChg = 0 WHERE BuySellNo = '1202'")
+            ResetTicket("1202")
+            SaveSetting("eDock", "Settings", "DirectInventory", directInv)
+            GDIRECTINV = CBool(directInv)
+            f.Dispose()
+        End Try
+    End Sub
 End Class

@@ -336,7 +336,8 @@ INSERT IGNORE INTO BuySell (BuySellNo, OrderType, OrderNo, CreateDt, CpID, Wareh
   ('1201', 'RECEIVING', 'PO12-001', NOW(), 'C12-SUPP', 'WH01', '01', 'PO12-001', 'W', '(', NULL),
   ('1202', 'RECEIVING', '', NOW(), 'C12-SUPP', 'WH01', '01', '', 'W', '(', NULL),
   ('1203', 'RECEIVING', '', NOW(), 'C12-SUPP', 'WH01', '01', '', 'W', '(', NULL);
-INSERT IGNORE INTO WksExpense (ExpenseID, BuySellNo, VendorID, GLAcct, Cost) VALUES (1200, '1200', 'CARR01', '5100', 150);
+INSERT IGNORE INTO WksExpense (ExpenseID, BuySellNo, VendorID, GLAcct, Cost) VALUES
+  (1200, '1200', 'CARR01', '5100', 150), (1202, '1202', 'CARR01', '5100', 90);
 INSERT IGNORE INTO WksDetail (DetailID, BuySellNo, LotNo, GradeID, UnitType, Units, PWeight, PWeightUOM, SWeight, SWeightUOM, PPO, PPO_ID,
   PPrice, PUOM, WarehouseLocation, RollNo, TareWt, GrossWt) VALUES
   (1200, '1200', '1200001', 'OCC', 'BALE', 1, 1500, 'LBS', 1500, 'LBS', 'PO12-001', '1201', 95, 'S', 'A1', 'S12-0001', 0, 1500),
