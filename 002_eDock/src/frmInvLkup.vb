@@ -10,13 +10,13 @@ Public Class frmInvLkup
 
     ''' <summary>
     ''' cmdOK is the AcceptButton, so Enter from the scanner would click it; in scan mode the click
-    ''' is ignored. The form is hidden rather than closed, so its fields and list stay readable, and
-    ''' Tag carries the result.
+    ''' is ignored. DialogResult ends the dialog hidden, not disposed, so its fields and list stay
+    ''' readable, and Tag carries the result (Hide alone leaves the other forms disabled under Mono).
     ''' </summary>
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         If Not InScanMode Then 'ignore Entry key if we are in scan mode
             Me.Tag = MsgBoxResult.Ok
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
