@@ -418,7 +418,7 @@ Public Class frmInvLkup
 
                             itm.CheckState = True
                             itm.SubItems.Add(Comment)
-                            ' Tag holds the lot number here, but the roll number in serial mode.
+                            ' Tag holds the lot number, in serial mode too (the caller adds checked rows by lot).
                             itm.Tag = Lot
 
                             'Add item to end of complete array
@@ -460,7 +460,6 @@ Public Class frmInvLkup
                             itm = New ListViewDataItem(Lot)
 
 
-                            itm.SubItems.Add(Lot)
                             itm.SubItems.Add(RollNo)
                             itm.SubItems.Add(Desc)
                             itm.SubItems.Add(uT)
@@ -477,7 +476,7 @@ Public Class frmInvLkup
                             End If
 
                             itm.SubItems.Add(Comment)
-                            itm.Tag = RollNo
+                            itm.Tag = Lot
 
                             If IsNumeric(units) Then TotalUnits += Double.Parse(units)
                             If IsNumeric(Wt) Then TotalWt += Double.Parse(Wt)
