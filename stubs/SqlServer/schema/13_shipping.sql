@@ -28,6 +28,7 @@ ALTER TABLE WksDetail ADD COLUMN IF NOT EXISTS RollNo VARCHAR(30) NULL;
 -- on ('' = in stock); ReservePONumber / DsgCpID / ReserveDate the order and customer it is reserved for.
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS RollNo VARCHAR(30) NULL;
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS GradeID VARCHAR(20) NULL;
+ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS Description VARCHAR(100) NULL;
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS UnitType VARCHAR(20) NULL;
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS Units INT NOT NULL DEFAULT 0;
 ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS NetWt DECIMAL(18,4) NOT NULL DEFAULT 0;
@@ -50,7 +51,7 @@ ALTER TABLE Inventory ADD COLUMN IF NOT EXISTS ReserveDate DATETIME NULL;
 -- 13 Warehouse, 14 Loc, 15 Bin, 16 PkgCode, 17 RefNo (receiving ticket), 18 RollNo (serial number),
 -- then the reservation: 19 ReservePONumber, 20 Customer.
 CREATE OR REPLACE VIEW v_eDock_ShipInventory AS
-  SELECT i.LotNo, i.LotNo AS ItemNo, IFNULL(g.Description, IFNULL(i.GradeID, '')) AS Description,
+  SELECT i.LotNo, i.LotNo AS ItemNo, COALESCE(NULLIF(i.Description, ''), g.Description, i.GradeID, '') AS Description,
          IFNULL(i.GradeID, '') AS GradeID, IFNULL(u.UnitType, IFNULL(i.UnitType, '')) AS UnitType, i.Units,
          IFNULL(i.WarehouseLocation, '') AS WarehouseLocation, IFNULL(i.WarehouseBin, '') AS WarehouseBin,
          i.NetWt AS Wt, i.WtUOM, IFNULL(i.Comment, '') AS Comment, i.TareWt, i.GrossWt,
