@@ -205,4 +205,54 @@ Public Class ShippingTests
             f.Dispose()
         End Try
     End Sub
+
+    ' Job 2: gross and tare read from the truck scale (the scale stand-in on $SCALE_PORT, a scale row
+    ' of this test pointing at it) by the Gross and Tare buttons, then saved with their times.
+    <Fact>
+    Public Sub TruckWeighedOnTheScaleStandIn()
+        Dim f = TestSession.LoggedOnMain()
+        Dim port = If(Environ("SCALE_PORT") <> "", Environ("SCALE_PORT"), "5013")
+        Dim weightFile = IO.Path.GetTempFileName()
+        Dim dir = New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not IO.File.Exists(IO.Path.Combine(dir.FullName, "stubs/Scale/bin/Debug/net48/Scale.exe"))
+            dir = dir.Parent
+        End While
+        Dim scale = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono",
+            """" & IO.Path.Combine(dir.FullName, "stubs/Scale/bin/Debug/net48/Scale.exe") & """ " & port & " """ & weightFile & """") With {.UseShellExecute = False})
+        Dim truckScale = GTRUCKSCALEID, integration = GSCALEINTEGRATION
+        Try
+            PutBackSeed()
+            Sql("INSERT INTO ScaleSetting (ScaleID, ScaleNm, ScaleType, IPAddress, IPPort, StartChar, EndChar) " &
+                "VALUES (1350, 'T13 TRUCK', 'IP', '127.0.0.1', '" & port & "', '<2STX>', '<13CR>')")
+            Scale_Fill(f)
+            GTRUCKSCALEID = 1350
+            GSCALEINTEGRATION = True
+            Shipping.Properties(f, Ticket)
+            Threading.Thread.Sleep(1000)
+            Dim click = GetType(frmMain).GetMethod("cmdShipGross_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+            IO.File.WriteAllText(weightFile, "31500")
+            click.Invoke(f, {f.cmdShipGross, EventArgs.Empty})
+            IO.File.WriteAllText(weightFile, "12250")
+            click.Invoke(f, {f.cmdShipTare, EventArgs.Empty})
+            Assert.Equal(31500, CnvStgNum(f.txtShipGross.Text))
+            Assert.Equal(12250, CnvStgNum(f.txtShipTare.Text))
+            Assert.Equal(19250, CnvStgNum(f.txtShipNet.Text))
+            Assert.True(f.GrossDtShip.HasValue And f.TareDtShip.HasValue)
+            Assert.False(f.SavedShip)
+
+            Shipping.Save(f)
+            Shipping.Properties(f, Ticket)
+            Assert.Equal(19250, CnvStgNum(f.txtShipNet.Text))
+            Assert.Equal(Date.Today, f.GrossDtShip.Value.Date)
+            Assert.Equal(Date.Today, f.TareDtShip.Value.Date)
+        Finally
+            GTRUCKSCALEID = truckScale : GSCALEINTEGRATION = integration
+            Sql("DELETE FROM ScaleSetting WHERE ScaleID = 1350")
+            If Not scale.HasExited Then scale.Kill()
+            IO.File.Delete(weightFile)
+            PutBackSeed()
+            f.Dispose()
+        End Try
+    End Sub
 End Class
