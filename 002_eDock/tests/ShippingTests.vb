@@ -69,20 +69,25 @@ Public Class ShippingTests
         End Try
     End Sub
 
-    ' Jobs 3 and 5: a lot picked by its number and one by its serial are saved onto the ticket; a
-    ' removed item (as Item_Delete leaves it for Save) goes back to stock.
+    ' Jobs 3 and 5: a lot picked by its number (Pick Item's dialog) and one by its serial (the
+    ' scanner's list, serial search) are saved onto the ticket; a removed item (as Item_Delete leaves
+    ' it for Save) goes back to stock.
     <Fact>
     Public Sub LotAndSerialPickedThenOneRemoved()
         Dim f = TestSession.LoggedOnMain()
+        Dim searchItemNo = GSEARCHITEMNO
         Try
             PutBackSeed()
             Shipping.Properties(f, Ticket)
-            Shipping.Item_InsertLotNo(f, "L13-0051", True)
-            Shipping.Item_InsertLotNo(f, "S13-0052", False)
+            GSEARCHITEMNO = True
+            Shipping.Item_AddByLotNoForm(f, "L13-0051")
+            Assert.Equal({"L13-0051"}, Lots(f))
+            Assert.True(f.SavedShip)
+            GSEARCHITEMNO = False
+            Shipping.Item_AddLotNoList(f, {"S13-0052", ""})
+            GSEARCHITEMNO = searchItemNo
             Assert.Equal({"L13-0051", "L13-0052"}, Lots(f))
             Assert.Equal("3", f.txtShipUnits.Text)
-            Assert.False(f.SavedShip)
-            Shipping.Save(f)
 
             Shipping.Properties(f, Ticket)
             Assert.Equal({"L13-0051", "L13-0052"}, Lots(f))
@@ -105,6 +110,7 @@ Public Class ShippingTests
             Assert.Equal({"L13-0052"}, Lots(f))
             Assert.Equal("", Sql("SELECT PackingSlipNo FROM Inventory WHERE LotNo = 'L13-0051'"))
         Finally
+            GSEARCHITEMNO = searchItemNo
             PutBackSeed()
             f.Dispose()
         End Try
