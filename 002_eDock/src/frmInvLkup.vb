@@ -10,13 +10,13 @@ Public Class frmInvLkup
 
     ''' <summary>
     ''' cmdOK is the AcceptButton, so Enter from the scanner would click it; in scan mode the click
-    ''' is ignored. The form is hidden rather than closed, so its fields and list stay readable, and
-    ''' Tag carries the result.
+    ''' is ignored. DialogResult ends the dialog hidden, not disposed, so its fields and list stay
+    ''' readable, and Tag carries the result (Hide alone leaves the other forms disabled under Mono).
     ''' </summary>
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         If Not InScanMode Then 'ignore Entry key if we are in scan mode
             Me.Tag = MsgBoxResult.Ok
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
@@ -418,7 +418,7 @@ Public Class frmInvLkup
 
                             itm.CheckState = True
                             itm.SubItems.Add(Comment)
-                            ' Tag holds the lot number here, but the roll number in serial mode.
+                            ' Tag holds the lot number, in serial mode too (the caller adds checked rows by lot).
                             itm.Tag = Lot
 
                             'Add item to end of complete array
@@ -460,7 +460,6 @@ Public Class frmInvLkup
                             itm = New ListViewDataItem(Lot)
 
 
-                            itm.SubItems.Add(Lot)
                             itm.SubItems.Add(RollNo)
                             itm.SubItems.Add(Desc)
                             itm.SubItems.Add(uT)
@@ -477,7 +476,7 @@ Public Class frmInvLkup
                             End If
 
                             itm.SubItems.Add(Comment)
-                            itm.Tag = RollNo
+                            itm.Tag = Lot
 
                             If IsNumeric(units) Then TotalUnits += Double.Parse(units)
                             If IsNumeric(Wt) Then TotalWt += Double.Parse(Wt)
