@@ -55,13 +55,16 @@ Partial Module General
 
             'Get the Decimal and Thousand separators
             Dim oKey As Microsoft.Win32.RegistryKey
-            ' The key is opened read-only. If it is missing, GDECIMALFORMAT and GTHOUSANDSEP keep
-            ' whatever values they already had.
+            ' The key is opened read-only. If it is missing, the separators come from the current
+            ' culture.
             oKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("CONTROL PANEL\INTERNATIONAL", False)
             If Not oKey Is Nothing Then
                 GDECIMALFORMAT = oKey.GetValue("sDecimal")
                 GTHOUSANDSEP = oKey.GetValue("sThousand")
                 oKey.Close()
+            Else
+                GDECIMALFORMAT = Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator
+                GTHOUSANDSEP = Thread.CurrentThread.CurrentCulture.NumberFormat.NumberGroupSeparator
             End If
 
             'Set form resolution

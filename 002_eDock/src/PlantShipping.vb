@@ -1936,7 +1936,7 @@ clearhere:
                             ' rate, and in SYSCURRENCY.
                             Rcv_PPrice = Rcv_SPrice_init
                             Rcv_PUOM = Rcv_SPriceUOM_init
-                            Rcv_pFxRate = CDbl(PublicFunctions.GetHFXRate(CurrencyCd, Now, Rcv_PPO, Nothing))
+                            Rcv_pFxRate = CDbl(PublicFunctions.GetHFXRate(CurrencyCd, Now, Rcv_PPO, sqlTrans))
 
                             tmpRcv_P_Amt = PublicFunctions.CalcPrice(CnvStgNum(TareWtPerUnit), GSCALEWTUOM, Rcv_PPrice, General.CnvUOM_Names(Rcv_PUOM), CurrencyCd, Rcv_RollWd, Rcv_RollWdUOM, Rcv_LinearLen, Rcv_LengthUOM, Now, False, 0, "", Rcv_pFxRate, 0, "", 0, 0, 0, 0)
                             tmpRcv_P_AmtUS = PublicFunctions.CalcPrice(CnvStgNum(TareWtPerUnit), GSCALEWTUOM, Rcv_PPrice, General.CnvUOM_Names(Rcv_PUOM), SYSCURRENCY, Rcv_RollWd, Rcv_RollWdUOM, Rcv_LinearLen, Rcv_LengthUOM, Now, False, 0, "", 0, 0, "", 0, 0, 0, 0)
@@ -1951,7 +1951,7 @@ clearhere:
                                 Rcv_PPrice = Math.Round(Rcv_PerPrice * 1000, 4)
                                 Rcv_PUOM = "M"
                             End If
-                            Rcv_pFxRate = CDbl(PublicFunctions.GetHFXRate(CurrencyCd, Now, Rcv_PPO, Nothing))
+                            Rcv_pFxRate = CDbl(PublicFunctions.GetHFXRate(CurrencyCd, Now, Rcv_PPO, sqlTrans))
 
                             tmpRcv_P_Amt = PublicFunctions.CalcPrice(CnvStgNum(TareWtPerUnit), GSCALEWTUOM, Rcv_PPrice, General.CnvUOM_Names(Rcv_PUOM), CurrencyCd, Rcv_RollWd, Rcv_RollWdUOM, Rcv_LinearLen, Rcv_LengthUOM, Now, False, 0, "", Rcv_pFxRate, 0, "", 0, 0, 0, 0)
                             tmpRcv_P_AmtUS = PublicFunctions.CalcPrice(CnvStgNum(TareWtPerUnit), GSCALEWTUOM, Rcv_PPrice, General.CnvUOM_Names(Rcv_PUOM), SYSCURRENCY, Rcv_RollWd, Rcv_RollWdUOM, Rcv_LinearLen, Rcv_LengthUOM, Now, False, 0, "", 0, 0, "", 0, 0, 0, 0)

@@ -348,11 +348,11 @@ BEGIN
   SELECT WksStatus FROM BuySell WHERE BuySellNo = p_BuySellNo;
 END//
 
--- The ticket's totals follow its lines: net weight of the receiving or shipping lines.
+-- The ticket's totals follow its lines: net weight of the receiving or shipping lines; the edit stamp moves on.
 CREATE OR REPLACE PROCEDURE q_UpdateBuySellBuckets(p_BuySellNo VARCHAR(20))
 BEGIN
   UPDATE BuySell b SET NetWt = (SELECT IFNULL(SUM(IF(b.OrderType = 'SHIPPING', d.SWeight, d.PWeight)), 0)
-                                FROM WksDetail d WHERE d.BuySellNo = b.BuySellNo)
+                                FROM WksDetail d WHERE d.BuySellNo = b.BuySellNo), EditStamp = EditStamp + 1
   WHERE b.BuySellNo = p_BuySellNo;
 END//
 
