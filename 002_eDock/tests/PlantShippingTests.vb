@@ -59,11 +59,139 @@ Public Class PlantShippingTests
             Assert.Equal("Demo Carrier", f.txtPSCarrier.Text)
             Assert.True(f.SavedShip)
 
-            ' The open shipment number with release 3 of its order: that release's shipment is closed.
-            PlantShipping.Properties(f, "1501", "1")
-            Assert.Equal("1501", f.ShipID)
+            ' cmdPSRefresh reloads the shipment shown.
+            PlantShipping.Properties(f, f.ShipID, "")
+            Assert.Equal("1501", f.txtPSBuySellNo.Text)
+            Assert.Equal(2, f.lvwPSItems.Items.Count)
         Finally
             If f IsNot Nothing Then f.Dispose()
+            PutBack(oldMode, oldGlobal)
+        End Try
+    End Sub
+    Private Shared Sub RemoveTestShipment()
+        Dim ship = "(SELECT BuySellNo FROM BuySell WHERE OrderNo = 'S15-0001' AND RelNo = '" & TestRel & "')"
+        For Each t In {"WksDetail", "WKSDelivery", "ContainerShipping", "WksGLAcctDist"}
+            Exec("DELETE FROM " & t & " WHERE BuySellNo IN " & ship)
+        Next
+        Exec("DELETE FROM SystemLocking WHERE ObjectID IN " & ship)
+        Exec("DELETE FROM BuySell WHERE OrderNo = 'S15-0001' AND RelNo = '" & TestRel & "'")
+        Exec("DELETE FROM SalesOrderRelease WHERE SalesOrderNo = 'S15-0001' AND RelNo = '" & TestRel & "'")
+    End Sub
+
+    ' cmdPSNew, a release typed in, cmdPSAddItem with the order's grades, weights with and without the
+    ' adjustment, cmdPSItemSave (which saves the shipment), a note, carrier, equipment, seal and
+    ' booking saved with cmdPSSave; the shipment loads again with all of it; a row opened, its
+    ' adjustment turned off and saved; a row taken away and the shipment saved.
+    <Fact>
+    Public Sub ShipmentWithItemsSavesAndLoadsBack()
+        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", ""), oldGlobal = GEDOCKRECYCLINGMODE
+        Dim oldUnit = GetSetting("eDock", "Detail", "UnitType", ""), oldShipUnit = GetSetting("eDock", "DISPATCH_SHIP", "UnitType", "")
+        Dim oldShipWhse = GetSetting("eDock", "DISPATCH_SHIP", "Warehouse", "")
+        Dim f As frmMain = Nothing
+        Try
+            f = BulkMain()
+            RemoveTestShipment()
+            Exec("INSERT INTO SalesOrderRelease (SalesOrderNo, RelNo, WarehouseID) VALUES ('S15-0001', '" & TestRel & "', 'WH01')")
+
+            PlantShipping.Clear(f)
+            PlantShipping.Properties(f, "S15-0001", TestRel)
+            Dim no As String = f.ShipID
+            Assert.True(CLng(no) >= 10000)
+            Assert.Equal(TestRel, f.txtPSRelNo.Text)
+            Assert.Equal("S15-0001", f.lblPSOrder.Text)
+            Assert.Equal(0, f.lvwPSItems.Items.Count)
+
+            ' First item: the order's OCC line, 1,500 gross, 2 units with 45 tare each.
+            PlantShipping.Item_Add(f)
+            Assert.Equal(2, f.cboPSItemGrade.Items.Count)
+            f.cboPSItemGrade.SelectedIndex = 0
+            Assert.Equal(1501, CInt(f.PPO_ID))
+            Assert.Equal(95, CInt(f.Price))
+            f.txtPSItemWt.Text = "1500"
+            f.txtPSItemUnits.Text = "2"
+            f.txtPSItemEquipWt.Text = "45"
+            f.chkPSItemAdjust.Checked = True
+            Assert.Equal("90", f.txtPSItemEquipAdjWt.Text)
+            Assert.Equal("1,410", f.txtPSItemNetWt.Text)
+            Assert.True(PlantShipping.Item_Insert(f, False, False))
+            ' Second item: ONP, 800 with no adjustment; the detail closes.
+            f.cboPSItemGrade.SelectedIndex = 1
+            f.chkPSItemAdjust.Checked = False
+            f.txtPSItemWt.Text = "800"
+            f.txtPSItemUnits.Text = "1"
+            Assert.Equal("800", f.txtPSItemNetWt.Text)
+            Assert.True(PlantShipping.Item_Insert(f, True, False))
+            Assert.Equal(2, f.lvwPSItems.Items.Count)
+            Assert.Equal("2,300 LBS", f.lblPSTotalWt.Text)
+            Assert.Equal("90 LBS", f.lblPSAdjustment.Text)
+            Assert.Equal("2,210 LBS", f.lblPSTotalNetWt.Text)
+            Assert.Equal("3", f.lblPSUnits.Text)
+
+            ' Header: the note as EditNote leaves it, carrier, equipment, seal, booking; cmdPSSave.
+            f.PSNotes = "Load from door 3"
+            f.cboPSCarrier.SelectedIndex = Find_ComboValueField(f.cboPSCarrier, "CARR01", 1)
+            Assert.Equal("Demo Carrier", f.txtPSCarrier.Text)
+            f.txtPSEquipNo.Text = "TRL-15"
+            f.txtPSSealNo.Text = "SEAL-15"
+            f.txtPSBooking.Text = "BK-15"
+            PlantShipping.Save(f)
+            Assert.True(f.SavedShip)
+            Assert.Equal(2210, CInt(Scalar("SELECT NetWt FROM BuySell WHERE BuySellNo = '" & no & "'")))
+            Assert.Equal("5100", Scalar("SELECT GLAcct FROM WKSDelivery WHERE BuySellNo = '" & no & "'"))
+            Assert.Equal("SEAL-15", Scalar("SELECT SealNo FROM ContainerShipping WHERE BuySellNo = '" & no & "' AND ContainerNo = 'TRL-15'"))
+
+            ' cmdPSNew, then the shipment number typed in: everything comes back.
+            ReleaseLock(f.lblPSTicketNo.Text)
+            PlantShipping.Clear(f)
+            Assert.Equal(0, f.lvwPSItems.Items.Count)
+            Assert.Equal("", f.txtPSEquipNo.Text)
+            f.PSNotes = ""
+            PlantShipping.Properties(f, no, "")
+            Assert.Equal(no, f.ShipID)
+            Assert.Equal(2, f.lvwPSItems.Items.Count)
+            Assert.Equal("Old Corrugated Containers", f.lvwPSItems.Items(0)(0))
+            Assert.Equal("1,410 LBS", f.lvwPSItems.Items(0)(1))
+            Assert.Equal("2,210 LBS", f.lblPSTotalNetWt.Text)
+            Assert.Equal("90 LBS", f.lblPSAdjustment.Text)
+            Assert.Equal("Load from door 3", f.PSNotes)
+            Assert.Equal(23, f.cmdPSNote.ImageIndex)
+            Assert.Equal("Demo Carrier", f.txtPSCarrier.Text)
+            Assert.Equal("TRL-15", f.txtPSEquipNo.Text)
+            Assert.Equal("SEAL-15", f.txtPSSealNo.Text)
+            Assert.Equal("BK-15", f.txtPSBooking.Text)
+
+            ' A row click opens the first item with its adjustment; turned off and saved.
+            f.lvwPSItems.SelectedItem = f.lvwPSItems.Items(0)
+            PlantShipping.Item_Properties(f, False)
+            Assert.True(f.chkPSItemAdjust.Checked)
+            Assert.Equal("1,500", f.txtPSItemWt.Text)
+            Assert.Equal("90", f.txtPSItemEquipAdjWt.Text)
+            f.chkPSItemAdjust.Checked = False
+            Assert.Equal("1,500", f.txtPSItemNetWt.Text)
+            Assert.True(PlantShipping.Item_Insert(f, True, False))
+            Assert.Equal("0 LBS", f.lblPSAdjustment.Text)
+            Assert.Equal("2,300 LBS", f.lblPSTotalNetWt.Text)
+            Assert.Equal(2300, CInt(Scalar("SELECT NetWt FROM BuySell WHERE BuySellNo = '" & no & "'")))
+
+            ' The second row taken away as cmdPSItemDelete does after its question, then cmdPSSave.
+            f.lvwPSItems.SelectedItem = f.lvwPSItems.Items(1)
+            PlantShipping.Item_Properties(f, False)
+            f.arrShipRemove.Add(f.DetailID)
+            f.lvwPSItems.Items.Remove(f.lvwPSItems.SelectedItem)
+            PlantShipping.RecalcWt(f)
+            PlantShipping.Save(f)
+            PlantShipping.Properties(f, no, "")
+            Assert.Equal(1, f.lvwPSItems.Items.Count)
+            Assert.Equal("1,500 LBS", f.lblPSTotalNetWt.Text)
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM WksDetail WHERE BuySellNo = '" & no & "'")))
+        Finally
+            If f IsNot Nothing Then
+                RemoveTestShipment()
+                f.Dispose()
+            End If
+            SaveSetting("eDock", "Detail", "UnitType", oldUnit)
+            SaveSetting("eDock", "DISPATCH_SHIP", "UnitType", oldShipUnit)
+            SaveSetting("eDock", "DISPATCH_SHIP", "Warehouse", oldShipWhse)
             PutBack(oldMode, oldGlobal)
         End Try
     End Sub
