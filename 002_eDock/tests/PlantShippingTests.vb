@@ -195,4 +195,117 @@ Public Class PlantShippingTests
             PutBack(oldMode, oldGlobal)
         End Try
     End Sub
+    ' The first result set of q_GetDispatchWksInfoMulti, as Properties reads it before its message:
+    ' a prompt stops the load (order on hold, release not on the order, closed shipment); an
+    ' unknown number has no prompt and no header ("not available for shipping"). With pessimistic
+    ' locking a shipment another user holds is refused (CheckLock names the holder, CreateLock fails).
+    <Fact>
+    Public Sub PromptOrAnotherUsersLockStopsTheLoad()
+        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", ""), oldGlobal = GEDOCKRECYCLINGMODE
+        Dim f As frmMain = Nothing
+        Try
+            f = BulkMain()
+            For Each c In {({"S15-0002", "", "Sales order S15-0002 is on hold and can not be shipped."}),
+                           ({"S15-0001", "9", "Release 9 is not on sales order S15-0001."}),
+                           ({"1501", "3", "Shipment 1503 is closed and can not be changed."}),
+                           ({"S15-9999", "", ""})}
+                Dim cmd As New SqlCommand("EXEC q_GetDispatchWksInfoMulti @BuySellNo, @RelNo, ''", cn)
+                cmd.Parameters.AddWithValue("@BuySellNo", c(0))
+                cmd.Parameters.AddWithValue("@RelNo", c(1))
+                cn.Open()
+                Dim dr = cmd.ExecuteReader()
+                Assert.True(dr.Read())
+                Assert.Equal(c(2), CnvText(dr.Item(0)))
+                dr.NextResult()
+                Assert.False(dr.Read())
+                cn.Close()
+            Next
+
+            Exec("INSERT INTO SystemLocking (Object, ObjectNm, ObjectID, UserID) VALUES ('EDOCK', 'BUYSELL', '1501', 'C15-OTHER')")
+            Assert.Equal("C15-OTHER", CheckLock("1501"))
+            Assert.False(CreateLock("1501"))
+            Exec("DELETE FROM SystemLocking WHERE ObjectNm = 'BUYSELL' AND ObjectID = '1501'")
+            Assert.Equal("TrueQ", CheckLock("1501"))
+            Assert.True(CreateLock("1501"))
+            Assert.Equal("TrueQ", CheckLock("1501"))
+        Finally
+            If f IsNot Nothing Then
+                Exec("DELETE FROM SystemLocking WHERE ObjectNm = 'BUYSELL' AND ObjectID = '1501'")
+                f.Dispose()
+            End If
+            PutBack(oldMode, oldGlobal)
+        End Try
+    End Sub
+
+    ' cmdPSItemRead: the floor scale of the settings (a network scale on stubs/Scale, started here on
+    ' $SCALE_PORT or a free port) gives the item's weight, and the net follows it.
+    <Fact>
+    Public Sub FloorScaleReadGivesTheItemWeight()
+        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", ""), oldGlobal = GEDOCKRECYCLINGMODE
+        Dim oldInteg = GetSetting("eDock", "Settings", "ScaleIntegration", ""), oldFloor = GetSetting("eDock", "Settings", "FloorScaleID", "")
+        Dim oldFloorNm = GetSetting("eDock", "Settings", "FloorScaleNm", "")
+        Dim f As frmMain = Nothing
+        Dim scale As Process = Nothing
+        Dim weightFile = IO.Path.GetTempFileName()
+        Try
+            Dim port As Integer
+            If Environ("SCALE_PORT") <> "" Then
+                port = CInt(Environ("SCALE_PORT"))
+            Else
+                Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+                l.Start()
+                port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+                l.Stop()
+            End If
+            IO.File.WriteAllText(weightFile, "1250")
+            Dim exe = IO.Path.GetFullPath(IO.Path.Combine(IO.Path.GetDirectoryName(New Uri(GetType(PlantShippingTests).Assembly.CodeBase).LocalPath),
+                                                          "../../../../../stubs/Scale/bin/Debug/net48/Scale.exe"))
+            scale = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & port & " """ & weightFile & """") With {
+                                  .UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim up As Boolean = False
+            For i = 1 To 40
+                Try
+                    Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                    End Using
+                    up = True
+                    Exit For
+                Catch ex As Net.Sockets.SocketException
+                    Threading.Thread.Sleep(250)
+                End Try
+            Next
+            Assert.True(up, "the scale stand-in did not start: " & exe)
+
+            SaveSetting("eDock", "Settings", "ScaleIntegration", "True")
+            SaveSetting("eDock", "Settings", "FloorScaleID", "1501")
+            f = BulkMain()
+            ' A floor scale pointing at it, in the Settings list as SetUp fills it.
+            Exec("DELETE FROM ScaleSetting WHERE ScaleID = 1501")
+            Exec("INSERT INTO ScaleSetting (ScaleID, ScaleNm, ScaleType, BaudRate, Parity, StopBits, DataBits, IPAddress, IPPort, " &
+                 "StartChar, EndChar, ComPort) VALUES (1501, 'PS FLOOR 15', 'IP', '', '', 0, 0, '127.0.0.1', '" & port & "', '<2STX>', '<13CR>', '')")
+            General.Scale_Fill(f)
+            Assert.Equal(1501, CInt(GFLOORSCALEID))
+            Assert.True(GSCALEINTEGRATION)
+
+            PlantShipping.Properties(f, "1501", "")
+            PlantShipping.Item_Add(f)
+            f.cmdPSItemRead.PerformClick()
+            Assert.Equal(1250, CInt(CnvStgNum(f.txtPSItemWt.Text)))
+            Assert.Equal("1,250", f.txtPSItemNetWt.Text)
+            IO.File.WriteAllText(weightFile, "980")
+            f.cmdPSItemRead.PerformClick()
+            Assert.Equal(980, CInt(CnvStgNum(f.txtPSItemWt.Text)))
+            Assert.Equal("980", f.txtPSItemNetWt.Text)
+        Finally
+            If scale IsNot Nothing AndAlso Not scale.HasExited Then scale.Kill()
+            IO.File.Delete(weightFile)
+            If f IsNot Nothing Then
+                Exec("DELETE FROM ScaleSetting WHERE ScaleID = 1501")
+                f.Dispose()
+            End If
+            SaveSetting("eDock", "Settings", "ScaleIntegration", oldInteg)
+            SaveSetting("eDock", "Settings", "FloorScaleID", oldFloor)
+            SaveSetting("eDock", "Settings", "FloorScaleNm", oldFloorNm)
+            PutBack(oldMode, oldGlobal)
+        End Try
+    End Sub
 End Class
