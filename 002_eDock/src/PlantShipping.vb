@@ -158,6 +158,7 @@ Module PlantShipping
             Dim citms() As Telerik.WinControls.UI.ListViewDataItem
             ReDim Preserve citms(iItemCount)
             f.lvwPSItems.Items.Clear()
+            f.arrShipRemove.Clear()
 
             ' The third result set holds one row per weighed line.
             While dr.Read

@@ -11,11 +11,11 @@ Public Class frmNote
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         Tag = MsgBoxResult.Ok
-        Hide()
+        DialogResult = DialogResult.OK
     End Sub
 
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Tag = MsgBoxResult.Cancel
-        Hide()
+        DialogResult = DialogResult.Cancel
     End Sub
 End Class

@@ -173,6 +173,15 @@ Public Class PlantShippingTests
             Assert.Equal("2,300 LBS", f.lblPSTotalNetWt.Text)
             Assert.Equal(2300, CInt(Scalar("SELECT NetWt FROM BuySell WHERE BuySellNo = '" & no & "'")))
 
+            ' cmdPSItemClose reloads the stored shipment: a removal queued on the old list goes with it.
+            f.lvwPSItems.SelectedItem = f.lvwPSItems.Items(1)
+            PlantShipping.Item_Properties(f, False)
+            f.arrShipRemove.Add(f.DetailID)
+            f.lvwPSItems.Items.Remove(f.lvwPSItems.SelectedItem)
+            PlantShipping.Properties(f, f.ShipID, "")
+            Assert.Empty(f.arrShipRemove)
+            Assert.Equal(2, f.lvwPSItems.Items.Count)
+
             ' The second row taken away as cmdPSItemDelete does after its question, then cmdPSSave.
             f.lvwPSItems.SelectedItem = f.lvwPSItems.Items(1)
             PlantShipping.Item_Properties(f, False)

@@ -342,9 +342,9 @@ INSERT IGNORE INTO SalesOrderDetail (PO_ID, SalesOrderNo, GradeID, UnitType, Pri
 INSERT IGNORE INTO SalesOrderRelease (SalesOrderNo, RelNo, WarehouseID) VALUES
   ('S15-0001', '1', 'WH01'), ('S15-0001', '2', 'WH01'), ('S15-0001', '3', 'WH01'), ('S15-0002', '1', 'WH01');
 INSERT IGNORE INTO BuySell (BuySellNo, OrderType, OrderNo, RelNo, CpID, WarehouseID, COID, CurrencyCd, FxRate, WksStatus,
-  ShippingOK, ShippingDt, Notes, EditStamp, NetWt) VALUES
-  ('1501', 'SHIPPING', 'S15-0001', '1', 'C15-CUST', 'WH01', '01', 'CAD', 0.74, 'W', '(', CURDATE(), '', 1, 38000),
-  ('1503', 'SHIPPING', 'S15-0001', '3', 'C15-CUST', 'WH01', '01', 'CAD', 0.74, 'I', 'S', CURDATE(), '', 1, 0);
+  ShippingOK, ShippingDt, Notes, EditStamp, NetWt, RefEquipNo, RefCarrierID) VALUES
+  ('1501', 'SHIPPING', 'S15-0001', '1', 'C15-CUST', 'WH01', '01', 'CAD', 0.74, 'W', '(', CURDATE(), '', 1, 38000, 'TR-1501', 'CARR01'),
+  ('1503', 'SHIPPING', 'S15-0001', '3', 'C15-CUST', 'WH01', '01', 'CAD', 0.74, 'I', 'S', CURDATE(), '', 1, 0, NULL, NULL);
 INSERT IGNORE INTO WksDetail (DetailID, BuySellNo, GradeID, InvoiceDesc, SWeight, SWeightUOM, SPrice, SPriceUOM, SAmount,
   SCurrencyCd, PWeight, PWeightUOM, Units, UnitType, SPO_ID, SPo, TareWt, TareWtPerUnit) VALUES
   (1501, '1501', 'OCC', 'Old Corrugated Containers', 22000, 'L', 95, 'S', 1045, 'CAD', 22000, 'L', 20, 'BALE', 1501, 'S15-0001', 0, 0),
