@@ -29,8 +29,18 @@ Public Class PlantShippingTests
         Return v
     End Function
 
+    ' A registry setting as it was: its old value, or none when it had none.
+    Private Const Absent As String = "(absent)"
+    Private Shared Sub Restore(section As String, key As String, old As String)
+        If old <> Absent Then
+            SaveSetting("eDock", section, key, old)
+        ElseIf GetSetting("eDock", section, key, Absent) <> Absent Then
+            DeleteSetting("eDock", section, key)
+        End If
+    End Sub
+
     Private Shared Sub PutBack(oldMode As String, oldGlobal As Boolean)
-        SaveSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", oldMode)
+        Restore("Settings", "GEDOCKRECYCLINGMODE", oldMode)
         GEDOCKRECYCLINGMODE = oldGlobal
     End Sub
 
@@ -39,7 +49,7 @@ Public Class PlantShippingTests
     ' release number.
     <Fact>
     Public Sub OrderAndReleaseLoadWithTheirLines()
-        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", ""), oldGlobal = GEDOCKRECYCLINGMODE
+        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", Absent), oldGlobal = GEDOCKRECYCLINGMODE
         Dim f As frmMain = Nothing
         Try
             f = BulkMain()
@@ -84,9 +94,9 @@ Public Class PlantShippingTests
     ' adjustment turned off and saved; a row taken away and the shipment saved.
     <Fact>
     Public Sub ShipmentWithItemsSavesAndLoadsBack()
-        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", ""), oldGlobal = GEDOCKRECYCLINGMODE
-        Dim oldUnit = GetSetting("eDock", "Detail", "UnitType", ""), oldShipUnit = GetSetting("eDock", "DISPATCH_SHIP", "UnitType", "")
-        Dim oldShipWhse = GetSetting("eDock", "DISPATCH_SHIP", "Warehouse", "")
+        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", Absent), oldGlobal = GEDOCKRECYCLINGMODE
+        Dim oldUnit = GetSetting("eDock", "Detail", "UnitType", Absent), oldShipUnit = GetSetting("eDock", "DISPATCH_SHIP", "UnitType", Absent)
+        Dim oldShipWhse = GetSetting("eDock", "DISPATCH_SHIP", "Warehouse", Absent)
         Dim f As frmMain = Nothing
         Try
             f = BulkMain()
@@ -198,9 +208,9 @@ Public Class PlantShippingTests
                 RemoveTestShipment()
                 f.Dispose()
             End If
-            SaveSetting("eDock", "Detail", "UnitType", oldUnit)
-            SaveSetting("eDock", "DISPATCH_SHIP", "UnitType", oldShipUnit)
-            SaveSetting("eDock", "DISPATCH_SHIP", "Warehouse", oldShipWhse)
+            Restore("Detail", "UnitType", oldUnit)
+            Restore("DISPATCH_SHIP", "UnitType", oldShipUnit)
+            Restore("DISPATCH_SHIP", "Warehouse", oldShipWhse)
             PutBack(oldMode, oldGlobal)
         End Try
     End Sub
@@ -210,7 +220,7 @@ Public Class PlantShippingTests
     ' locking a shipment another user holds is refused (CheckLock names the holder, CreateLock fails).
     <Fact>
     Public Sub PromptOrAnotherUsersLockStopsTheLoad()
-        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", ""), oldGlobal = GEDOCKRECYCLINGMODE
+        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", Absent), oldGlobal = GEDOCKRECYCLINGMODE
         Dim f As frmMain = Nothing
         Try
             f = BulkMain()
@@ -250,9 +260,9 @@ Public Class PlantShippingTests
     ' $SCALE_PORT or a free port) gives the item's weight, and the net follows it.
     <Fact>
     Public Sub FloorScaleReadGivesTheItemWeight()
-        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", ""), oldGlobal = GEDOCKRECYCLINGMODE
-        Dim oldInteg = GetSetting("eDock", "Settings", "ScaleIntegration", ""), oldFloor = GetSetting("eDock", "Settings", "FloorScaleID", "")
-        Dim oldFloorNm = GetSetting("eDock", "Settings", "FloorScaleNm", "")
+        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", Absent), oldGlobal = GEDOCKRECYCLINGMODE
+        Dim oldInteg = GetSetting("eDock", "Settings", "ScaleIntegration", Absent), oldFloor = GetSetting("eDock", "Settings", "FloorScaleID", Absent)
+        Dim oldFloorNm = GetSetting("eDock", "Settings", "FloorScaleNm", Absent)
         Dim f As frmMain = Nothing
         Dim scale As Process = Nothing
         Dim weightFile = IO.Path.GetTempFileName()
@@ -311,9 +321,9 @@ Public Class PlantShippingTests
                 Exec("DELETE FROM ScaleSetting WHERE ScaleID = 1501")
                 f.Dispose()
             End If
-            SaveSetting("eDock", "Settings", "ScaleIntegration", oldInteg)
-            SaveSetting("eDock", "Settings", "FloorScaleID", oldFloor)
-            SaveSetting("eDock", "Settings", "FloorScaleNm", oldFloorNm)
+            Restore("Settings", "ScaleIntegration", oldInteg)
+            Restore("Settings", "FloorScaleID", oldFloor)
+            Restore("Settings", "FloorScaleNm", oldFloorNm)
             PutBack(oldMode, oldGlobal)
         End Try
     End Sub
