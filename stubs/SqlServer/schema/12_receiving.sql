@@ -287,7 +287,13 @@ BEGIN
          IFNULL(p.Color, '') AS Color, IFNULL(p.SheetGrain, '') AS SheetGrain, IFNULL(p.Specifications, '') AS Specifications
   FROM PurchaseContractGrade p LEFT JOIN Grade g ON g.GradeID = p.GradeID
   LEFT JOIN PurchaseContract c ON c.PONumber = p.PONumber
-  WHERE p.PONumber = p_PONumber ORDER BY p.PO_ID;
+  WHERE p.PONumber = p_PONumber
+  UNION ALL -- a plant shipment's sales order (15_plant_shipping.sql)
+  SELECT g.Description, d.GradeID, d.PODesc, d.PO_ID, d.UnitType, d.Price, d.PriceUOM,
+         '' AS `Condition`, '' AS Finish, '' AS Color, '' AS SheetGrain, '' AS Specifications
+  FROM SalesOrderDetail d JOIN Grade g ON g.GradeID = d.GradeID
+  WHERE d.SalesOrderNo = p_PONumber
+  ORDER BY PO_ID;
 END//
 
 -- One contract line's product details, by ordinal as the item panel reads them: 0 the unit type's

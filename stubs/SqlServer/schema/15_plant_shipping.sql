@@ -313,17 +313,6 @@ BEGIN
   ORDER BY CreateDt DESC LIMIT 1;
 END//
 
--- Needed here; owned by issue 12 (the lead keeps one copy at merge): the grades of a plant shipment's
--- sales order, as the item's grade list offers them.
-CREATE OR REPLACE PROCEDURE q_eDock_GetContractGrades(p_PONumber VARCHAR(30), p_GradeID VARCHAR(20))
-BEGIN
-  SELECT g.Description, d.GradeID, d.PODesc, d.PO_ID, d.UnitType, d.Price, d.PriceUOM,
-         '' AS `Condition`, '' AS Finish, '' AS Color, '' AS SheetGrain, '' AS Specifications
-  FROM SalesOrderDetail d JOIN Grade g ON g.GradeID = d.GradeID
-  WHERE d.SalesOrderNo = p_PONumber AND (IFNULL(p_GradeID, '') = '' OR d.GradeID = p_GradeID)
-  ORDER BY d.PO_ID;
-END//
-
 DELIMITER ;
 
 -- Seed: customer C15-CUST; sales order S15-0001 in CAD (grades OCC and ONP) with releases 1 (shipment
