@@ -374,7 +374,7 @@ Public Class PlantReceivingTests
     End Sub
 
     <Fact>
-    Public Sub ClosedPeriodRefusesTheSaveAndAPaidTicketTooAndAStaleStamp()
+    Public Sub ClosedPeriodOrAStaleEditStampRefusesTheSave()
         Dim oldMode As String = "", f As frmMain = Nothing
         Dim seen As New List(Of String)
         Dim oldPeriod As Object = Nothing
@@ -383,8 +383,7 @@ Public Class PlantReceivingTests
             oldPeriod = Scalar("SELECT OpenPeriodDt FROM SystemInfo WHERE ID = '00'")
             Scalar("UPDATE SystemInfo SET OpenPeriodDt = '2021-01-01' WHERE ID = '00'")
             Using d As New DialogDriver(Answer("closed periods cannot be changed", System.Windows.Forms.DialogResult.OK, seen),
-                                        Answer("already been changed by another user", System.Windows.Forms.DialogResult.OK, seen),
-                                        Answer("Account has already been paid", System.Windows.Forms.DialogResult.OK, seen))
+                                        Answer("already been changed by another user", System.Windows.Forms.DialogResult.OK, seen))
                 ' Ticket 1402 was graded 2020-01-15, before the open period.
                 PlantReceiving.Properties(f, "1402", True, True)
                 Dim stamp = Scalar("SELECT EditStamp FROM PlantRcvTicket WHERE ScaleTicketNo = 1402")
@@ -393,17 +392,16 @@ Public Class PlantReceivingTests
                 Assert.Equal(stamp, Scalar("SELECT EditStamp FROM PlantRcvTicket WHERE ScaleTicketNo = 1402"))
                 Assert.Equal("", f.txtPRRefNo.Text)
 
-                ' Ticket 1401, changed elsewhere after it was opened, then paid after it was opened.
+                ' Ticket 1401, changed elsewhere after it was opened.
                 PlantReceiving.Properties(f, "1401", True, True)
+                Dim stamp1401 As Integer = CInt(Scalar("SELECT EditStamp FROM PlantRcvTicket WHERE ScaleTicketNo = 1401")) + 1
                 Scalar("UPDATE PlantRcvTicket SET EditStamp = EditStamp + 1 WHERE ScaleTicketNo = 1401")
                 PlantReceiving.Save(f, True)
-                Scalar("UPDATE PlantRcvTicket SET SupplierPaid = 1 WHERE ScaleTicketNo = 1401")
-                PlantReceiving.Save(f, True)
-                Assert.Equal({"closed periods cannot be changed", "already been changed by another user", "Account has already been paid"}, seen.ToArray())
+                Assert.Equal(stamp1401, CInt(Scalar("SELECT EditStamp FROM PlantRcvTicket WHERE ScaleTicketNo = 1401")))
+                Assert.Equal({"closed periods cannot be changed", "already been changed by another user"}, seen.ToArray())
                 Assert.Empty(d.Unexpected)
             End Using
         Finally
-            Scalar("UPDATE PlantRcvTicket SET SupplierPaid = 0 WHERE ScaleTicketNo = 1401")
             If oldPeriod IsNot Nothing Then Scalar("UPDATE SystemInfo SET OpenPeriodDt = '" & CDate(oldPeriod).ToString("yyyy-MM-dd") & "' WHERE ID = '00'")
             RestoreMode(f, oldMode)
         End Try

@@ -77,19 +77,16 @@ CREATE TABLE IF NOT EXISTS DispatchRouteStop (
   PRIMARY KEY (RouteID, StopNo)
 );
 
--- Purchase contracts (PONo) of a supplier's location, valid between two dates, and their price
--- lists (one row per grade and packaging, PPO_ID its key).
-CREATE TABLE IF NOT EXISTS PurchaseContract (
-  PONo VARCHAR(30) NOT NULL PRIMARY KEY,
-  ContractNo VARCHAR(30) NOT NULL, CpID VARCHAR(20) NOT NULL, AddressType VARCHAR(100),
-  COID VARCHAR(10), StartDt DATETIME NOT NULL, EndDt DATETIME NOT NULL,
-  ContractCurrency CHAR(3) NOT NULL DEFAULT '', Description VARCHAR(100)
-);
-CREATE TABLE IF NOT EXISTS POPriceList (
-  PPO_ID INT NOT NULL PRIMARY KEY,
-  PONo VARCHAR(30) NOT NULL, GradeID VARCHAR(20) NOT NULL, UnitType VARCHAR(20) NOT NULL DEFAULT '',
-  Price DOUBLE NOT NULL DEFAULT 0, PriceUOM VARCHAR(5) NOT NULL DEFAULT 'S'
-);
+-- Purchase contracts (issue 12's PurchaseContract / PurchaseContractGrade, shared): a plant
+-- contract also names the supplier's location, department, validity dates, contract number and
+-- currency; its grade rows are its price list (PO_ID the PPO_ID the code reads).
+CREATE TABLE IF NOT EXISTS PurchaseContract (PONumber VARCHAR(30) NOT NULL PRIMARY KEY, VendorID VARCHAR(20), PODesc VARCHAR(100));
+ALTER TABLE PurchaseContract ADD COLUMN IF NOT EXISTS ContractNo VARCHAR(30), ADD COLUMN IF NOT EXISTS AddressType VARCHAR(100),
+  ADD COLUMN IF NOT EXISTS COID VARCHAR(10), ADD COLUMN IF NOT EXISTS StartDt DATETIME NULL, ADD COLUMN IF NOT EXISTS EndDt DATETIME NULL,
+  ADD COLUMN IF NOT EXISTS ContractCurrency CHAR(3) NOT NULL DEFAULT '';
+CREATE TABLE IF NOT EXISTS PurchaseContractGrade (PO_ID INT NOT NULL PRIMARY KEY, PONumber VARCHAR(30) NOT NULL, GradeID VARCHAR(20) NOT NULL, KEY (PONumber));
+ALTER TABLE PurchaseContractGrade ADD COLUMN IF NOT EXISTS UnitType VARCHAR(20), ADD COLUMN IF NOT EXISTS Price DECIMAL(18,6),
+  ADD COLUMN IF NOT EXISTS PriceUOM VARCHAR(5);
 
 -- Shared tables: the worksheet a ticket writes (its invoice date decides a closed period), the
 -- paid flags, and a counterparty's default expense account.
@@ -97,11 +94,13 @@ ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS InvoiceDt DATETIME NULL;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS Approved BOOLEAN NOT NULL DEFAULT 0;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS invoiced BOOLEAN NOT NULL DEFAULT 0;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS ScaleTicketNo INT NULL;
+ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS PaidDt DATETIME NULL;
 CREATE TABLE IF NOT EXISTS WksDetailSoldAs (BuySellNo VARCHAR(20) NOT NULL, GradeID VARCHAR(20), Prct DOUBLE, KEY (BuySellNo));
-CREATE TABLE IF NOT EXISTS WksGLAcctDist (BuySellNo VARCHAR(20) NOT NULL, WksDetailID VARCHAR(20), GLAcct VARCHAR(30), KEY (BuySellNo));
+CREATE TABLE IF NOT EXISTS WksGLAcctDist (DistID INT NOT NULL AUTO_INCREMENT PRIMARY KEY, BuySellNo VARCHAR(20) NOT NULL, KEY (BuySellNo));
 
 -- Trucks and trailers by equipment type (Fill_EquipNo).
-CREATE TABLE IF NOT EXISTS EquipmentNo (EqNum VARCHAR(30) NOT NULL PRIMARY KEY, EqType VARCHAR(30) NOT NULL, WarehouseCpID VARCHAR(20));
+CREATE TABLE IF NOT EXISTS EquipmentNo (EqType VARCHAR(30) NOT NULL, EqNum VARCHAR(30) NOT NULL, PRIMARY KEY (EqType, EqNum));
+ALTER TABLE EquipmentNo ADD COLUMN IF NOT EXISTS WarehouseCpID VARCHAR(20);
 
 DELIMITER //
 
@@ -251,11 +250,11 @@ BEGIN
   -- Worksheets: the ticket's own, and one per route line group; each carries its lines' weight.
   -- They belong to the ticket (ScaleTicketNo), whose warehouse is the ticket's: they have none of
   -- their own, so the serial mode's lists (by warehouse) leave them out.
-  INSERT INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, COID, RefPONo, RefEquipNo, Notes, ScaleTicketNo)
-  SELECT DISTINCT x.BS, 'RECEIVING', x.CpID, x.CpID, p_COID, x.PONo, p_EquipmentNo, p_Notes, v_No
+  INSERT INTO BuySell (BuySellNo, OrderType, OrderNo, CpID, ShipFromID, COID, RefPONo, RefEquipNo, Notes, ScaleTicketNo)
+  SELECT DISTINCT x.BS, 'RECEIVING', NULLIF(x.PONo, ''), x.CpID, x.CpID, p_COID, x.PONo, p_EquipmentNo, p_Notes, v_No
   FROM (SELECT v_BS AS BS, p_CpID AS CpID, p_PONumber AS PONo FROM DUAL WHERE IFNULL(NULLIF(p_ScaleTicketType, ''), '1') = '1'
         UNION SELECT BuySellNo, CpID, PONumber FROM PlantRcvLine WHERE ScaleTicketNo = v_No AND IFNULL(BuySellNo, '') <> '') x
-  ON DUPLICATE KEY UPDATE CpID = VALUES(CpID), ShipFromID = VALUES(ShipFromID), COID = VALUES(COID),
+  ON DUPLICATE KEY UPDATE OrderNo = VALUES(OrderNo), CpID = VALUES(CpID), ShipFromID = VALUES(ShipFromID), COID = VALUES(COID),
     RefPONo = VALUES(RefPONo), RefEquipNo = VALUES(RefEquipNo), Notes = VALUES(Notes), ScaleTicketNo = v_No,
     EditStamp = EditStamp + 1;
   UPDATE BuySell b SET NetWt = (SELECT IFNULL(SUM(l.Weight), 0) FROM PlantRcvLine l WHERE l.BuySellNo = b.BuySellNo AND l.ScaleTicketNo = v_No),
@@ -344,8 +343,8 @@ END//
 CREATE OR REPLACE PROCEDURE q_GetDispatchContract(p_RcvDt VARCHAR(30), p_CpID VARCHAR(20), p_AddressType VARCHAR(100),
   p_COID VARCHAR(10), p_UseExactMatch INT)
 BEGIN
-  SELECT ContractNo, PONo FROM PurchaseContract
-  WHERE CpID = p_CpID AND DATE(IFNULL(NULLIF(p_RcvDt, ''), CURDATE())) BETWEEN DATE(StartDt) AND DATE(EndDt)
+  SELECT IFNULL(ContractNo, PONumber), PONumber FROM PurchaseContract
+  WHERE VendorID = p_CpID AND DATE(IFNULL(NULLIF(p_RcvDt, ''), CURDATE())) BETWEEN DATE(IFNULL(StartDt, '2000-01-01')) AND DATE(IFNULL(EndDt, '2099-12-31'))
     AND (IFNULL(p_COID, '') = '' OR IFNULL(COID, '') IN ('', p_COID))
     AND (IFNULL(AddressType, '') = IFNULL(p_AddressType, '')
          OR (IFNULL(p_UseExactMatch, 0) = 0 AND IFNULL(AddressType, '') = ''))
@@ -355,24 +354,25 @@ END//
 
 CREATE OR REPLACE PROCEDURE q_GetPO(p_PONumber VARCHAR(30))
 BEGIN
-  SELECT PONo, ContractNo, CpID, ContractCurrency FROM PurchaseContract WHERE PONo = p_PONumber;
+  SELECT PONumber, ContractNo, VendorID, ContractCurrency FROM PurchaseContract WHERE PONumber = p_PONumber;
 END//
 
 -- A contract's price for a grade (and packaging when given): ord 3 price, 4 unit, 8 PPO_ID.
 CREATE OR REPLACE PROCEDURE q_GetPOPriceList(p_PONo VARCHAR(30), p_GradeCode VARCHAR(20), p_CommCode VARCHAR(20))
 BEGIN
-  SELECT p.PONo, p.GradeID, p.UnitType, p.Price, p.PriceUOM, g.Description, c.ContractNo, c.CpID, p.PPO_ID
-  FROM POPriceList p JOIN PurchaseContract c ON c.PONo = p.PONo LEFT JOIN Grade g ON g.GradeID = p.GradeID
-  WHERE p.PONo = p_PONo AND p.GradeID = p_GradeCode
-    AND (IFNULL(p_CommCode, '') = '' OR p.UnitType IN ('', p_CommCode))
-  ORDER BY IF(p.UnitType = IFNULL(p_CommCode, ''), 0, 1) LIMIT 1;
+  SELECT p.PONumber, p.GradeID, p.UnitType, p.Price, p.PriceUOM, g.Description, c.ContractNo, c.VendorID, p.PO_ID
+  FROM PurchaseContractGrade p JOIN PurchaseContract c ON c.PONumber = p.PONumber LEFT JOIN Grade g ON g.GradeID = p.GradeID
+  WHERE p.PONumber = p_PONo AND p.GradeID = p_GradeCode
+    AND (IFNULL(p_CommCode, '') = '' OR IFNULL(p.UnitType, '') IN ('', p_CommCode))
+  ORDER BY IF(IFNULL(p.UnitType, '') = IFNULL(p_CommCode, ''), 0, 1) LIMIT 1;
 END//
 
 -- Paid checks: a ticket's supplier / carrier paid (1) or not (0), and a worksheet's payables.
 CREATE OR REPLACE PROCEDURE q_IsScaleTicketSupplierPaid(p_ScaleTicketNo INT, OUT p_ReturnID INT)
 BEGIN
   SELECT IF(SupplierPaid, 1, 0) INTO p_ReturnID FROM PlantRcvTicket WHERE ScaleTicketNo = p_ScaleTicketNo;
-  SET p_ReturnID = IFNULL(p_ReturnID, 0);
+  -- A plant shipping ticket (15_plant_shipping.sql) is paid when its worksheet is.
+  SET p_ReturnID = IF(IFNULL(p_ReturnID, 0) = 1 OR EXISTS (SELECT 1 FROM BuySell WHERE BuySellNo = p_ScaleTicketNo AND PaidDt IS NOT NULL), 1, 0);
 END//
 
 CREATE OR REPLACE PROCEDURE q_IsScaleTicketFreightPaid(p_ScaleTicketNo INT, p_CPID VARCHAR(20), OUT p_ReturnID INT)
@@ -415,16 +415,6 @@ BEGIN
   SELECT 0 AS Contract_Price, '' AS Contract_UOM FROM Grade WHERE GradeID = p_GradeID;
 END//
 
--- Needed here; owned by issue 12 (the lead keeps one copy at merge)
--- A contract's grades for the item grade list: price list rows of the PO.
-CREATE OR REPLACE PROCEDURE q_eDock_GetContractGrades(p_PONumber VARCHAR(30), p_Filter VARCHAR(30))
-BEGIN
-  SELECT g.Description, p.GradeID, c.Description AS PODesc, p.PPO_ID AS PO_ID, p.UnitType, p.Price, p.PriceUOM,
-         '' AS `Condition`, '' AS Finish, '' AS Color, '' AS SheetGrain, '' AS Specifications
-  FROM POPriceList p JOIN PurchaseContract c ON c.PONo = p.PONo LEFT JOIN Grade g ON g.GradeID = p.GradeID
-  WHERE p.PONo = p_PONumber ORDER BY p.PPO_ID;
-END//
-
 DELIMITER ;
 
 -- Seed: supplier S14-SUPP (two locations) with contract PO14-001 and its price list, carrier
@@ -438,9 +428,9 @@ INSERT IGNORE INTO Address (CpID, Type, Address1, City, State, Zip) VALUES
   ('S14-SUPP', 'YARD', '15 Yard St', 'Peoria', 'IL', '61603'),
   ('S14-SUP2', 'MAIN', '16 Depot Ave', 'Bloomington', 'IL', '61701');
 INSERT IGNORE INTO Grade (GradeID, Description) VALUES ('G14-SOP', 'Sorted Office Paper 14');
-INSERT IGNORE INTO PurchaseContract (PONo, ContractNo, CpID, AddressType, COID, StartDt, EndDt, ContractCurrency, Description) VALUES
-  ('PO14-001', 'K14-001', 'S14-SUPP', 'MAIN', '01', '2020-01-01', '2099-12-31', 'USD', 'Supplier 14 paper');
-INSERT IGNORE INTO POPriceList (PPO_ID, PONo, GradeID, UnitType, Price, PriceUOM) VALUES
+INSERT IGNORE INTO PurchaseContract (PONumber, VendorID, PODesc, ContractNo, AddressType, COID, StartDt, EndDt, ContractCurrency) VALUES
+  ('PO14-001', 'S14-SUPP', 'Supplier 14 paper', 'K14-001', 'MAIN', '01', '2020-01-01', '2099-12-31', 'USD');
+INSERT IGNORE INTO PurchaseContractGrade (PO_ID, PONumber, GradeID, UnitType, Price, PriceUOM) VALUES
   (1401, 'PO14-001', 'OCC', 'BALE', 85, 'S'), (1402, 'PO14-001', 'ONP', 'BALE', 60, 'S'), (1403, 'PO14-001', 'G14-SOP', '', 140, 'S');
 INSERT IGNORE INTO DispatchJob (JobNo, CarrierID, Qty, COID, CpID, TransDt, PPO_ID, JobDt, GradeID, DriverID, EquipType,
   Equipment, EquipNo, LocationID, TruckNo, OrigRqstRef, AssignedScaleTicketNo) VALUES
@@ -461,8 +451,8 @@ INSERT IGNORE INTO PlantRcvLine (DetailID, ScaleTicketNo, SeqNo, BuySellNo, Allo
   Amount, PONumber, POID, Units, UnitType, GradeID, GradeDesc, Weight, UserID) VALUES
   (1400, 1400, 1, 'PR1400', 0, 'S14-SUPP', 'MAIN', 85, 'S', 850, 'PO14-001', 1401, 20, 'BALE', 'OCC', 'Old Corrugated Containers', 20000, 'admin'),
   (1401, 1400, 2, 'PR1400', 0, 'S14-SUPP', 'MAIN', 60, 'S', 300, 'PO14-001', 1402, 10, 'BALE', 'ONP', 'Old Newsprint', 10000, 'admin');
-INSERT IGNORE INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, COID, RefPONo, RefEquipNo, Notes, NetWt, ScaleTicketNo) VALUES
-  ('PR1400', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 'TR-1403', 'Seed ticket of issue 14', 30000, 1400);
+INSERT IGNORE INTO BuySell (BuySellNo, OrderType, OrderNo, CpID, ShipFromID, COID, RefPONo, RefEquipNo, Notes, NetWt, ScaleTicketNo) VALUES
+  ('PR1400', 'RECEIVING', 'PO14-001', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 'TR-1403', 'Seed ticket of issue 14', 30000, 1400);
 -- Ticket 1499 (COMPLETED, one item) holds job 1402 and route 1452, so they show as linked elsewhere.
 INSERT IGNORE INTO PlantRcvTicket (ScaleTicketNo, ScaleTicketType, Status, COID, ReceiveDtTm, UserID, CpID, CpLocation,
   DispatchJobNo, WarehouseNm, GrossWt, TareWt, NetWt, WeightUOM, BuySellNo) VALUES
@@ -481,8 +471,8 @@ INSERT IGNORE INTO PlantRcvLine (DetailID, ScaleTicketNo, SeqNo, BuySellNo, CpID
   PONumber, POID, Units, UnitType, GradeID, GradeDesc, Weight, UserID) VALUES
   (1402, 1401, 1, 'PR1401', 'S14-SUPP', 'MAIN', 85, 'S', 850, 'PO14-001', 1401, 20, 'BALE', 'OCC', 'Old Corrugated Containers', 20000, 'admin'),
   (1403, 1402, 1, 'PR1402', 'S14-SUPP', 'MAIN', 60, 'S', 600, 'PO14-001', 1402, 20, 'BALE', 'ONP', 'Old Newsprint', 20000, 'admin');
-INSERT IGNORE INTO BuySell (BuySellNo, OrderType, CpID, ShipFromID, COID, RefPONo, NetWt, ShippingOK, InvoiceDt, ScaleTicketNo) VALUES
-  ('PR1401', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 20000, '(', NULL, 1401),
-  ('PR1402', 'RECEIVING', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 20000, 'G', '2020-01-15', 1402);
-INSERT IGNORE INTO EquipmentNo (EqNum, EqType, WarehouseCpID) VALUES
-  ('TR-1401', 'Trailer', 'WH01'), ('TR-1402', 'Trailer', 'WH01'), ('TR-1403', 'Trailer', 'WH01');
+INSERT IGNORE INTO BuySell (BuySellNo, OrderType, OrderNo, CpID, ShipFromID, COID, RefPONo, NetWt, ShippingOK, InvoiceDt, ScaleTicketNo) VALUES
+  ('PR1401', 'RECEIVING', 'PO14-001', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 20000, '(', NULL, 1401),
+  ('PR1402', 'RECEIVING', 'PO14-001', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 20000, 'G', '2020-01-15', 1402);
+INSERT IGNORE INTO EquipmentNo (EqType, EqNum, WarehouseCpID) VALUES
+  ('Trailer', 'TR-1401', 'WH01'), ('Trailer', 'TR-1402', 'WH01'), ('Trailer', 'TR-1403', 'WH01');
