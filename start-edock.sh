@@ -2,7 +2,8 @@
 # Starts eDock with every stand-in it needs: MariaDB and the SQL Server stand-in
 # (stubs/SqlServer/db.sh), the scale stand-in (stubs/Scale) on 127.0.0.1:5001 (or $SCALE_PORT) with the
 # weight read from ~/.edock/scale-weight (or $EDOCK_SCALE_WEIGHT), a printer if the machine has none
-# (stubs/printer.sh), then eDock under Mono on the current display ($DISPLAY).
+# (stubs/printer.sh), the on-screen keyboard stand-in (stubs/osk) as osk.exe in eDock's folder, where
+# Process.Start("osk.exe") finds it, then eDock under Mono on the current display ($DISPLAY).
 # The database side and the scale are stopped again when eDock ends.
 set -euo pipefail
 cd "$(dirname "$0")"
@@ -10,6 +11,8 @@ root=$(pwd)
 dotnet build 002_eDock/src/eDock.vbproj -v q -nologo > /dev/null
 dotnet build stubs/SqlServer/SqlServer.vbproj -v q -nologo > /dev/null
 dotnet build stubs/Scale/Scale.vbproj -v q -nologo > /dev/null
+dotnet build stubs/osk/osk.vbproj -v q -nologo > /dev/null
+cp stubs/osk/bin/Debug/net48/osk.exe 002_eDock/src/bin/Debug/net48/
 bash stubs/SqlServer/db.sh start
 weight=${EDOCK_SCALE_WEIGHT:-$HOME/.edock/scale-weight}
 mkdir -p "$(dirname "$weight")"

@@ -70,6 +70,7 @@ Partial Module General
             pf.lvwScale.Items.Clear()
             pf.cboTruckScale.cb.Items.Clear()
             pf.cboFloorScale.cb.Items.Clear()
+            pf.cboTruckScaleReceiving.cb.Items.Clear()
 
             Dim dr As SqlDataReader
             Dim varScaleNm, varScaleType As String
@@ -392,8 +393,8 @@ Partial Module General
                         & vbTab & varScaleStopbits & vbTab & varScaleDataBits & vbTab & varIPAddress _
                         & vbTab & varIPPort & vbTab & varStartingCharacter & vbTab & varEndingCharacter _
                         & vbTab & varScaleID & vbTab & varComPort
-            pf.cboTruckScale.cb.Items.Add(varScaleID & Space(200) & vbTab & varScaleNm)
-            pf.cboFloorScale.cb.Items.Add(varScaleID & Space(200) & vbTab & varScaleNm)
+            pf.cboTruckScale.cb.Items.Add(varScaleNm & Space(200) & vbTab & varScaleID)
+            pf.cboFloorScale.cb.Items.Add(varScaleNm & Space(200) & vbTab & varScaleID)
 
         Catch ex As Exception
             ErrorHandler("General", "Scale_Add", "", 1, ex)

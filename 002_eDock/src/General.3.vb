@@ -597,7 +597,19 @@ exitfunction:
 
     End Sub
 
+    ''' <summary>
+    ''' Ends the on-screen keyboard that LaunchOSK or a text box started, if one runs, and forgets
+    ''' it, so the next LaunchOSK starts a new one.
+    ''' </summary>
     Public Sub CloseOSK()
+        Try
+            If oskProcess Is Nothing Then Exit Sub
+            If Not oskProcess.HasExited Then oskProcess.Kill()
+            oskProcess.Close()
+            oskProcess = Nothing
+        Catch ex As Exception
+            ErrorHandler("General", "CloseOSK", ex.Message, 1, ex)
+        End Try
     End Sub
 
     Public Function GetSystemCurrency() As String

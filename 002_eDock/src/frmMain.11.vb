@@ -275,9 +275,8 @@ Partial Public Class frmMain
             If chkDisableClear.Checked Then
                 cmdClearList.Enabled = False
             End If
-            ' This saves the button's enabled state, which is the inverse of the checkbox. When
-            ' the box is checked, "False" is stored under DisableClear.
-            SaveSetting("eDock", "Settings", "DisableClear", CStr(cmdClearList.Enabled))
+            ' DisableClear holds the checkbox, as the start-up reads it: "True" disables the button.
+            SaveSetting("eDock", "Settings", "DisableClear", CStr(Not cmdClearList.Enabled))
         Catch ex As Exception
             ErrorHandler("chkDisableClear_Clicked", "Receiving Clear Button Enabled", ex.Message, 1, ex)
         End Try
