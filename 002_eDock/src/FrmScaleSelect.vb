@@ -60,7 +60,7 @@ Public Class FrmScaleSelect
         End If
 
         pf.lblScale.Text = Trim(GetField(cboScaleReceivingSelect.Text, 1, vbTab))
-        Me.Hide()
+        Me.Close()
 
     End Sub
 

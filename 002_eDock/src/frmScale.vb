@@ -19,11 +19,11 @@ Public Class frmScale
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         Tag = MsgBoxResult.Ok
-        Hide()
+        Close()
     End Sub
 
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         Tag = MsgBoxResult.Cancel
-        Hide()
+        Close()
     End Sub
 End Class
