@@ -109,17 +109,19 @@ BEGIN
 END//
 
 -- Needed here; owned by issue 14 (the lead keeps one copy at merge)
+-- (IF NOT EXISTS: the owner's copy, from an earlier file, is kept.)
 -- A counterparty's locations: type (shown), number, city, state, zip.
-CREATE OR REPLACE PROCEDURE q_GetAddress(p_CpID VARCHAR(20), p_Inactive VARCHAR(1))
+CREATE PROCEDURE IF NOT EXISTS q_GetAddress(p_CpID VARCHAR(20), p_Inactive VARCHAR(1))
 BEGIN
   SELECT Type, ROW_NUMBER() OVER (ORDER BY Type) AS AddressNo, City, State, Zip
   FROM Address WHERE CpID = p_CpID ORDER BY Type;
 END//
 
 -- Needed here; owned by issue 14 (the lead keeps one copy at merge)
+-- (IF NOT EXISTS: the owner's copy, from an earlier file, is kept.)
 -- The purchase order (number, PO) of a supplier's location open on a date; with p_UseExactMatch 0
 -- an order of the supplier without a location also fits. (Staging.FillPO, which no code calls.)
-CREATE OR REPLACE PROCEDURE q_GetDispatchContract(p_RcvDt VARCHAR(30), p_CpID VARCHAR(20), p_AddressType VARCHAR(100),
+CREATE PROCEDURE IF NOT EXISTS q_GetDispatchContract(p_RcvDt VARCHAR(30), p_CpID VARCHAR(20), p_AddressType VARCHAR(100),
   p_COID VARCHAR(10), p_UseExactMatch INT)
 BEGIN
   SELECT OrderNo AS ContractNo, OrderNo AS PONo FROM TradeOrder
