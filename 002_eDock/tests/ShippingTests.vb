@@ -69,20 +69,25 @@ Public Class ShippingTests
         End Try
     End Sub
 
-    ' Jobs 3 and 5: a lot picked by its number and one by its serial are saved onto the ticket; a
-    ' removed item (as Item_Delete leaves it for Save) goes back to stock.
+    ' Jobs 3 and 5: a lot picked by its number (Pick Item's dialog) and one by its serial (the
+    ' scanner's list, serial search) are saved onto the ticket; a removed item (as Item_Delete leaves
+    ' it for Save) goes back to stock.
     <Fact>
     Public Sub LotAndSerialPickedThenOneRemoved()
         Dim f = TestSession.LoggedOnMain()
+        Dim searchItemNo = GSEARCHITEMNO
         Try
             PutBackSeed()
             Shipping.Properties(f, Ticket)
-            Shipping.Item_InsertLotNo(f, "L13-0051", True)
-            Shipping.Item_InsertLotNo(f, "S13-0052", False)
+            GSEARCHITEMNO = True
+            Shipping.Item_AddByLotNoForm(f, "L13-0051")
+            Assert.Equal({"L13-0051"}, Lots(f))
+            Assert.True(f.SavedShip)
+            GSEARCHITEMNO = False
+            Shipping.Item_AddLotNoList(f, {"S13-0052", ""})
+            GSEARCHITEMNO = searchItemNo
             Assert.Equal({"L13-0051", "L13-0052"}, Lots(f))
             Assert.Equal("3", f.txtShipUnits.Text)
-            Assert.False(f.SavedShip)
-            Shipping.Save(f)
 
             Shipping.Properties(f, Ticket)
             Assert.Equal({"L13-0051", "L13-0052"}, Lots(f))
@@ -105,6 +110,7 @@ Public Class ShippingTests
             Assert.Equal({"L13-0052"}, Lots(f))
             Assert.Equal("", Sql("SELECT PackingSlipNo FROM Inventory WHERE LotNo = 'L13-0051'"))
         Finally
+            GSEARCHITEMNO = searchItemNo
             PutBackSeed()
             f.Dispose()
         End Try
@@ -202,6 +208,56 @@ Public Class ShippingTests
             If cn.State = ConnectionState.Open Then cn.Close()
             PutBackSeed()
             lk.Dispose()
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' Job 2: gross and tare read from the truck scale (the scale stand-in on $SCALE_PORT, a scale row
+    ' of this test pointing at it) by the Gross and Tare buttons, then saved with their times.
+    <Fact>
+    Public Sub TruckWeighedOnTheScaleStandIn()
+        Dim f = TestSession.LoggedOnMain()
+        Dim port = If(Environ("SCALE_PORT") <> "", Environ("SCALE_PORT"), "5013")
+        Dim weightFile = IO.Path.GetTempFileName()
+        Dim dir = New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not IO.File.Exists(IO.Path.Combine(dir.FullName, "stubs/Scale/bin/Debug/net48/Scale.exe"))
+            dir = dir.Parent
+        End While
+        Dim scale = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono",
+            """" & IO.Path.Combine(dir.FullName, "stubs/Scale/bin/Debug/net48/Scale.exe") & """ " & port & " """ & weightFile & """") With {.UseShellExecute = False})
+        Dim truckScale = GTRUCKSCALEID, integration = GSCALEINTEGRATION
+        Try
+            PutBackSeed()
+            Sql("INSERT INTO ScaleSetting (ScaleID, ScaleNm, ScaleType, IPAddress, IPPort, StartChar, EndChar) " &
+                "VALUES (1350, 'T13 TRUCK', 'IP', '127.0.0.1', '" & port & "', '<2STX>', '<13CR>')")
+            Scale_Fill(f)
+            GTRUCKSCALEID = 1350
+            GSCALEINTEGRATION = True
+            Shipping.Properties(f, Ticket)
+            Threading.Thread.Sleep(1000)
+            Dim click = GetType(frmMain).GetMethod("cmdShipGross_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+            IO.File.WriteAllText(weightFile, "31500")
+            click.Invoke(f, {f.cmdShipGross, EventArgs.Empty})
+            IO.File.WriteAllText(weightFile, "12250")
+            click.Invoke(f, {f.cmdShipTare, EventArgs.Empty})
+            Assert.Equal(31500, CnvStgNum(f.txtShipGross.Text))
+            Assert.Equal(12250, CnvStgNum(f.txtShipTare.Text))
+            Assert.Equal(19250, CnvStgNum(f.txtShipNet.Text))
+            Assert.True(f.GrossDtShip.HasValue And f.TareDtShip.HasValue)
+            Assert.False(f.SavedShip)
+
+            Shipping.Save(f)
+            Shipping.Properties(f, Ticket)
+            Assert.Equal(19250, CnvStgNum(f.txtShipNet.Text))
+            Assert.Equal(Date.Today, f.GrossDtShip.Value.Date)
+            Assert.Equal(Date.Today, f.TareDtShip.Value.Date)
+        Finally
+            GTRUCKSCALEID = truckScale : GSCALEINTEGRATION = integration
+            Sql("DELETE FROM ScaleSetting WHERE ScaleID = 1350")
+            If Not scale.HasExited Then scale.Kill()
+            IO.File.Delete(weightFile)
+            PutBackSeed()
             f.Dispose()
         End Try
     End Sub
