@@ -1,7 +1,7 @@
 Imports Xunit
 
-' The Staging tab against the stand-in: supplier S17-TEST with purchase order PO17-050 (two lines),
-' customer C17-TEST with sales order SO17-050 (lots L17-0051/2) of schema/17_staging.sql. Each test
+' The Staging tab against the stand-in: supplier S17-TEST with purchase order PO17-050 (two grades),
+' customer C17-TEST with sales order SO17-050 (lots L17-0051/2 reserved) of schema/17_staging.sql. Each test
 ' removes the worksheets it made and puts the lots back in stock.
 Public Class StagingTests
 
@@ -77,21 +77,27 @@ Public Class StagingTests
         End Try
     End Sub
 
-    ' A receiving worksheet made from purchase order PO17-050 holds the order and its two lines
-    ' (grade, packaging, units, weight, price), and is in the Open Tickets list.
+    ' A receiving worksheet made from purchase order PO17-050 by CREATE opens on the Receiving tab with
+    ' the order and its two grades (contract line and price), and is in the Open Tickets list.
     <Fact>
-    Public Sub ReceivingWorksheetFromPurchaseOrderHoldsItsLines()
+    Public Sub ReceivingWorksheetFromPurchaseOrderOpensWithItsLines()
         Dim f = TestSession.LoggedOnMain()
         Try
             PutBack()
             Choose(f, "RECEIVING", "S17-TEST", "")
             Assert.Equal(",PO17-050", Orders(f))           ' a blank entry first: receiving may have no order
             f.cboOrderNo.SelectedIndex = 1
-            Dim ticket = CStr(Staging.Save(f))               ' as CREATE does before it opens the ticket
-            Assert.False(String.IsNullOrEmpty(ticket))
+            f.cmdCreateWks.PerformClick()
 
-            Assert.Equal("RECEIVING|PO17-050|MAIN|WH01|W", Sql("SELECT CONCAT_WS('|', OrderType, OrderNo, CpLocation, WarehouseID, WksStatus) FROM BuySell WHERE BuySellNo = '" & ticket & "'"))
-            Assert.Equal("OCC/BALE/5/6000/90;ONP/BALE/3/3300/55", Sql("SELECT GROUP_CONCAT(CONCAT_WS('/', GradeID, UnitType, Units, CAST(PWeight AS INT), CAST(PPrice AS INT)) ORDER BY DetailID SEPARATOR ';') FROM WksDetail WHERE BuySellNo = '" & ticket & "'"))
+            Dim ticket = f.ID
+            Assert.False(String.IsNullOrEmpty(ticket))
+            Assert.Equal("NEW", f.cmdCreateWks.Text)
+            Assert.Equal(ticket, f.lblLoadNo.Text)
+            Assert.Equal("Staging Test Supplier 17", f.txtSupplier.Text)
+            Assert.Equal("PO17-050", f.txtOrderNo.Text)
+            Assert.Equal({"OCC", "ONP"}, f.lvwItems.Items.Select(Function(li) GetField(li.Tag, 3, vbTab)).ToArray())
+            Assert.Equal("PO17-050/1751/90;PO17-050/1752/55", Sql("SELECT GROUP_CONCAT(CONCAT_WS('/', PPO, PPO_ID, CAST(PPrice AS INT)) ORDER BY DetailID SEPARATOR ';') FROM WksDetail WHERE BuySellNo = '" & ticket & "'"))
+            Assert.Equal("MAIN|WH01", Sql("SELECT CONCAT_WS('|', CpLocation, WarehouseID) FROM BuySell WHERE BuySellNo = '" & ticket & "'"))
             Assert.True(InOpenList(f, ticket))
         Finally
             PutBack()
