@@ -290,6 +290,19 @@ BEGIN
       AND (IFNULL(p_ToDate, '') = '' OR b.CreateDt < DATE_ADD(p_ToDate, INTERVAL 1 DAY))
       AND (IFNULL(p_OrderNo, '') = '' OR b.OrderNo = p_OrderNo)
       AND NOT (p_Recycling = 1 AND b.OrderType = 'RECEIVING') -- bulk mode: receiving rows are plant receiving tickets
+    UNION ALL -- bulk mode: open plant receiving tickets (14_plant_receiving.sql), opened by their ticket number
+    SELECT p.ScaleTicketNo, p.ReceiveDtTm, p.CpID, c.CompanyNm, a.City, IFNULL(p.TruckNo, ''), p.PONumber, 'RECEIVING',
+           IFNULL(p.RefNo, ''), IFNULL(p.EquipmentNo, ''), IFNULL(p.PONumber, ''), eDock_TicketImageCount(p.ScaleTicketNo),
+           CASE p.Status WHEN 'COMPLETED' THEN 'Completed' WHEN 'GRADED' THEN 'Graded' ELSE 'Open' END
+    FROM PlantRcvTicket p
+    LEFT JOIN Counterparty c ON c.CpID = p.CpID
+    LEFT JOIN Address a ON a.CpID = p.CpID AND a.Type = p.CpLocation
+    WHERE p_Recycling = 1 AND p.Status <> 'POSTED'
+      AND IFNULL(p_Type, '') IN ('', 'RECEIVING')
+      AND (IFNULL(p_Warehouse, '') = '' OR p.WarehouseNm = p_Warehouse)
+      AND (IFNULL(p_FromDate, '') = '' OR p.ReceiveDtTm >= p_FromDate)
+      AND (IFNULL(p_ToDate, '') = '' OR p.ReceiveDtTm < DATE_ADD(p_ToDate, INTERVAL 1 DAY))
+      AND (IFNULL(p_OrderNo, '') = '' OR p.PONumber = p_OrderNo)
   ) t
   WHERE INSTR(IFNULL(p_QueryBegin, ''), Status) > 0
   ORDER BY LoadNo;

@@ -14,6 +14,10 @@ BEGIN
     SELECT b.BuySellNo, b.OrderType, IFNULL(w.Type, '') AS Warehouse, b.WksStatus
     FROM BuySell b LEFT JOIN Address w ON w.CpID = '(INV)' AND w.WarehouseID = b.WarehouseID
     WHERE b.BuySellNo = TRIM(p_Search) AND (IFNULL(p_Recycling, '0') <> '1' OR b.OrderType = 'SHIPPING');
+  ELSEIF IFNULL(p_Recycling, '0') = '1' AND EXISTS (SELECT 1 FROM PlantRcvTicket WHERE ScaleTicketNo = TRIM(p_Search)) THEN
+    -- bulk mode: a plant receiving ticket (14_plant_receiving.sql); 'W' while it is not posted
+    SELECT ScaleTicketNo, 'RECEIVING', IFNULL(WarehouseNm, ''), IF(Status = 'POSTED', 'P', 'W')
+    FROM PlantRcvTicket WHERE ScaleTicketNo = TRIM(p_Search);
   ELSE
     SELECT 'No Results' AS BuySellNo, '' AS OrderType, '' AS Warehouse, '' AS WksStatus;
   END IF;

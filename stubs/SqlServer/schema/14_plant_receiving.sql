@@ -380,11 +380,15 @@ BEGIN
   SELECT IF(FreightPaid, 1, 0) INTO p_ReturnID FROM PlantRcvTicket
   WHERE ScaleTicketNo = p_ScaleTicketNo AND (IFNULL(p_CPID, '') = '' OR IFNULL(CarrierID, '') = p_CPID);
   SET p_ReturnID = IFNULL(p_ReturnID, 0);
+  IF p_ReturnID = 0 THEN CALL q_IsCarrierPaid(p_ScaleTicketNo, p_CPID, p_ReturnID); END IF; -- a plant shipment's delivery
 END//
 
 CREATE OR REPLACE PROCEDURE q_CheckPayableXP(p_iBuySellNo VARCHAR(20), p_iItemID INT, OUT p_ReturnID INT)
 BEGIN
-  SELECT COUNT(*) INTO p_ReturnID FROM BuySell WHERE BuySellNo = p_iBuySellNo AND invoiced = 1;
+  -- SELECT ... INTO reads without locking (it runs on a second connection inside the shipping save).
+  SELECT IF(EXISTS (SELECT 1 FROM BuySell WHERE BuySellNo = p_iBuySellNo AND invoiced = 1)
+            OR EXISTS (SELECT 1 FROM WKSDelivery WHERE BuySellNo = p_iBuySellNo AND ItemID = p_iItemID
+                       AND (IFNULL(PayableNo, '') <> '' OR PaidDt IS NOT NULL)), 1, 0) INTO p_ReturnID;
 END//
 
 CREATE OR REPLACE PROCEDURE q_CheckPostedPayables(p_BuySellNo VARCHAR(20), OUT p_ReturnID INT)

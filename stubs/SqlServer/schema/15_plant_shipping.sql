@@ -97,15 +97,6 @@ ALTER TABLE WksDetail ADD COLUMN IF NOT EXISTS GradeID VARCHAR(20), ADD COLUMN I
   ADD COLUMN IF NOT EXISTS LinearLen DECIMAL(18,4), ADD COLUMN IF NOT EXISTS LengthUOM VARCHAR(5);
 ALTER TABLE Grade ADD COLUMN IF NOT EXISTS GLAcct VARCHAR(30); -- sales GL account of a grade
 
--- Needed here; owned by issue 14 (the lead keeps one copy at merge): trucks/trailers by equipment
--- type, read when SetUp fills the plant receiving equipment type in bulk mode (Fill_EquipNo).
-CREATE TABLE IF NOT EXISTS EquipmentNo (
-  EqType VARCHAR(30) NOT NULL,
-  EqNum VARCHAR(30) NOT NULL,
-  PRIMARY KEY (EqType, EqNum)
-);
-ALTER TABLE EquipmentNo ADD COLUMN IF NOT EXISTS WarehouseCpID VARCHAR(20);
-
 DELIMITER //
 
 -- Opens a plant shipment: p_BuySellNo is a shipment number or a sales order number; p_RelNo a release
@@ -263,54 +254,6 @@ BEGIN
   SET p_ReturnID = IF(EXISTS (SELECT 1 FROM WKSDelivery w LEFT JOIN Counterparty c ON c.CpID = w.VendorID
                               WHERE w.BuySellNo = p_BuySellNo AND w.PaidDt IS NOT NULL
                                 AND (w.VendorID = p_CPID OR c.CompanyNm = p_CPID OR w.InvoiceDesc = p_CPID)), 1, 0);
-END//
-
--- Needed here; owned by issue 14 (the lead keeps one copy at merge)
-CREATE OR REPLACE PROCEDURE q_IsScaleTicketSupplierPaid(p_ScaleTicketNo INT, OUT p_ReturnID INT)
-BEGIN
-  SET p_ReturnID = IF(EXISTS (SELECT 1 FROM BuySell WHERE BuySellNo = p_ScaleTicketNo AND PaidDt IS NOT NULL), 1, 0);
-END//
-
-CREATE OR REPLACE PROCEDURE q_IsScaleTicketFreightPaid(p_ScaleTicketNo INT, p_CPID VARCHAR(100), OUT p_ReturnID INT)
-BEGIN
-  CALL q_IsCarrierPaid(p_ScaleTicketNo, p_CPID, p_ReturnID);
-END//
-
--- 1 when the delivery row already has a payable (its amounts then stay as they are).
-CREATE OR REPLACE PROCEDURE q_CheckPayableXP(p_iBuySellNo VARCHAR(20), p_iItemID INT, OUT p_ReturnID INT)
-BEGIN
-  SET p_ReturnID = IF(EXISTS (SELECT 1 FROM WKSDelivery WHERE BuySellNo = p_iBuySellNo AND ItemID = p_iItemID
-                              AND (IFNULL(PayableNo, '') <> '' OR PaidDt IS NOT NULL)), 1, 0);
-END//
-
--- A counterparty by id: (id, name, department).
-CREATE OR REPLACE PROCEDURE q_GetBWCounterparty(p_Key VARCHAR(20))
-BEGIN
-  SELECT CpID, CompanyNm, COID FROM Counterparty WHERE CpID = p_Key;
-END//
-
--- A counterparty's expense account: (code, GL account, description).
-CREATE OR REPLACE PROCEDURE q_GetBWCpExpAC(p_Key VARCHAR(20))
-BEGIN
-  SELECT CpID, GLAcct, CONCAT(CompanyNm, ' freight') FROM Counterparty WHERE CpID = p_Key AND IFNULL(GLAcct, '') <> '';
-END//
-
--- A counterparty's locations: [0] name, [1] number, [2] street, [4] city (SetUp fills the plant
--- receiving location from the account chosen).
-CREATE OR REPLACE PROCEDURE q_GetAddress(p_CpID VARCHAR(20), p_Route VARCHAR(1))
-BEGIN
-  SELECT Type AS Location, 0 AS AddressNo, Address1, State, City FROM Address WHERE CpID = p_CpID ORDER BY Type;
-END//
-
--- The purchase contract of a supplier's location on a date: (contract, order number), here the
--- order of the supplier's latest receiving worksheet up to that date (SetUp looks it up in bulk mode).
-CREATE OR REPLACE PROCEDURE q_GetDispatchContract(p_RcvDt VARCHAR(30), p_CpID VARCHAR(20), p_AddressType VARCHAR(100),
-  p_COID VARCHAR(10), p_UseExactMatch INT)
-BEGIN
-  SELECT CpID AS CntrctNo, OrderNo AS PONo FROM BuySell
-  WHERE OrderType = 'RECEIVING' AND CpID = p_CpID AND IFNULL(OrderNo, '') <> ''
-    AND (IFNULL(p_COID, '') = '' OR COID = p_COID) AND CreateDt < DATE_ADD(IFNULL(p_RcvDt, NOW()), INTERVAL 1 DAY)
-  ORDER BY CreateDt DESC LIMIT 1;
 END//
 
 DELIMITER ;

@@ -98,24 +98,6 @@ BEGIN
   END IF;
 END//
 
--- Needed here; owned by issue 14 (the lead keeps one copy at merge)
--- (IF NOT EXISTS: the owner's copy, from an earlier file, is kept.)
--- A counterparty's locations: type (shown), number, city, state, zip.
-CREATE PROCEDURE IF NOT EXISTS q_GetAddress(p_CpID VARCHAR(20), p_Inactive VARCHAR(1))
-BEGIN
-  SELECT Type, ROW_NUMBER() OVER (ORDER BY Type) AS AddressNo, City, State, Zip
-  FROM Address WHERE CpID = p_CpID ORDER BY Type;
-END//
-
--- Needed here; owned by issue 14 (the lead keeps one copy at merge)
--- (IF NOT EXISTS: the owner's copy, from an earlier file, is kept.)
--- The purchase contract (number, PO) of a supplier (Staging.FillPO, which no code calls).
-CREATE PROCEDURE IF NOT EXISTS q_GetDispatchContract(p_RcvDt VARCHAR(30), p_CpID VARCHAR(20), p_AddressType VARCHAR(100),
-  p_COID VARCHAR(10), p_UseExactMatch INT)
-BEGIN
-  SELECT PONumber AS ContractNo, PONumber AS PONo FROM PurchaseContract WHERE VendorID = p_CpID ORDER BY PONumber LIMIT 1;
-END//
-
 DELIMITER ;
 
 -- Seed: worksheet numbers of staged worksheets start after 20000 (clear of every seed range).
