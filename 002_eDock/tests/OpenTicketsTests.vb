@@ -126,6 +126,75 @@ Public Class OpenTicketsTests
         End Try
     End Sub
 
+    ' A row of lvwOpen as Fill_OpenLoads left it, selected and clicked as the user does.
+    Private Shared Sub ClickRow(f As frmMain, id As String)
+        Dim row = f.lvwOpen.Items.FirstOrDefault(Function(it) GetField(it.Tag, 1, vbTab) = id)
+        Assert.True(row IsNot Nothing, id & " is not in the list")
+        f.lvwOpen.SelectedItem = row
+        ' ItemMouseClick as the list raises it on a mouse click (every handler frmMain joins to it).
+        Dim handlers = CType(GetType(Telerik.WinControls.UI.RadListView).GetField("ItemMouseClickEvent",
+            Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f.lvwOpen), [Delegate])
+        handlers.DynamicInvoke(f.lvwOpen, New Telerik.WinControls.UI.ListViewItemEventArgs(row))
+    End Sub
+
+    <Fact>
+    Public Sub RowClickOpensEachKindOfTicketWithItsHeaderAndItems()
+        Dim saved = SaveFilters()
+        Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", Missing)
+        Dim f As frmMain = Nothing
+        Try
+            ' Serial mode: receiving 1200 and shipping 1301 of 12_receiving.sql / 13_shipping.sql.
+            SaveSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", "0")
+            f = OpenMain(Sub() SetFilters("ALL", True, True, True, True))
+            Assert.False(GEDOCKRECYCLINGMODE)
+            f.cmdOpenRefresh.PerformClick()
+            ClickRow(f, "1200")
+            Assert.Equal("EDOCK - RECEIVING", f.Text)
+            Assert.Equal("1200", f.ID)
+            Assert.Equal("OPEN", f.cboStatus.Text)
+            Assert.Equal("Demo Carrier", f.cboCarrier.Text)
+            ' Its two item lines (WksDetail 1200 and 1201).
+            Assert.Equal({"1200", "1201"}, f.lvwItems.Items.Select(Function(li) GetField(li.Tag, 1, vbTab)).ToArray())
+            ClickRow(f, "1301")
+            Assert.Equal("EDOCK - SHIPPING", f.Text)
+            Assert.Equal("1301", f.ShipID)
+            Assert.Equal("SO13-101", f.lblShipOrder.Text)
+            Assert.Equal("Demo Customer", f.lblShipCustomer.Text)
+            Assert.Equal({"L13-0009"}, f.lvwShipItems.Items.Select(Function(li) GetField(li.Tag, 1, vbTab)).ToArray())
+            CloseMain(f)
+            f = Nothing
+
+            ' Bulk mode: plant receiving 1401 and plant shipping 1501 of 14_ / 15_plant_*.sql.
+            SaveSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", "1")
+            f = OpenMain(Sub() SetFilters("ALL", True, True, True))
+            Assert.True(GEDOCKRECYCLINGMODE)
+            f.cmdOpenRefresh.PerformClick()
+            ClickRow(f, "1401")
+            Assert.Equal("EDOCK - RECEIVING", f.Text)
+            Assert.Equal("1401", f.lblPRTicketNo.Text)
+            Assert.Equal("S14-SUPP", CStr(f.cboPRAccount.SelectedValue))
+            Assert.Equal("PO14-001", f.lblPROrder.Text)
+            Assert.Equal(1, f.lvwPRItems.Items.Count)
+            Assert.True(f.PanelPlantRcv.Visible)
+            ClickRow(f, "1501")
+            Assert.Equal("EDOCK - SHIPPING", f.Text)
+            Assert.Equal("1501", f.ShipID)
+            Assert.Equal("S15-0001", f.lblPSOrder.Text)
+            Assert.Equal(2, f.lvwPSItems.Items.Count)
+            Assert.Equal("38,000 LBS", f.lblPSTotalNetWt.Text)
+            Assert.True(f.PanelPlantShip.Visible)
+        Finally
+            CloseMain(f)
+            RestoreFilters(saved)
+            If oldMode = Missing Then
+                SaveSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", "0")
+            Else
+                SaveSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", oldMode)
+            End If
+            GEDOCKRECYCLINGMODE = False
+        End Try
+    End Sub
+
     <Fact>
     Public Sub LockHeldByAnotherUserIsRefusedAndFreeOrOwnLocksAreGranted()
         Dim me_ = ""
