@@ -2,7 +2,7 @@
 # Starts eDock with every stand-in it needs: MariaDB and the SQL Server stand-in
 # (stubs/SqlServer/db.sh), the scale stand-in (stubs/Scale) on 127.0.0.1:5001 (or $SCALE_PORT) with the
 # weight read from ~/.edock/scale-weight (or $EDOCK_SCALE_WEIGHT), a printer if the machine has none
-# (stubs/printer.sh), then eDock under Mono on the current display ($DISPLAY).
+# (stubs/printer.sh), the labels' barcode font (stubs/BarcodeFont), then eDock under Mono on the current display ($DISPLAY).
 # The database side and the scale are stopped again when eDock ends.
 set -euo pipefail
 cd "$(dirname "$0")"
@@ -10,6 +10,9 @@ root=$(pwd)
 dotnet build 002_eDock/src/eDock.vbproj -v q -nologo > /dev/null
 dotnet build stubs/SqlServer/SqlServer.vbproj -v q -nologo > /dev/null
 dotnet build stubs/Scale/Scale.vbproj -v q -nologo > /dev/null
+dotnet build stubs/BarcodeFont/BarcodeFont.vbproj -v q -nologo > /dev/null
+# The labels' barcode font (stubs/BarcodeFont) into ~/.fonts, where Mono's font list finds it.
+mono stubs/BarcodeFont/bin/Debug/net48/BarcodeFont.exe > /dev/null && fc-cache "$HOME/.fonts"
 bash stubs/SqlServer/db.sh start
 weight=${EDOCK_SCALE_WEIGHT:-$HOME/.edock/scale-weight}
 mkdir -p "$(dirname "$weight")"
