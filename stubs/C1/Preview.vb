@@ -154,6 +154,10 @@ Namespace C1.C1Preview
 
         Protected Overrides Sub OnPrintPage(e As PrintPageEventArgs)
             If Index < Pages.Count Then
+                ' Hundredths of an inch as points (0.72 each): the same as the printer's default unit,
+                ' but Mono's printing places text in points whatever the page unit says.
+                e.Graphics.PageUnit = GraphicsUnit.Point
+                e.Graphics.ScaleTransform(0.72F, 0.72F)
                 ' The printer's Graphics starts at its printable area; page positions start at the paper edge.
                 e.Graphics.TranslateTransform(-e.PageSettings.HardMarginX, -e.PageSettings.HardMarginY)
                 PagePainter.Draw(e.Graphics, Pages(Index))
