@@ -125,10 +125,10 @@ Public Class PrintingTests
         End Try
     End Sub
 
-    ' Jobs 1 and 3: the receiving scale ticket of 2002 in both formats, and its breakdown sheet with the
-    ' weights the screen shows.
+    ' Jobs 1, 3 and 5: the receiving scale ticket of 2002 in both formats, as the plant receiving ticket,
+    ' and its breakdown sheet with the weights the screen shows.
     <Fact>
-    Public Sub ReceivingTicketAndBreakdownSheetPrintFromTheTicket()
+    Public Sub ReceivingTicketsAndBreakdownSheetPrintFromTheTicket()
         Dim f As frmMain = Nothing
         Dim direct As Boolean = GPRINTDIRECTTOPRINTER, format As String = GPRINTFORMAT
         Try
@@ -149,6 +149,14 @@ Public Class PrintingTests
             Assert.Contains("2,150", text)
             Assert.Contains("MIX", text)
             Assert.Contains("L20-0011", PreviewText())
+
+            ' The plant receiving ticket (job 5) of the same worksheet, previewed.
+            GPRINTFORMAT = "Ticket"
+            PlantReceiving.PrintScaleTicket("2002", "Receiving", False)
+            text = PdfText(AttachedPdf("2002", "Receiving Ticket"))
+            Assert.Contains("30,150", text)
+            Assert.Contains("Old Corrugated Containers", text)
+            Assert.Contains("Demo Carrier", PreviewText())
 
             f.ID = "2002"
             f.txtGross.Text = "30150" : f.txtTare.Text = "28000" : f.txtNet.Text = "2150"

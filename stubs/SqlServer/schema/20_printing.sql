@@ -277,6 +277,11 @@ BEGIN
   CALL eDock_TicketRows(p_WksNo);
 END//
 
+CREATE OR REPLACE PROCEDURE q_eDock_GetPlantRcvTicket(p_WksNo VARCHAR(20))
+BEGIN
+  CALL eDock_TicketRows(p_WksNo);
+END//
+
 -- Packing list: the shipping ticket's picked lots, weights in the scale unit the code passes.
 CREATE OR REPLACE PROCEDURE q_eDock_GetPackList(p_WksNo VARCHAR(20), p_UOM VARCHAR(5))
 BEGIN
