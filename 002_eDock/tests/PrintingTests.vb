@@ -176,8 +176,8 @@ Public Class PrintingTests
         End Try
     End Sub
 
-    ' Job 7 (and the label document procedures of job 2): the check label of item 16003 saves its values
-    ' as a document, the label reads them through xDoc_GetDocValues, and the document is deleted after.
+    ' Jobs 7 and 2: the check label of item 16003 saves its values as a document, the label reads them
+    ' through xDoc_GetDocValues, and the document is deleted after; the labels of a receipt's lots.
     <Fact>
     Public Sub CheckLabelSavesItsValuesReadsThemAndDeletesThem()
         Dim f As frmMain = Nothing
@@ -212,6 +212,20 @@ Public Class PrintingTests
                 Assert.Equal(0, Rows("SELECT DocID FROM xDocLabelValues WHERE DocID = @d", "@d", CInt(m.Groups(1).Value)).Rows.Count)
                 Assert.Equal(0, Rows("SELECT DocID FROM xDocument WHERE DocID = @d", "@d", CInt(m.Groups(1).Value)).Rows.Count)
             Next
+
+            ' Job 2's LABELS: one label a lot of receipt 2002, lot number as text and between '*'.
+            f.ID = "2002"
+            For Each lot In {"L20-0011", "L20-0012"}
+                f.lvwItems.Items.Add(New Telerik.WinControls.UI.ListViewDataItem(lot) With {.Tag = lot & vbTab & "2002"})
+            Next
+            Assert.NotEqual(13, f.cmdSave.ImageIndex) ' saved: no save before the labels
+            GLABELFORMAT = "Inbound Label"
+            Receiving.PrintLabels(f, False)
+            Dim labels As String = PreviewText()
+            Assert.Contains("*L20-0011*", labels)
+            Assert.Contains("*L20-0012*", labels)
+            Assert.Contains("Mixed Paper", labels)
+            Assert.Contains("Demo Supplier", labels)
         Finally
             GPRINTDIRECTTOPRINTER = direct : GLABELFORMAT = format
             CloseViewers()
