@@ -79,6 +79,8 @@ CREATE TABLE IF NOT EXISTS xDocLabelValues (
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS ShippingDt DATETIME NULL;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS CarrierID VARCHAR(20) NULL;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS BOL VARCHAR(30) NULL;
+ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS BLNo VARCHAR(30) NULL; -- a receipt's BOL (issue 12)
+ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS RefCarrierID VARCHAR(20) NULL; -- a plant shipment's carrier (issue 15)
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS TareWt DECIMAL(18,4) NOT NULL DEFAULT 0;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS GrossWt DECIMAL(18,4) NOT NULL DEFAULT 0;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS SealNo VARCHAR(30) NULL;
@@ -240,25 +242,25 @@ BEGIN
 END//
 
 -- Report record sources (db.md 2.3). The scale-ticket sources (receipt, shipping, plant receiving)
--- return the same columns, for the one pair of templates EDOCKRCTK / EDOCKRCTKR: the ticket's header
+-- return the same columns (net: gross less tare once weighed, else the lines' total), for the one pair of templates EDOCKRCTK / EDOCKRCTKR: the ticket's header
 -- on every row, one row per line (a ticket without lines: one row, line columns NULL).
 CREATE OR REPLACE PROCEDURE eDock_TicketRows(p_WksNo VARCHAR(20))
 BEGIN
   SELECT b.BuySellNo AS TicketNo, b.OrderType AS TicketType,
-         IF(b.OrderType = 'SHIPPING', IFNULL(b.ShippingDt, b.CreateDt), b.CreateDt) AS TicketDt,
+         IFNULL(b.ShippingDt, b.CreateDt) AS TicketDt,
          IFNULL(b.CpID, '') AS AccountID, IFNULL(c.CompanyNm, '') AS AccountNm,
          IFNULL(w.Type, IFNULL(b.WarehouseID, '')) AS Warehouse,
-         IFNULL(b.CarrierID, '') AS CarrierID, IFNULL(cr.CompanyNm, '') AS Carrier,
+         IFNULL(cr.CpID, '') AS CarrierID, IFNULL(cr.CompanyNm, '') AS Carrier,
          IFNULL(b.RefEquipNo, '') AS TruckNo, IFNULL(b.OrderNo, '') AS OrderNo, IFNULL(b.RefPONo, '') AS RefNo,
-         IFNULL(b.BOL, '') AS BOL, IFNULL(b.SealNo, '') AS SealNo,
-         b.GrossWt, b.TareWt, b.NetWt, IFNULL((SELECT OptionValue FROM SystemOptions WHERE OptionCd = 'ScaleWtUOM'), 'LBS') AS WtUOM,
+         IFNULL(IF(b.OrderType = 'SHIPPING', b.BOL, b.BLNo), '') AS BOL, IFNULL(b.SealNo, '') AS SealNo,
+         b.GrossWt, b.TareWt, IF(b.GrossWt > 0, GREATEST(b.GrossWt - b.TareWt, 0), b.NetWt) AS NetWt, IFNULL((SELECT OptionValue FROM SystemOptions WHERE OptionCd = 'ScaleWtUOM'), 'LBS') AS WtUOM,
          IFNULL(b.Comment, '') AS Comment,
          d.LotNo, d.RollNo, d.GradeID, IFNULL(g.Description, d.GradeID) AS Grade, IFNULL(u.UnitType, d.UnitType) AS UnitType,
          d.Units, IF(b.OrderType = 'SHIPPING', d.SWeight, d.PWeight) AS LineWt,
          (SELECT IFNULL(SUM(Units), 0) FROM WksDetail WHERE BuySellNo = b.BuySellNo) AS TotalUnits
   FROM BuySell b
   LEFT JOIN Counterparty c ON c.CpID = b.CpID
-  LEFT JOIN Counterparty cr ON cr.CpID = b.CarrierID
+  LEFT JOIN Counterparty cr ON cr.CpID = IFNULL(NULLIF(b.CarrierID, ''), b.RefCarrierID)
   LEFT JOIN Address w ON w.CpID = '(INV)' AND w.WarehouseID = b.WarehouseID
   LEFT JOIN WksDetail d ON d.BuySellNo = b.BuySellNo
   LEFT JOIN Grade g ON g.GradeID = d.GradeID
@@ -297,7 +299,7 @@ BEGIN
   FROM BuySell b
   LEFT JOIN Counterparty c ON c.CpID = b.CpID
   LEFT JOIN Address a ON a.CpID = b.CpID AND a.Type = 'MAIN'
-  LEFT JOIN Counterparty cr ON cr.CpID = b.CarrierID
+  LEFT JOIN Counterparty cr ON cr.CpID = IFNULL(NULLIF(b.CarrierID, ''), b.RefCarrierID)
   LEFT JOIN WksDetail d ON d.BuySellNo = b.BuySellNo
   LEFT JOIN Grade g ON g.GradeID = d.GradeID
   LEFT JOIN UnitType u ON u.TypeID = d.UnitType
@@ -321,7 +323,7 @@ BEGIN
   FROM BuySell b
   LEFT JOIN Counterparty c ON c.CpID = b.CpID
   LEFT JOIN Address a ON a.CpID = b.CpID AND a.Type = 'MAIN'
-  LEFT JOIN Counterparty cr ON cr.CpID = b.CarrierID
+  LEFT JOIN Counterparty cr ON cr.CpID = IFNULL(NULLIF(b.CarrierID, ''), b.RefCarrierID)
   LEFT JOIN WksDetail d ON d.BuySellNo = b.BuySellNo
   LEFT JOIN Grade g ON g.GradeID = d.GradeID
   LEFT JOIN UnitType u ON u.TypeID = d.UnitType
@@ -351,7 +353,7 @@ BEGIN
   LEFT JOIN Address w ON w.CpID = '(INV)' AND w.WarehouseID = b.WarehouseID
   LEFT JOIN Counterparty c ON c.CpID = b.CpID
   LEFT JOIN Address a ON a.CpID = b.CpID AND a.Type = 'MAIN'
-  LEFT JOIN Counterparty cr ON cr.CpID = b.CarrierID
+  LEFT JOIN Counterparty cr ON cr.CpID = IFNULL(NULLIF(b.CarrierID, ''), b.RefCarrierID)
   LEFT JOIN WksDetail d ON d.BuySellNo = b.BuySellNo
   LEFT JOIN Grade g ON g.GradeID = d.GradeID
   LEFT JOIN UnitType u ON u.TypeID = d.UnitType
@@ -406,7 +408,7 @@ END//
 -- lines.
 CREATE OR REPLACE PROCEDURE eDock_Doc_BreakDownSheetMaster(p_WksNo VARCHAR(20), p_Gross DOUBLE, p_Tare DOUBLE, p_Net DOUBLE)
 BEGIN
-  SELECT b.BuySellNo AS TicketNo, b.CreateDt AS TicketDt, IFNULL(b.CpID, '') AS AccountID, IFNULL(c.CompanyNm, '') AS AccountNm,
+  SELECT b.BuySellNo AS TicketNo, IFNULL(b.ShippingDt, b.CreateDt) AS TicketDt, IFNULL(b.CpID, '') AS AccountID, IFNULL(c.CompanyNm, '') AS AccountNm,
          IFNULL(b.RefPONo, '') AS RefNo, IFNULL(cr.CompanyNm, '') AS Carrier, IFNULL(b.RefEquipNo, '') AS TruckNo,
          IFNULL(w.Type, IFNULL(b.WarehouseID, '')) AS Warehouse,
          p_Gross AS GrossWt, p_Tare AS TareWt, p_Net AS NetWt,
@@ -416,7 +418,7 @@ BEGIN
          d.Units, d.PWeight AS LineWt
   FROM BuySell b
   LEFT JOIN Counterparty c ON c.CpID = b.CpID
-  LEFT JOIN Counterparty cr ON cr.CpID = b.CarrierID
+  LEFT JOIN Counterparty cr ON cr.CpID = IFNULL(NULLIF(b.CarrierID, ''), b.RefCarrierID)
   LEFT JOIN Address w ON w.CpID = '(INV)' AND w.WarehouseID = b.WarehouseID
   LEFT JOIN WksDetail d ON d.BuySellNo = b.BuySellNo
   LEFT JOIN Grade g ON g.GradeID = d.GradeID
