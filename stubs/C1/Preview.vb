@@ -160,6 +160,12 @@ Namespace C1.C1Preview
                 e.Graphics.ScaleTransform(0.72F, 0.72F)
                 ' The printer's Graphics starts at its printable area; page positions start at the paper edge.
                 e.Graphics.TranslateTransform(-e.PageSettings.HardMarginX, -e.PageSettings.HardMarginY)
+                ' A landscape page on a sheet the printer still gives upright (Mono's printing does):
+                ' turned a quarter so its top runs down the sheet's right edge.
+                If Pages(Index).Width > Pages(Index).Height AndAlso e.PageBounds.Width < e.PageBounds.Height Then
+                    e.Graphics.TranslateTransform(e.PageBounds.Width, 0)
+                    e.Graphics.RotateTransform(90)
+                End If
                 PagePainter.Draw(e.Graphics, Pages(Index))
             End If
             Index += 1

@@ -69,7 +69,7 @@ CREATE TABLE IF NOT EXISTS Counterparty (
   ActiveStatus CHAR(1) NOT NULL DEFAULT 'A',
   GLAcct VARCHAR(30), -- a carrier's freight GL account (q_eDock_CheckCarrierGL)
   COID VARCHAR(10),
-  UserDefined1 VARCHAR(50)
+  UserDefined1 VARCHAR(50) NOT NULL DEFAULT '' -- read as text with no NULL guard (Receiving.PrintLabel)
 );
 CREATE TABLE IF NOT EXISTS Address (
   CpID VARCHAR(20) NOT NULL,
