@@ -125,8 +125,8 @@ Public Class PrintingTests
         End Try
     End Sub
 
-    ' Jobs 1, 3 and 5: the receiving scale ticket of 2002 in both formats, as the plant receiving ticket,
-    ' and its breakdown sheet with the weights the screen shows.
+    ' Jobs 1, 3 and 5: the receiving scale ticket of 2002 in both formats and its breakdown sheet with
+    ' the weights the screen shows; a plant receiving ticket.
     <Fact>
     Public Sub ReceivingTicketsAndBreakdownSheetPrintFromTheTicket()
         Dim f As frmMain = Nothing
@@ -150,13 +150,14 @@ Public Class PrintingTests
             Assert.Contains("MIX", text)
             Assert.Contains("L20-0011", PreviewText())
 
-            ' The plant receiving ticket (job 5) of the same worksheet, previewed.
+            ' Job 5: issue 14's plant ticket 1400 (worksheet PR1400), previewed.
             GPRINTFORMAT = "Ticket"
-            PlantReceiving.PrintScaleTicket("2002", "Receiving", False)
-            text = PdfText(AttachedPdf("2002", "Receiving Ticket"))
-            Assert.Contains("30,150", text)
-            Assert.Contains("Old Corrugated Containers", text)
-            Assert.Contains("Demo Carrier", PreviewText())
+            PlantReceiving.PrintScaleTicket("PR1400", "Receiving", False)
+            text = PdfText(AttachedPdf("PR1400", "Receiving Ticket"))
+            Assert.Contains("1400", text)
+            Assert.Contains("30,000", text)
+            Assert.Contains("Old Newsprint", text)
+            Assert.Contains("Plant Supplier 14", PreviewText())
 
             f.ID = "2002"
             f.txtGross.Text = "30150" : f.txtTare.Text = "28000" : f.txtNet.Text = "2150"
@@ -172,6 +173,7 @@ Public Class PrintingTests
             CloseViewers()
             General.DeleteDocument("2002", "Receiving Ticket", "")
             General.DeleteDocument("2002", "Receiving BreakdownSheet", "")
+            General.DeleteDocument("PR1400", "Receiving Ticket", "")
             If f IsNot Nothing Then f.Dispose()
         End Try
     End Sub

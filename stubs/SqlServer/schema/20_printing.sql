@@ -279,9 +279,37 @@ BEGIN
   CALL eDock_TicketRows(p_WksNo);
 END//
 
+-- The plant receiving ticket (issue 14's PlantRcvTicket and its lines) of a worksheet; a worksheet
+-- with no plant ticket prints from its own lines.
 CREATE OR REPLACE PROCEDURE q_eDock_GetPlantRcvTicket(p_WksNo VARCHAR(20))
 BEGIN
-  CALL eDock_TicketRows(p_WksNo);
+  DECLARE st INT DEFAULT NULL;
+  SELECT ScaleTicketNo INTO st FROM PlantRcvTicket
+  WHERE BuySellNo = p_WksNo OR ScaleTicketNo IN (SELECT ScaleTicketNo FROM PlantRcvLine WHERE BuySellNo = p_WksNo)
+  ORDER BY ScaleTicketNo LIMIT 1;
+  IF st IS NULL THEN
+    CALL eDock_TicketRows(p_WksNo);
+  ELSE
+    SELECT CAST(t.ScaleTicketNo AS CHAR) AS TicketNo, 'RECEIVING' AS TicketType, t.ReceiveDtTm AS TicketDt,
+           IFNULL(t.CpID, '') AS AccountID, IFNULL(c.CompanyNm, '') AS AccountNm, IFNULL(t.WarehouseNm, '') AS Warehouse,
+           IFNULL(t.CarrierID, '') AS CarrierID, IFNULL(cr.CompanyNm, '') AS Carrier,
+           TRIM(CONCAT(IFNULL(t.TruckNo, ''), ' ', IFNULL(t.EquipmentNo, ''))) AS TruckNo,
+           IFNULL(t.PONumber, '') AS OrderNo, IFNULL(t.RefNo, '') AS RefNo, '' AS BOL, '' AS SealNo,
+           t.GrossWt, t.TareWt, t.NetWt,
+           IFNULL((SELECT OptionValue FROM SystemOptions WHERE OptionCd = 'ScaleWtUOM'), 'LBS') AS WtUOM,
+           IFNULL(t.Notes, '') AS Comment,
+           l.BuySellNo AS LotNo, l.Location AS RollNo, l.GradeID, IFNULL(l.GradeDesc, g.Description) AS Grade,
+           IFNULL(u.UnitType, l.UnitType) AS UnitType, l.Units, l.Weight AS LineWt,
+           (SELECT IFNULL(SUM(Units), 0) FROM PlantRcvLine WHERE ScaleTicketNo = t.ScaleTicketNo) AS TotalUnits
+    FROM PlantRcvTicket t
+    LEFT JOIN Counterparty c ON c.CpID = t.CpID
+    LEFT JOIN Counterparty cr ON cr.CpID = t.CarrierID
+    LEFT JOIN PlantRcvLine l ON l.ScaleTicketNo = t.ScaleTicketNo
+    LEFT JOIN Grade g ON g.GradeID = l.GradeID
+    LEFT JOIN UnitType u ON u.TypeID = l.UnitType
+    WHERE t.ScaleTicketNo = st
+    ORDER BY l.SeqNo;
+  END IF;
 END//
 
 -- Packing list: the shipping ticket's picked lots, weights in the scale unit the code passes.
