@@ -222,7 +222,7 @@ END//
 
 -- The hold flag (bit: the code reads "False" as not held) and the address type of a label's ticket;
 -- one row even for a number that is no ticket (the label code passes both values on).
--- Needed here; reached by the label routines of Receiving (issue 12) and Check (issue 16).
+-- Reached by the label routines of Receiving (issue 12) and Check (issue 16).
 CREATE OR REPLACE PROCEDURE q_WksLabelInfoEdock(p_BuysellNo VARCHAR(30))
 BEGIN
   DECLARE h BOOLEAN DEFAULT FALSE; -- a BOOLEAN variable reaches the client as bit
