@@ -198,7 +198,7 @@ Public Class frmPictureHomevb
 
     Private Sub cmdPicCapSave_Click(sender As Object, e As EventArgs) Handles cmdPicCapSave.Click
         ' Every save goes through this one fixed path under the user's roaming AppData folder.
-        Dim filePath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "eDockImgQ.jpg")
+        Dim filePath As String = Path.Combine(Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)).FullName, "eDockImgQ.jpg")
         If mode = "PR" Or mode = "R" Then
             WebcamSave(filePath, f.ID, Me.pbEnlarge, Me.picItemCapture, "D")
         ElseIf mode = "PS" Or mode = "S" Then
