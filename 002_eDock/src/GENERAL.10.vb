@@ -394,6 +394,7 @@ Partial Module General
                         & vbTab & varIPPort & vbTab & varStartingCharacter & vbTab & varEndingCharacter _
                         & vbTab & varScaleID & vbTab & varComPort
             pf.cboTruckScale.cb.Items.Add(varScaleNm & Space(200) & vbTab & varScaleID)
+            pf.cboTruckScaleReceiving.cb.Items.Add(varScaleNm & Space(200) & vbTab & varScaleID)
             pf.cboFloorScale.cb.Items.Add(varScaleNm & Space(200) & vbTab & varScaleID)
 
         Catch ex As Exception
