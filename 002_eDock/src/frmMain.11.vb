@@ -234,6 +234,8 @@ Partial Public Class frmMain
         ' mode is active.
         If scanMode = False Then
             scanMode = True
+            ' The scanner's keys need a control with the keyboard; under Mono a click does not give it.
+            cmdScanMode.Focus()
             cmdScanMode.BackColor = Color.Red
             cmdScanMode.ForeColor = SystemColors.ButtonHighlight
             cboStatus.Enabled = False

@@ -340,24 +340,29 @@ Public Class ReceivingTests
         End Try
     End Sub
 
+    ' A user's click and keys through the display (xdotool), as a wedge scanner types them.
+    Private Shared Sub XInput(ParamArray args() As String)
+        For Each a In args
+            Dim p = Process.Start(New ProcessStartInfo("xdotool", a) With {.UseShellExecute = False})
+            While Not p.HasExited
+                System.Windows.Forms.Application.DoEvents()
+            End While
+        Next
+    End Sub
+
     ' In scan mode an item number typed by the wedge scanner and ended by Enter confirms its line (also
     ' by serial number): the confirmed totals show and the ticket is saved with the line marked;
-    ' MARK toggles the checked lines.
+    ' MARK toggles the checked lines. The login leaves no control with the keyboard, as in the program.
     <Fact>
     Public Sub ScannedItemIsConfirmed()
-        Dim f = TestSession.LoggedOnMain()
+        Dim f = TestSession.LoggedOnMain(shown:=True)
         Try
             Exec("UPDATE WksDetail SET ChkPrinted = 0 WHERE BuySellNo = '1201'")
             Receiving.Properties(f, "1201")
-            ' SCAN, then the wedge scanner types the item number and Enter into the form
-            Dim form = GetType(frmMain), flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
             GLOGGEDIN = True ' as the login button leaves it
-            form.GetMethod("CmdScanMode_Click", flags).Invoke(f, {f.cmdScanMode, EventArgs.Empty})
+            Dim scan = f.cmdScanMode.PointToScreen(New Drawing.Point(10, 10))
+            XInput("mousemove " & scan.X & " " & scan.Y, "click 1", "type --delay 30 1201002", "key Return")
             Assert.True(f.scanMode)
-            Dim keyPress = form.GetMethod("frmMain_KeyPress", flags)
-            For Each c In "1201002" & vbCr
-                keyPress.Invoke(f, {f, New System.Windows.Forms.KeyPressEventArgs(c)})
-            Next
             Dim until = Now.AddSeconds(5)
             While f.lblUnits.Text <> "1-Unit" AndAlso Now < until
                 System.Windows.Forms.Application.DoEvents()
@@ -372,7 +377,7 @@ Public Class ReceivingTests
             Assert.Equal("2-Units", f.lblUnits.Text)
             ' MARK on a checked line turns its confirmation back off, and saves
             f.lvwItems.Items.First(Function(i) i.Text = "1201002").CheckState = Telerik.WinControls.Enumerations.ToggleState.On
-            form.GetMethod("CmdRcvCheckItems_Click", flags).Invoke(f, {f.cmdRcvCheckItems, EventArgs.Empty})
+            f.cmdRcvCheckItems.PerformClick()
             Assert.Equal("1-Unit", f.lblUnits.Text)
             Assert.Equal("1,000 LBS", f.lblConfirmed.Text)
             Assert.Equal(0, CInt(Scalar("SELECT ChkPrinted FROM WksDetail WHERE LotNo = '1201002'")))

@@ -19,10 +19,12 @@ Public Module TestSession
         SaveSetting("eDock", "Settings", "GSETRECYCLINGONSTART", "False")
     End Sub
 
-    ' A frmMain as the program builds it, with the seed user (admin) logged on and SetUp run.
-    Public Function LoggedOnMain() As frmMain
+    ' A frmMain as the program builds it, with the seed user (admin) logged on and SetUp run; shown
+    ' first (as the program shows its login) when asked.
+    Public Function LoggedOnMain(Optional shown As Boolean = False) As frmMain
         SaveConnectionSettings()
         Dim f As New frmMain()
+        If shown Then f.Show()
         Assert.True(General.Logon("admin", "admin"))
         General.SetUp(f)
         Return f
