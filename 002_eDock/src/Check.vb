@@ -686,7 +686,7 @@ Module Check
                     cmd.Parameters.AddWithValue("@Units", CnvStgNum(f.txtChkUnits.Text))
                     cmd.Parameters.AddWithValue("@RollNo", f.txtChkRollNo.Text)
                     cmd.Parameters.AddWithValue("@Condition", f.cboChkRollCondition.Text)
-                    cmd.Parameters.AddWithValue("@Comment", f.txtChkComments.Text)
+                    cmd.Parameters.AddWithValue("@Comment", f.txtChkRollComments.Text)
                     cmd.Parameters.AddWithValue("@NetWt", CnvStgNum(f.txtChkNet.Text))
                     cmd.Parameters.AddWithValue("@UserID", GUSERID)
                     cmd.Parameters.AddWithValue("@WarehouseCPID", GetWarehouseCPID(GWAREHOUSENM))
@@ -1077,6 +1077,7 @@ Module Check
                     basisWUOM = f.cboChkRollBWUOM.Text
                     Caliper = f.txtChkRollCaliper.Text
                     Color = f.txtChkRollColor.Text
+                    Comments = f.txtChkRollComments.Text
 
                 ElseIf GetField(CType(f.cboChkUnitType.SelectedValue, String), 2, vbTab) = "Sheet" Then
                     Condition = f.cboChkSheetCondition.Text

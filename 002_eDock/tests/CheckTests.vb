@@ -99,7 +99,7 @@ Public Class CheckTests
 
             f.txtChkLoc.Text = "B-16-09"
             f.txtChkRollDiameter.Text = "41"
-            f.txtChkComments.Text = "Checked in by test"
+            f.txtChkRollComments.Text = "Checked in by test"
             Check.Save(f, True)
             Assert.Equal("", f.txtChkItemId.Text)
             Assert.True(f.cmdChkSearch.Enabled)
@@ -109,7 +109,7 @@ Public Class CheckTests
             Assert.Equal("R16-0001", f.txtChkRollNo.Text)
             Assert.Equal("B-16-09", f.txtChkLoc.Text)
             Assert.Equal("41", f.txtChkRollDiameter.Text)
-            Assert.Equal("Checked in by test", f.txtChkComments.Text)
+            Assert.Equal("Checked in by test", f.txtChkRollComments.Text)
             Assert.Equal("1850", f.txtChkNet.Text)
         Finally
             If seed IsNot Nothing Then Restore(seed)
