@@ -239,6 +239,8 @@ Partial Module PlantReceiving
                     f.lblPRGrossWt.Text = Format(grosswt, "#,##0") & " " & GSCALEWTUOM
                     f.lblPRNetWt.Text = Format(netwt, "#,##0") & " " & GSCALEWTUOM
                 End If
+                f.txtPRTare.Text = Tare
+                f.txtPRGross.Text = grosswt
 
                 f.lblPROrder.Text = pono
                 f.PONo = pono

@@ -487,4 +487,23 @@ Public Class PlantReceivingTests
             RestoreMode(f, oldMode)
         End Try
     End Sub
+
+    ' Calc on ticket 1401 as opened (gross 40,000, tare 14,000): 15% of its net 26,000.
+    <Fact>
+    Public Sub CalcTakesAPercentOfAnOpenedTicketsNet()
+        Dim oldMode As String = "", f As frmMain = Nothing
+        Try
+            f = BulkMain(oldMode)
+            Using d As New DialogDriver()
+                PlantReceiving.Properties(f, "1401", True, True)
+                PlantReceiving.Item_Add(f)
+                f.txtPRItemAlloc.Text = "15"
+                f.GetType().GetMethod("cmdPRItemCalc_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.cmdPRItemCalc, EventArgs.Empty})
+                Assert.Equal("3900", f.txtPRItemWt.Text)
+                Assert.Empty(d.Unexpected)
+            End Using
+        Finally
+            RestoreMode(f, oldMode)
+        End Try
+    End Sub
 End Class
