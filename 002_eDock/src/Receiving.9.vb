@@ -76,7 +76,7 @@ Partial Module Receiving
             f.cmdScanMode.Enabled = True
             f.cmdSetLoc.Enabled = True
             f.cmdAdd.Enabled = True
-            f.cmdClearList.Enabled = True
+            f.cmdClearList.Enabled = Not f.chkDisableClear.Checked
             f.cmdAddBulk.Enabled = True
             f.cmdRcvCheckItems.Enabled = True
             f.cmdTicket.Enabled = True

@@ -405,7 +405,7 @@ Partial Public Class frmMain
             cmdTicket.Enabled = False
             cmdLabel.Enabled = False
         Else
-            cmdClearList.Enabled = True
+            cmdClearList.Enabled = Not chkDisableClear.Checked
             cmdAddBulk.Enabled = True
             cmdTicket.Enabled = True
             cmdLabel.Enabled = True

@@ -424,4 +424,24 @@ Public Class ReceivingTests
             f.Dispose()
         End Try
     End Sub
+
+    ' Settings' Disable Clear Button ticked: CLEAR stays off on a ticket opened from Open Tickets
+    ' (Properties, then SetEnabledStatus) and after its rows are ticked and unticked.
+    <Fact>
+    Public Sub DisabledClearStaysOffOnAnOpenedTicket()
+        Dim old As String = GetSetting("eDock", "Settings", "DisableClear", CStr(False))
+        Dim f = TestSession.LoggedOnMain()
+        Try
+            f.chkDisableClear.Checked = True
+            Receiving.Properties(f, "1201")
+            Receiving.SetEnabledStatus(f, True)
+            Assert.False(f.cmdClearList.Enabled)
+            f.lvwItems.Items(0).CheckState = Telerik.WinControls.Enumerations.ToggleState.On
+            f.lvwItems.Items(0).CheckState = Telerik.WinControls.Enumerations.ToggleState.Off
+            Assert.False(f.cmdClearList.Enabled)
+        Finally
+            SaveSetting("eDock", "Settings", "DisableClear", old)
+            f.Dispose()
+        End Try
+    End Sub
 End Class
