@@ -104,7 +104,7 @@ Public Class frmInvLkup
 
             ' Setting SelectedIndex raises cboGrade.SelectedIndexChanged, which runs Item_Lkup for
             ' the first entry.
-            If cboGrade.Items.Count > 0 Then cboGrade.SelectedIndex = 0
+            If cboGrade.Items.Count > 0 And TryCast(sender, Button).Text <> "Reserved" Then cboGrade.SelectedIndex = 0
             Cursor.Current = Cursors.Default
 
         Catch ex As Exception

@@ -261,4 +261,29 @@ Public Class ShippingTests
             f.Dispose()
         End Try
     End Sub
+
+    ' The look-up's Reserved button after Grade and a grade picked lists the order's reserved lots
+    ' again (SO13-100: L13-0005, L13-0006), not the grade's free stock.
+    <Fact>
+    Public Sub ReservedAfterAGradeListsTheOrdersLots()
+        Dim f = TestSession.LoggedOnMain()
+        Dim lk As New frmInvLkup With {.CustNm = "Demo Customer", .OrderNo = "SO13-100"}
+        Dim press = Sub(b As System.Windows.Forms.Button) GetType(frmInvLkup).GetMethod("cmdItemGrade_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lk, {b, EventArgs.Empty})
+        Try
+            lk.cboGrade.Items.Add("(All)")
+            Fill_Grades(lk.cboGrade)
+            lk.cboGrade.SelectedIndex = 0
+            press(lk.cmdItemReserved)
+            Dim reserved = lk.lvwItems.Items.Select(Function(li) GetField(li.Tag, 1, vbTab)).ToArray()
+            Assert.Equal({"L13-0005", "L13-0006"}, reserved)
+            press(lk.cmdItemGrade)
+            lk.cboGrade.SelectedIndex = Find_ComboItem(lk.cboGrade, "Old Newsprint")
+            press(lk.cmdItemReserved)
+            Assert.Equal(reserved, lk.lvwItems.Items.Select(Function(li) GetField(li.Tag, 1, vbTab)).ToArray())
+        Finally
+            If cn.State = ConnectionState.Open Then cn.Close()
+            lk.Dispose()
+            f.Dispose()
+        End Try
+    End Sub
 End Class
