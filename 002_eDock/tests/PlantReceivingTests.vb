@@ -181,7 +181,8 @@ Public Class PlantReceivingTests
                 f.txtPRDispatchNo.Text = "1498"
                 PlantReceiving.DispatchNoChange(f)
 
-                ' A route: the "(Route)" account, then the route's stops become the items.
+                ' A route: the "(Route)" account (listed once), then the route's stops become the items.
+                Assert.Single(f.cboPRAccount.Items.Where(Function(i) i.Text = "(Route)"))
                 f.cboPRAccount.SelectedIndex = Find_ComboValueField(f.cboPRAccount, "(Route)", 1)
                 Assert.Equal("M", f.TicketType)
                 f.txtPRDispatchNo.Text = "1452"

@@ -422,11 +422,11 @@ END//
 DELIMITER ;
 
 -- Seed: supplier S14-SUPP (two locations) with contract PO14-001 and its price list, carrier
--- C14-CARR, the route account, grades, dispatch jobs 1401-1403, routes 1451-1452 with stops, and
+-- C14-CARR, grades, dispatch jobs 1401-1403, routes 1451-1452 with stops, and
 -- ticket 1400 (OPEN, two items) on job 1403.
 INSERT IGNORE INTO Counterparty (CpID, CompanyNm, Role, ActiveStatus, COID, GLAcct) VALUES
   ('S14-SUPP', 'Plant Supplier 14', 'S', 'A', '01', '5000'), ('S14-SUP2', 'Second Supplier 14', 'S', 'A', '01', '5000'),
-  ('C14-CARR', 'Plant Carrier 14', 'D', 'A', '01', '5100'), ('(Route)', '(Route)', '', 'A', '01', NULL);
+  ('C14-CARR', 'Plant Carrier 14', 'D', 'A', '01', '5100');
 INSERT IGNORE INTO Address (CpID, Type, Address1, City, State, Zip) VALUES
   ('S14-SUPP', 'MAIN', '14 Paper Mill Rd', 'Peoria', 'IL', '61602'),
   ('S14-SUPP', 'YARD', '15 Yard St', 'Peoria', 'IL', '61603'),
