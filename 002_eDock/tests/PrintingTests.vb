@@ -179,7 +179,8 @@ Public Class PrintingTests
     End Sub
 
     ' Jobs 7 and 2: the check label of item 16003 saves its values as a document, the label reads them
-    ' through xDoc_GetDocValues, and the document is deleted after; the labels of a receipt's lots.
+    ' through xDoc_GetDocValues, and the document is deleted after; the labels of a receipt's lots
+    ' with each lot's gross and tare.
     <Fact>
     Public Sub CheckLabelSavesItsValuesReadsThemAndDeletesThem()
         Dim f As frmMain = Nothing
@@ -228,6 +229,8 @@ Public Class PrintingTests
             Assert.Contains("*L20-0012*", labels)
             Assert.Contains("Mixed Paper", labels)
             Assert.Contains("Demo Supplier", labels)
+            Assert.Contains("1,305", labels.Split(vbLf)) ' L20-0011's own gross and tare
+            Assert.Contains("45", labels.Split(vbLf))
         Finally
             GPRINTDIRECTTOPRINTER = direct : GLABELFORMAT = format
             CloseViewers()

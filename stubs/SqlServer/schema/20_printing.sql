@@ -418,7 +418,7 @@ CREATE OR REPLACE PROCEDURE q_eDock_GetMultiLabelReport(p_RcptID VARCHAR(20), p_
 BEGIN
   SELECT d.DetailID AS DocID, IFNULL(g.Description, d.GradeID) AS Grade, d.GradeID, d.LotNo,
          CONCAT('*', UPPER(d.LotNo), '*') AS LotNoBarcode, d.RollNo, d.RollNo AS Serial,
-         d.Units, IFNULL(u.UnitType, d.UnitType) AS UnitType, FORMAT(d.PWeight, 0) AS Net, '' AS Gross, '' AS Tare,
+         d.Units, IFNULL(u.UnitType, d.UnitType) AS UnitType, FORMAT(d.PWeight, 0) AS Net, FORMAT(d.GrossWt, 0) AS Gross, FORMAT(d.TareWt, 0) AS Tare,
          IFNULL((SELECT OptionValue FROM SystemOptions WHERE OptionCd = 'ScaleWtUOM'), 'LBS') AS ScaleUOMNm,
          b.BuySellNo, IFNULL(b.RefPONo, '') AS PONo, p_WarehouseNm AS WarehouseNm, p_Dept AS Dept,
          IFNULL(c.CompanyNm, '') AS Supplier, DATE_FORMAT(b.CreateDt, '%m/%d/%Y') AS Received,
@@ -686,8 +686,8 @@ INSERT IGNORE INTO Inventory (LotNo, RollNo, GradeID, UnitType, Units, NetWt, Wt
   ('L20-0003', 'S20-0003', 'MIX', 'BALE', 1, 1050, 'LBS', 'WH01', 'E2', '01', '', '', 'SO20-001'),
   ('L20-0011', 'S20-0011', 'OCC', 'BALE', 1, 1260, 'LBS', 'WH01', 'R1', '01', '2002', '', ''),
   ('L20-0012', 'S20-0012', 'MIX', 'BALE', 1, 890, 'LBS', 'WH01', 'R1', '02', '2002', '', '');
-INSERT IGNORE INTO WksDetail (DetailID, BuySellNo, LotNo, GradeID, PWeight, SWeight, SWeightUOM, UnitType, Units, RollNo) VALUES
-  (2001, '2001', 'L20-0001', 'OCC', NULL, 1210, 'LBS', 'BALE', 1, 'S20-0001'),
-  (2002, '2001', 'L20-0002', 'ONP', NULL, 1180, 'LBS', 'GAYLORD', 2, 'S20-0002'),
-  (2011, '2002', 'L20-0011', 'OCC', 1260, NULL, NULL, 'BALE', 1, 'S20-0011'),
-  (2012, '2002', 'L20-0012', 'MIX', 890, NULL, NULL, 'BALE', 1, 'S20-0012');
+INSERT IGNORE INTO WksDetail (DetailID, BuySellNo, LotNo, GradeID, PWeight, SWeight, SWeightUOM, UnitType, Units, RollNo, TareWt, GrossWt) VALUES
+  (2001, '2001', 'L20-0001', 'OCC', NULL, 1210, 'LBS', 'BALE', 1, 'S20-0001', NULL, NULL),
+  (2002, '2001', 'L20-0002', 'ONP', NULL, 1180, 'LBS', 'GAYLORD', 2, 'S20-0002', NULL, NULL),
+  (2011, '2002', 'L20-0011', 'OCC', 1260, NULL, NULL, 'BALE', 1, 'S20-0011', 45, 1305),
+  (2012, '2002', 'L20-0012', 'MIX', 890, NULL, NULL, 'BALE', 1, 'S20-0012', 40, 930);
