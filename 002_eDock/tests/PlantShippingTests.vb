@@ -90,14 +90,15 @@ Public Class PlantShippingTests
 
     ' cmdPSNew, a release typed in, cmdPSAddItem with the order's grades, weights with and without the
     ' adjustment, cmdPSItemSave (which saves the shipment), a note, carrier, equipment, seal and
-    ' booking saved with cmdPSSave; the shipment loads again with all of it; a row opened, its
-    ' adjustment turned off and saved; a row taken away and the shipment saved.
+    ' booking saved with cmdPSSave, the seal printed on the ticket, BOL and packing list; the shipment
+    ' loads again with all of it; a row opened, its adjustment turned off and saved; a row taken away
+    ' and the shipment saved.
     <Fact>
     Public Sub ShipmentWithItemsSavesAndLoadsBack()
         Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", Absent), oldGlobal = GEDOCKRECYCLINGMODE
         Dim oldUnit = GetSetting("eDock", "Detail", "UnitType", Absent), oldShipUnit = GetSetting("eDock", "DISPATCH_SHIP", "UnitType", Absent)
         Dim oldShipWhse = GetSetting("eDock", "DISPATCH_SHIP", "Warehouse", Absent)
-        Dim f As frmMain = Nothing
+        Dim f As frmMain = Nothing, no As String = "", direct As Boolean = GPRINTDIRECTTOPRINTER
         Try
             f = BulkMain()
             RemoveTestShipment()
@@ -105,7 +106,7 @@ Public Class PlantShippingTests
 
             PlantShipping.Clear(f)
             PlantShipping.Properties(f, "S15-0001", TestRel)
-            Dim no As String = f.ShipID
+            no = f.ShipID
             Assert.True(CLng(no) >= 10000)
             Assert.Equal(TestRel, f.txtPSRelNo.Text)
             Assert.Equal("S15-0001", f.lblPSOrder.Text)
@@ -149,6 +150,14 @@ Public Class PlantShippingTests
             Assert.Equal(2210, CInt(Scalar("SELECT NetWt FROM BuySell WHERE BuySellNo = '" & no & "'")))
             Assert.Equal("5100", Scalar("SELECT GLAcct FROM WKSDelivery WHERE BuySellNo = '" & no & "'"))
             Assert.Equal("SEAL-15", Scalar("SELECT SealNo FROM ContainerShipping WHERE BuySellNo = '" & no & "' AND ContainerNo = 'TRL-15'"))
+            ' cmdPSTicket, cmdPSBOL and cmdPSPackingList: each PDF they write shows the seal saved.
+            GPRINTDIRECTTOPRINTER = False
+            Receiving.PrintScaleTicket(no, "Shipping", False, True)
+            Shipping.PrintBOL(no, False)
+            Shipping.PrintPackingList(no, False)
+            For Each d In {"ShippingTicket", "BOL", "PACKINGLIST"}
+                Assert.Contains("(SEAL-15) Tj", Text.Encoding.GetEncoding(28591).GetString(IO.File.ReadAllBytes(IO.Path.GetTempPath() & d & no & ".pdf")))
+            Next
 
             ' cmdPSNew, then the shipment number typed in: everything comes back.
             ReleaseLock(f.lblPSTicketNo.Text)
@@ -204,6 +213,13 @@ Public Class PlantShippingTests
             Assert.Equal("1,500 LBS", f.lblPSTotalNetWt.Text)
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM WksDetail WHERE BuySellNo = '" & no & "'")))
         Finally
+            GPRINTDIRECTTOPRINTER = direct
+            For Each v In System.Windows.Forms.Application.OpenForms.OfType(Of frmDocumentViewer).ToList()
+                v.Close() : v.Dispose()
+            Next
+            For Each d In {"Shipping Ticket", "BOL", "PACKINGLIST"}
+                If no <> "" Then General.DeleteDocument(no, d, "")
+            Next
             If f IsNot Nothing Then
                 RemoveTestShipment()
                 f.Dispose()

@@ -83,6 +83,7 @@ Public Class PrintingTests
             Assert.Contains("2,390", text)
             Assert.Contains("Old Newsprint", text)
             Assert.Contains("Demo Carrier", text)
+            Assert.Contains("SEAL20", text)
             Assert.Empty(System.Windows.Forms.Application.OpenForms.OfType(Of frmDocumentViewer)) ' file only: no preview
 
             ' Printed again, the attachment is replaced, not added.
