@@ -130,6 +130,7 @@ Module Check
                         End If
                         Dim form As New frmMissingItem(f.txtChkRollNo.Text, cmdReader(1).ToString, IIf(IsNothing(f.cboChkPhysicalJob.SelectedValue), "", GetField(CType(f.cboChkPhysicalJob.SelectedValue, String), 1, vbTab)), f.txtSessionID.Text)
                         form.ShowDialog()
+                        form.Dispose()
 
                         'retrieve data again for session id and subtotal
                         cmdString = "EXEC q_eDock_GetSession @SessionID, @ItemId, @JobID"
@@ -191,6 +192,7 @@ Module Check
                             End If
                             Dim form As New frmMissingItem(f.txtChkRollNo.Text, Jobtrans, IIf(IsNothing(f.cboChkPhysicalJob.SelectedValue), "", GetField(CType(f.cboChkPhysicalJob.SelectedValue, String), 1, vbTab)), f.txtSessionID.Text)
                             form.ShowDialog()
+                            form.Dispose()
 
                             'retrieve data again for session id and subtotal
                             cmdString = "EXEC q_eDock_GetSession @SessionID, @ItemId, @JobID"
@@ -221,6 +223,7 @@ Module Check
                     Else
                         Dim form As New frmMissingItem(f.txtChkRollNo.Text, Jobtrans, IIf(IsNothing(f.cboChkPhysicalJob.SelectedValue), "", GetField(CType(f.cboChkPhysicalJob.SelectedValue, String), 1, vbTab)), f.txtSessionID.Text)
                         form.ShowDialog()
+                        form.Dispose()
 
                         'retrieve data again for session id and subtotal
                         cmdString = "EXEC q_eDock_GetSession @SessionID, @ItemId, @JobID"

@@ -342,7 +342,7 @@ Partial Module General
             frm.ShowDialog()
             ' The dialog reports its outcome through Tag. On Cancel nothing is saved and no row is
             ' added.
-            If frm.Tag = MsgBoxResult.Cancel Then Exit Sub
+            If frm.Tag = MsgBoxResult.Cancel Then frm.Dispose() : Exit Sub
             Select Case frm.cboScaleMode.Text
                 Case "IP"
                     varScaleNm = frm.txtIPScaleNm.Text
@@ -396,6 +396,7 @@ Partial Module General
             pf.cboTruckScale.cb.Items.Add(varScaleNm & Space(200) & vbTab & varScaleID)
             pf.cboTruckScaleReceiving.cb.Items.Add(varScaleNm & Space(200) & vbTab & varScaleID)
             pf.cboFloorScale.cb.Items.Add(varScaleNm & Space(200) & vbTab & varScaleID)
+            frm.Dispose()
 
         Catch ex As Exception
             ErrorHandler("General", "Scale_Add", "", 1, ex)
@@ -454,7 +455,7 @@ Partial Module General
                 frm.ShowDialog()
 
                 ' Cancel leaves both the database and the list row unchanged.
-                If frm.Tag = MsgBoxResult.Cancel Then Exit Sub
+                If frm.Tag = MsgBoxResult.Cancel Then frm.Dispose() : Exit Sub
                 ' Only the controls of the chosen mode are read back. Fields of the other mode
                 ' keep the values loaded from the Tag and are written again by the update.
                 Select Case frm.cboScaleMode.Text
@@ -506,6 +507,7 @@ Partial Module General
                         & vbTab & frm.ScaleID & vbTab & varComPort
 
             End With
+            frm.Dispose()
         Catch ex As Exception
             ErrorHandler("General", "Scale_Edit", "", 1, ex)
         End Try

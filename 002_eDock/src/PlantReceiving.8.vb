@@ -513,6 +513,7 @@ Partial Module PlantReceiving
         dlg.ShowDialog()
         ' Cancel keeps the existing notes unchanged.
         If dlg.Tag = MsgBoxResult.Cancel Then
+            dlg.Dispose()
             Exit Sub
         End If
 

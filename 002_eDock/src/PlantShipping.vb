@@ -1324,7 +1324,7 @@ clearhere:
         fNote.cmdCancel.Text = "Close"
         fNote.ShowDialog()
         ' Notes are held on the form only. Save writes them to BuySell.Notes.
-        If fNote.Tag = vbCancel Then Exit Sub
+        If fNote.Tag = vbCancel Then fNote.Dispose() : Exit Sub
 
         pf.PSNotes = fNote.txtNote.Text
         If pf.PSNotes.Trim = "" Then

@@ -516,6 +516,7 @@ Item_Exit:
             If F2.Tag <> MsgBoxResult.Ok Then
                 Cursor.Current = Cursors.Default
                 pf.Activate()
+                F2.Dispose()
                 Exit Sub
             End If
 
@@ -584,6 +585,7 @@ Item_Exit:
             End If
 
             Dim intDetailType As String = PublicFunctions.GetField(F2.cboUnitType.SelectedValue, 2, vbTab).Trim
+            F2.Dispose()
             strLet1 = General.FillSpec(strLet1, intDetailType, False, strLet2, strLet3, strLet4, strLet5)
 
             If Trim(strPriceUOM) = "" Then strPriceUOM = IIf(GSCALEWTUOM = "K", "M", "S")

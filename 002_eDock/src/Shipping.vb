@@ -610,6 +610,7 @@ Module Shipping
             End If
             fc.Tag = MsgBoxResult.Cancel
             fc.ShowDialog()
+            fc.Dispose()
 
             pf.Activate()
         Catch ex As Exception
@@ -1066,11 +1067,11 @@ Module Shipping
 
 
             ' Tag stays Cancel unless the dialog sets another value.
-            If f.Tag = MsgBoxResult.Cancel Then Exit Sub
+            If f.Tag = MsgBoxResult.Cancel Then f.Dispose() : Exit Sub
 
             ' Nothing is added or saved when no rows are checked and there are no non-reserved
             ' items.
-            If f.lvwItems.CheckedItems.Count <= 0 And f.NonReservedItems.Count <= 0 Then Exit Sub
+            If f.lvwItems.CheckedItems.Count <= 0 And f.NonReservedItems.Count <= 0 Then f.Dispose() : Exit Sub
 
             Dim lotList = New List(Of String)()
 
@@ -1088,6 +1089,7 @@ Module Shipping
             For Each nonReservedLotNo As String In f.NonReservedItems
                 Item_InsertLotNo(pf, nonReservedLotNo, GSEARCHITEMNO)
             Next
+            f.Dispose()
 
             ' Only checked lots are listed in the log. For example, "[L1, L2] Scanned."
             Dim logComment As String = String.Format("[{0}] Scanned.", String.Join(", ", lotList.ToArray()))

@@ -246,7 +246,7 @@ Public Class frmInvLkup
 
             'empty textbox
             txtScan.ResetText()
-            txtScan.Select()
+            txtScan.Focus()
 
         End If
 
@@ -259,7 +259,7 @@ Public Class frmInvLkup
     ''' </summary>
     Private Sub txtScan_LostFocus(sender As Object, e As EventArgs) Handles txtScan.LostFocus
         If InScanMode Then
-            txtScan.Select()
+            txtScan.Focus()
         End If
     End Sub
 
@@ -308,7 +308,7 @@ Public Class frmInvLkup
             cboGrade.Enabled = False
             cboSO.Enabled = False
             cmdScanner.Text = "Stop Scanner"
-            txtScan.Select()
+            txtScan.Focus()
         End If
 
     End Sub
@@ -337,8 +337,9 @@ Public Class frmInvLkup
             frm.ShowDialog()
             ' frmScanner must change Tag to confirm; leaving it at the preset Cancel aborts before
             ' the list is cleared.
-            If frm.Tag = MsgBoxResult.Cancel Then Exit Sub
+            If frm.Tag = MsgBoxResult.Cancel Then frm.Dispose() : Exit Sub
             arr = frm.txtLotNo.Text.Split(System.Environment.NewLine)
+            frm.Dispose()
 
             'totalize fields
             Dim TotalWt As Double = 0

@@ -91,6 +91,7 @@ Partial Public Class frmMain
                 SaveSetting("eDock", "Warehouse", "Width", objInput.Size.Width)
 
                 If objInput.Tag = MsgBoxResult.Cancel Then
+                    objInput.Dispose()
                     Exit Sub
                 End If
 
@@ -172,6 +173,7 @@ Partial Public Class frmMain
                     cmdOpen.PerformClick()
                     cmdOpenRefresh.PerformClick()
                 End If
+                objInput.Dispose()
             End If
         Catch ex As Exception
             Call General.ErrorHandler("Warehouse", "Warehouse Selection", ex.Message, 1, ex)

@@ -45,6 +45,7 @@ Partial Public Class frmMain
             GSETRECYCLINGONSTART = True
             Dim RecyclingForm As New frmSetRecyclingMode
             RecyclingForm.ShowDialog()
+            RecyclingForm.Dispose()
         Else
             GSETRECYCLINGONSTART = False
         End If

@@ -322,12 +322,14 @@ Partial Public Class frmMain
         ' Location setting is modal and tagged RECEIVING. cmdSetLocShip opens the same form tagged
         ' SHIPPING.
         SetLoc.ShowDialog()
+        SetLoc.Dispose()
     End Sub
     Private Sub cmdSetLocShip_Click(sender As Object, e As EventArgs) Handles cmdSetLocShip.Click
         Dim SetLoc As New frmSetLocation
         SetLoc.TicketType = "SHIPPING"
         SetLoc.ParentForm = Me
         SetLoc.ShowDialog()
+        SetLoc.Dispose()
     End Sub
     Private Sub lvwOpen_Click(sender As Object, e As Telerik.WinControls.UI.ListViewItemEventArgs) Handles lvwOpen.ItemMouseClick
 
@@ -606,6 +608,7 @@ Partial Public Class frmMain
         ' The scale picker is modal and shared by all three scale buttons.
         Dim scale As New FrmScaleSelect(Me)
         scale.ShowDialog()
+        scale.Dispose()
     End Sub
     Private Sub cmdPRItemImages_Click(sender As Object, e As EventArgs) Handles cmdPRItemImages.Click
         ' Receiving images need ID, shipping images need ShipID. The images form opens modeless,

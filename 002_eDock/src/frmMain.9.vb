@@ -339,6 +339,7 @@ Partial Public Class frmMain
         Else
             Dim f As New frmSessionItems(txtSessionID.Text)
             f.ShowDialog()
+            f.Dispose()
         End If
     End Sub
 
@@ -741,6 +742,7 @@ Partial Public Class frmMain
         Dim f As New frmSearchPOSO(Me)
 
         f.ShowDialog()
+        f.Dispose()
     End Sub
 #End Region
 End Class

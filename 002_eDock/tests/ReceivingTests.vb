@@ -282,15 +282,18 @@ Public Class ReceivingTests
 
     ' +BULK: the dialog (answered by the test as a person would: 3 units of BALE) makes three lines
     ' that share the truck's net; +LOC puts a location and bin on every line; all saved and read back.
+    ' Each dialog is disposed once read (left to the finalizer, Mono disposes it off the UI thread).
     <Fact>
     Public Sub BulkLinesGetALocation()
         Dim f = TestSession.LoggedOnMain()
         Dim answer As New System.Windows.Forms.Timer With {.Interval = 100}, answer2 As System.Windows.Forms.Timer = Nothing
+        Dim bulk As frmAddBulk = Nothing, setLocation As frmSetLocation = Nothing
         AddHandler answer.Tick,
             Sub()
                 Dim d = System.Windows.Forms.Application.OpenForms.OfType(Of frmAddBulk)().FirstOrDefault(Function(x) x.Visible)
                 If d Is Nothing Then Return
                 answer.Stop()
+                bulk = d
                 d.cboUnitType.SelectedIndex = Pick(d.cboUnitType, "BALE")
                 d.cboGrade.SelectedIndex = Pick(d.cboGrade, "ONP")
                 d.txtUnits.Text = "3"
@@ -304,6 +307,7 @@ Public Class ReceivingTests
             f.RecalcWt()
             answer.Start()
             Receiving.Item_AddBulk(f)
+            Assert.True(bulk.IsDisposed)
             Assert.Equal(3, f.lvwItems.Items.Count)
             Assert.All(f.lvwItems.Items.Cast(Of ListViewDataItem), Sub(i) Assert.Equal(5000D, CDec(PublicFunctions.GetField(i.Tag, 9, vbTab))))
             Assert.Equal(3, f.lvwItems.Items.Select(Function(i) i.Text).Distinct().Count())
@@ -315,12 +319,14 @@ Public Class ReceivingTests
                     Dim d = System.Windows.Forms.Application.OpenForms.OfType(Of frmSetLocation)().FirstOrDefault(Function(x) x.Visible)
                     If d Is Nothing Then Return
                     answer2.Stop()
+                    setLocation = d
                     d.txtWhseLoc.Text = "DOCK-12"
                     d.txtWhseBin.Text = "B7"
                     d.cmdCreate.PerformClick()
                 End Sub
             answer2.Start()
             setLoc.Invoke(f, {f.cmdSetLoc, EventArgs.Empty})
+            Assert.True(setLocation.IsDisposed)
             ' the location shows in its column, the weight stays in its own
             Assert.Equal("DOCK-12", f.lvwItems.Items(0)(If(GUSEROLLNORECEIVING, 5, 4)))
             Assert.Equal("5,000", f.lvwItems.Items(0)(If(GUSEROLLNORECEIVING, 6, 5)))
