@@ -173,6 +173,8 @@ Partial Module PlantReceiving
                 f.lblPRGrossWt.Text = Format(GrossWt, "#,##0") & " " & GSCALEWTUOM
                 f.lblPRNetWt.Text = Format(NetWt, "#,##0") & " " & GSCALEWTUOM
             End If
+            f.txtPRTare.Text = EquipTareWt
+            f.txtPRGross.Text = GrossWt
             f.lblPROrder.Text = PRPONO
             f.PONo = PRPONO
             f.GrossDtRcv = GrossDate

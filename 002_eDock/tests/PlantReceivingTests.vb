@@ -339,6 +339,8 @@ Public Class PlantReceivingTests
             Using d As New DialogDriver()
                 NewSupplierTicket(f)
                 id = f.ID
+                f.lblPRGrossWt.Text = "40,000 LBS"
+                f.lblPRTareWt.Text = "10,000 LBS"
                 PlantReceiving.Item_Add(f)
                 EnterItem(f, "OCC", 5000, 5)
                 PlantReceiving.Item_Insert(f, False, False)
@@ -359,6 +361,11 @@ Public Class PlantReceivingTests
                 Assert.Equal(2, g.lvwPRItems.Items.Count)
                 Assert.Equal("7,500 LBS", g.lblPRTotalNetWt.Text)
                 Assert.Equal("admin", CStr(Scalar("SELECT UserID FROM SystemLocking WHERE ObjectNm = 'SCALETICKET' AND ObjectID = '" & id & "'")))
+                ' Calc takes Allocation% of the recovered net (40,000 - 10,000).
+                PlantReceiving.Item_Add(g)
+                g.txtPRItemAlloc.Text = "20"
+                g.GetType().GetMethod("cmdPRItemCalc_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {g.cmdPRItemCalc, EventArgs.Empty})
+                Assert.Equal("6000", g.txtPRItemWt.Text)
 
                 ' Saved as a new ticket under the number it had.
                 PlantReceiving.Save(g, True)
