@@ -515,5 +515,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             Call General.ErrorHandler("UpdateRcvItemScanned", "Item Scanned", ex.Message, 1, ex)
         End Try
+        ' Under Mono a closed message box leaves no control with the keyboard; SCAN takes it back.
+        If scanMode Then cmdScanMode.Focus()
     End Sub
 End Class

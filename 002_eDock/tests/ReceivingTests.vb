@@ -378,8 +378,31 @@ Public Class ReceivingTests
             Assert.Equal("1-Unit", f.lblUnits.Text)
             Assert.Equal(1, CInt(Scalar("SELECT ChkPrinted FROM WksDetail WHERE LotNo = '1201002'")))
             Assert.Equal(0, CInt(Scalar("SELECT ChkPrinted FROM WksDetail WHERE LotNo = '1201001'")))
-            ' by its serial number (tag field 23)
-            f.UpdateRcvItemScanned("S12-1001")
+            ' An unknown number's message box, answered with a click on OK, leaves the keyboard with SCAN:
+            ' the next scan (by its serial number, tag field 23) is read.
+            Dim answer As New System.Windows.Forms.Timer With {.Interval = 100}
+            AddHandler answer.Tick,
+                Sub()
+                    Dim box = System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).FirstOrDefault(Function(x) x.Visible AndAlso x.Modal)
+                    If box Is Nothing Then Return
+                    answer.Stop()
+                    Dim ok = box.Controls.OfType(Of System.Windows.Forms.Button).First().PointToScreen(New Drawing.Point(5, 5))
+                    XInput("mousemove " & ok.X & " " & ok.Y, "click 1")
+                End Sub
+            answer.Start()
+            XInput("type --delay 30 1277777", "key Return")
+            until = Now.AddSeconds(5)
+            While answer.Enabled AndAlso Now < until
+                System.Windows.Forms.Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            End While
+            answer.Dispose()
+            XInput("type --delay 30 S12-1001", "key Return")
+            until = Now.AddSeconds(5)
+            While f.lblUnits.Text <> "2-Units" AndAlso Now < until
+                System.Windows.Forms.Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            End While
             Assert.Equal("2-Units", f.lblUnits.Text)
             ' MARK on a checked line turns its confirmation back off, and saves
             f.lvwItems.Items.First(Function(i) i.Text = "1201002").CheckState = Telerik.WinControls.Enumerations.ToggleState.On
