@@ -5,6 +5,8 @@ Public Class BorderlessButton
     Protected Overrides Sub OnPaint(ByVal pevent As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(pevent)
         ' Runs after the base paint so the back-colour outline covers the drawn border.
-        pevent.Graphics.DrawRectangle(New Pen(Me.BackColor, 1.0F), Me.ClientRectangle)
+        Using outline As New Pen(Me.BackColor, 1.0F)
+            pevent.Graphics.DrawRectangle(outline, Me.ClientRectangle.X, Me.ClientRectangle.Y, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+        End Using
     End Sub
 End Class
