@@ -41,8 +41,8 @@ Public Class FrmScaleSelect
         If GEDOCKRECYCLINGMODE = True Then
             ' Each item's text is tab-separated, with the scale name in field 1 and its numeric ID
             ' in field 2.
-            GTRUCKSCALEID = CInt(CnvStgNum(GetField(cboScaleReceivingSelect.Text, 2, vbTab)))
-            GTRUCKSCALENM = Trim(GetField(cboScaleReceivingSelect.Text, 1, vbTab))
+            GFLOORSCALEID = CInt(CnvStgNum(GetField(cboScaleReceivingSelect.Text, 2, vbTab)))
+            GFLOORSCALENM = Trim(GetField(cboScaleReceivingSelect.Text, 1, vbTab))
             pf.lblItemScale.Text = Trim(GetField(cboScaleReceivingSelect.Text, 1, vbTab))
             pf.lblItemScaleS.Text = Trim(GetField(cboScaleReceivingSelect.Text, 1, vbTab))
             SaveSetting("eDock", "Settings", "FloorScaleID", GFLOORSCALEID)
