@@ -142,7 +142,7 @@ Partial Module General
 
                     ' The constructor connects at once, before ReceiveTimeout and SendTimeout are
                     ' set, so the 5000 ms limits do not cover the connect.
-                    Dim tcpj As TcpClient = New TcpClient(IPAddress, CInt(Port))
+                    Using tcpj As TcpClient = New TcpClient(IPAddress, CInt(Port))
                     tcpj.ReceiveTimeout = 5000
                     tcpj.SendTimeout = 5000
                     Dim byteSend As Byte() = New [Byte](255) {}
@@ -160,6 +160,7 @@ Partial Module General
                     ' Close everything.
                     ns.Close()
                     tcpj.Close()
+                    End Using
 
                 Catch e As ArgumentNullException
                     ' Execution carries on after this block with an empty Buffer, so the Error(a)
