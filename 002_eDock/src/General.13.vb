@@ -172,6 +172,7 @@ Partial Module General
 
     End Sub
     Function WarehouseInGroup(ByRef WarehouseNm As String) As Boolean
+        Dim opened As Boolean = False
         Try
             ' The query returns a row only for an (INV) address of that type in the current
             ' warehouse group. NOLOCK can read uncommitted rows.
@@ -182,6 +183,7 @@ Partial Module General
             loadsescmd.Parameters.AddWithValue("@WarehouseGroup", If(CObj(GWAREHOUSEGROUP), DBNull.Value))
             loadsescmd.Parameters.AddWithValue("@WarehouseNm", If(CObj(WarehouseNm), DBNull.Value))
             cn.Open()
+            opened = True
 
             Dim dr_ses As SqlDataReader = loadsescmd.ExecuteReader
             If Not dr_ses.Read Then
@@ -197,6 +199,7 @@ Partial Module General
             Return True
 
         Catch ex As Exception
+            If opened Then cn.Close()
             Return False
         End Try
     End Function
