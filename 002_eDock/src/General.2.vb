@@ -504,6 +504,7 @@ Partial Module General
                 Next
 
             Else
+                f.cboSTPrinterList.cb.Items.Add("No printers found")
                 f.cboRPrinterList.cb.Items.Add("No printers found")
                 f.cboReportPrinterList.cb.Items.Add("No printers found")
             End If
@@ -530,6 +531,9 @@ Partial Module General
             If GetSetting("eDock", "Settings", "RPrinter", 0) = "-1" Then
                 SaveSetting("eDock", "Settings", "RPrinter", "0")
             End If
+            If GetSetting("eDock", "Settings", "ReportPrinter", 0) = "-1" Then
+                SaveSetting("eDock", "Settings", "ReportPrinter", "0")
+            End If
             Try
                 f.cboReportPrinterList.SelectedIndex = GetSetting("eDock", "Settings", "ReportPrinter", 0)
             Catch ex As Exception
@@ -550,7 +554,7 @@ Partial Module General
             f.cboRPrinterList.SelectedIndex = GetSetting("eDock", "Settings", "RPrinter", 0)
             f.cboReportPrinterList.SelectedIndex = GetSetting("eDock", "Settings", "ReportPrinter", 0)
             f.cboRPrinterList.Enabled = False
-            If f.cboRPrinterList.cb.SelectedItem.ToString() <> "No devices found" Then
+            If f.cboRPrinterList.cb.SelectedItem.ToString() <> "No printers found" Then
                 f.cboRPrinterList.Enabled = True
                 GRPRINTER = f.cboRPrinterList.SelectedItem.ToString
             End If
@@ -582,7 +586,11 @@ Partial Module General
             If GetSetting("eDock", "Settings", "WebcamIndex", 0) = "-1" Then
                 SaveSetting("eDock", "Settings", "WebcamIndex", "0")
             End If
-            f.cboWebcamList.SelectedIndex = GetSetting("eDock", "Settings", "WebcamIndex", 0)
+            Try
+                f.cboWebcamList.SelectedIndex = GetSetting("eDock", "Settings", "WebcamIndex", 0)
+            Catch ex As Exception
+                f.cboWebcamList.SelectedIndex = 0
+            End Try
             f.cboWebcamList.Enabled = False
             f.chkWebcam.Checked = GWEBCAM
             If GWEBCAM = True And f.cboWebcamList.cb.SelectedItem.ToString <> "No devices found" Then
