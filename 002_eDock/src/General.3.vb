@@ -45,6 +45,9 @@ Partial Module General
             ' text measuring 250 by 31, it starts at (380, 439).
             Dim point As PointF = New PointF(bitmap.Width - strWidth.Width - 10, bitmap.Height - strWidth.Height - 10)
             gr.DrawString(str, font, brush, point)
+            gr.Dispose()
+            font.Dispose()
+            brush.Dispose()
             ' The stamped JPEG is written to saveas and then read back from that file, so the
             ' stored bytes are the JPEG encoding rather than the in-memory bitmap.
             bitmap.Save(saveas, Imaging.ImageFormat.Jpeg)
@@ -157,18 +160,19 @@ exitfunction:
         Dim bBytes() As Byte
         Try
             Dim oFI As New System.IO.FileInfo(FilePath)
-            Dim oFS As System.IO.FileStream = oFI.OpenRead()
-            Dim lBytesRead As Long
-            lBytes = oFS.Length
+            Using oFS As System.IO.FileStream = oFI.OpenRead()
+                Dim lBytesRead As Long
+                lBytes = oFS.Length
 
-            ' For a zero-length file this makes an empty array (upper bound -1) rather than
-            ' Nothing.
-            ReDim bBytes(lBytes - 1)
-            If lBytes > 0 Then
-                lBytesRead = oFS.Read(bBytes, 0, lBytes)
-                oFS.Close()
-            End If
-            Return bBytes
+                ' For a zero-length file this makes an empty array (upper bound -1) rather than
+                ' Nothing.
+                ReDim bBytes(lBytes - 1)
+                If lBytes > 0 Then
+                    lBytesRead = oFS.Read(bBytes, 0, lBytes)
+                    oFS.Close()
+                End If
+                Return bBytes
+            End Using
         Catch ex As Exception
             ErrorHandler("General", "WebcamConnect", Err.Description, Err.Number, Nothing)
         End Try
@@ -491,7 +495,7 @@ exitfunction:
                             If fileExt.ToUpper <> "PDF" And fileExt.ToUpper <> "MSG" And fileExt.ToUpper <> "JPG" And fileExt.ToUpper <> "JPEG" And fileExt.ToUpper <> "GIF" And fileExt.ToUpper <> "PNG" And fileExt.ToUpper <> "TIF" And fileExt.ToUpper <> "TIFF" Then
                                 ' Files outside the viewer's list prompt first. Answering No stops
                                 ' the whole loop, and entries already added stay in iList.
-                                If MsgBox(fileName & " has been opened and the form has not been saved.  Any changes will be lost.  Do you wish to continue?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.No Then Exit Sub
+                                If MsgBox(fileName & " has been opened and the form has not been saved.  Any changes will be lost.  Do you wish to continue?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.No Then dr.Close() : cn.Close() : Exit Sub
                             End If
                             ' ReDim Preserve may only resize the last dimension, so the file count
                             ' runs along the second index: iList(0, n) holds the temp path and
@@ -563,7 +567,7 @@ exitfunction:
                         ' ReDim Preserve keeps the existing elements and adds empty ones, so the
                         ' caller must already have placed a PictureBox at every index that gets an
                         ' image.
-                        ReDim Preserve p(counter)
+                        If p Is Nothing OrElse counter > p.GetUpperBound(0) Then ReDim Preserve p(counter)
                         ' Rows without a stored file name, or whose name has no dot, are skipped
                         ' here rather than given a built name as in GetTicketImages.
                         If Not String.IsNullOrEmpty(fileName) Then
@@ -573,13 +577,16 @@ exitfunction:
                                 Dim fileExt As String = System.IO.Path.GetExtension(FName).Replace(".", "")
                                 If FileExists(FName) Then
                                     If fileExt.ToUpper <> "PDF" And fileExt.ToUpper <> "MSG" And fileExt.ToUpper <> "JPG" And fileExt.ToUpper <> "JPEG" And fileExt.ToUpper <> "GIF" And fileExt.ToUpper <> "PNG" And fileExt.ToUpper <> "TIF" And fileExt.ToUpper <> "TIFF" Then
-                                        If MsgBox(fileName & " has been opened and the form has not been saved.  Any changes will be lost.  Do you wish to continue?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.No Then Exit Sub
+                                        If MsgBox(fileName & " has been opened and the form has not been saved.  Any changes will be lost.  Do you wish to continue?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.No Then dr.Close() : cn.Close() : Exit Sub
                                     End If
                                     ' Image.FromFile keeps the temp file locked for as long as the
                                     ' image is in use.
-                                    p(counter).Image = Image.FromFile(FName)
-                                    p(counter).SizeMode = PictureBoxSizeMode.Zoom
-                                    counter += 1
+                                    Try
+                                        p(counter).Image = Image.FromFile(FName)
+                                        p(counter).SizeMode = PictureBoxSizeMode.Zoom
+                                        counter += 1
+                                    Catch exImg As OutOfMemoryException
+                                    End Try
                                 End If
                             End If
                         End If
