@@ -66,8 +66,8 @@ Partial Module General
                                    IIf(Trim(strCondition) <> "", " | " & strCondition, "") & _
                                    IIf(Trim(strFinish) <> "", IIf(Trim(strCondition) <> "", "," + strFinish, " | " + strFinish), "") & _
                                    IIf(Trim(strColor) <> "", IIf(Trim(strCondition) <> "" Or Trim(strFinish) <> "", "," & strColor, " | " & strColor), "") & _
-                                    IIf(Trim(strSheetGrain) <> "", IIf(Trim(strCondition) <> "" Or Trim(strFinish) <> "" Or Trim(strColor) <> "", "," & strSheetGrain, " | " & strSheetGrain), _
-                                   "" & IIf(Trim(strSpecs) <> "", " | " & strSpecs, "")))
+                                    IIf(Trim(strSheetGrain) <> "", IIf(Trim(strCondition) <> "" Or Trim(strFinish) <> "" Or Trim(strColor) <> "", "," & strSheetGrain, " | " & strSheetGrain), "") & _
+                                   IIf(Trim(strSpecs) <> "", " | " & strSpecs, ""))
                 ' The value holds six tab-separated fields: GradeID, PO_ID, UnitType, Price,
                 ' PriceUOM, PODesc. Readers find fields by position, so keep this order.
                 lstItem.Value = strGradeID & vbTab & PONumber & vbTab & strUnitType & vbTab & strPrice & vbTab & strPriceUOM & vbTab & PONumberOnly
@@ -170,13 +170,12 @@ Partial Module General
                         aItem = New ValueListItem(aRec.TypeName & vbTab & aRec.COID & vbTab & aRec.TradeType & vbTab & aRec.WarehouseID, aRec.TypeName)
 
                         c.Items.Insert(0, aItem)
+                        c.SelectedIndex = 0
+
+                        Find_InactiveConvertingType = True
                         Exit For
                     End If
                 Next
-
-                c.SelectedIndex = 0
-
-                Find_InactiveConvertingType = True
             Else
                 c.SelectedIndex = x
             End If
