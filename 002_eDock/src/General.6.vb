@@ -138,12 +138,12 @@ Partial Module General
             f.lblChkNetWtUOM.Text = "Net (" & IIf(GSCALEWTUOM = "KG", "KG", IIf(GSCALEWTUOM = "LBS", "LBS", "MT")) & ")"
             'Receiving
             If CBool(GUSEROLLNORECEIVING) Then
-                ' The UOM is appended to the header's current text, so each call adds another
-                ' suffix. The weight column sits at index 6 when roll numbers are used on
+                ' The UOM is appended to the header's current text only when it is not already
+                ' there. The weight column sits at index 6 when roll numbers are used on
                 ' receiving and at index 5 otherwise.
-                f.lvwItems.Columns(6).HeaderText = f.lvwItems.Columns(6).HeaderText & " " & GSCALEWTUOM
+                If Not f.lvwItems.Columns(6).HeaderText.EndsWith(" " & GSCALEWTUOM) Then f.lvwItems.Columns(6).HeaderText = f.lvwItems.Columns(6).HeaderText & " " & GSCALEWTUOM
             Else
-                f.lvwItems.Columns(5).HeaderText = f.lvwItems.Columns(5).HeaderText & " " & GSCALEWTUOM
+                If Not f.lvwItems.Columns(5).HeaderText.EndsWith(" " & GSCALEWTUOM) Then f.lvwItems.Columns(5).HeaderText = f.lvwItems.Columns(5).HeaderText & " " & GSCALEWTUOM
             End If
 
             'Shipping
