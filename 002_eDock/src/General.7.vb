@@ -241,7 +241,7 @@ Partial Module General
             OldSpec = Trim(OldSpec)
             If Len(OldSpec) > 0 Then
                 While Len(OldSpec) > 1
-                    tmp1 = Asc(Mid(OldSpec, Len(OldSpec) - 1, 1))
+                    tmp1 = Asc(Mid(OldSpec, Len(OldSpec), 1))
                     If tmp1 = 10 Or tmp1 = 13 Then
                         OldSpec = Mid(OldSpec, 1, Len(OldSpec) - 1)
                     Else
@@ -259,9 +259,9 @@ Partial Module General
             'Look for extra spec info until end of OldSpec
             If UnitProperty <> "Lumber" Then 'Rolls, steel sheets
 
-                ' Mid uses the length recorded before the trim and replacements above, so anything
-                ' that changes OldSpec's length earlier moves where this tail starts.
-                varBW = Trim(Mid(OldSpec, dOldSpecLen - dSpecOffset + 1))
+                ' The tail starts after the last delimiter of OldSpec as it stands after the trim
+                ' and replacements above.
+                varBW = Trim(Mid(OldSpec, InStrRev(OldSpec, Delim) + 1))
                 If varBW <> "" Then
                     ' The tail counts as a known spec when it holds any listed tag or the current
                     ' color, finish or melt text. Anything else is kept as an extra note.
