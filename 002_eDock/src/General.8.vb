@@ -65,10 +65,10 @@ Partial Module General
             If InStr(OldSpec, "CORE SZ.") <> 0 Then OldSpec = Replace(OldSpec, "CORE SZ.", "CORESZ.")
             ' Lumber specs carry no offer text from OldSpec.
             If UnitProperty <> "Lumber" Then
-                ' Uses the length from before trimming, so this takes the text after the last
-                ' comma, or the whole spec when there is no comma. For example, a length of 10
-                ' with the comma at 7 gives lngDash 3 and a start of 8.
-                strSpecOffer = Trim(Mid(OldSpec, lngSpecLen - lngDash + 1))
+                ' Finds the last comma in the trimmed spec, so this takes the text after the last
+                ' comma, or the whole spec when there is no comma. For example, a comma at 7
+                ' gives a start of 8.
+                strSpecOffer = Trim(Mid(OldSpec, InStrRev(OldSpec, strSep) + 1))
                 If strSpecOffer <> "" Then
                     bSpecOffer = True
                     ' The empty branches are deliberate. Any listed tag, or the current color,
@@ -198,6 +198,9 @@ Partial Module General
             End If
         Catch ex As Exception
             Call ErrorHandler("General", "Refresh_Arrays", Err.Description, Err.Number, Nothing)
+            If blnFrmStatusClose Then
+                Call f.Close()
+            End If
         End Try
     End Sub
     Public Sub Grade_Array_Refresh()
@@ -392,9 +395,9 @@ Partial Module General
             rdr_User = Nothing
             cmd_User = Nothing
             cn.Close()
-            ' Shrinks only when there are at least two users. With zero or one user, all 2001
+            ' Shrinks whenever there is at least one user. With no users, all 2001
             ' slots remain.
-            If i > 0 Then
+            If i >= 0 Then
                 ReDim Preserve UserList(i)
             End If
         Catch ex
