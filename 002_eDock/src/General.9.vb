@@ -10,6 +10,7 @@ Partial Module General
         ' the two slots from this ReDim, so callers must use InvClass_RowCount, not the array
         ' length.
         ReDim InvClass_Array(1)
+        InvClass_RowCount = 0
         Dim cmd As SqlCommand
         Dim sqlQuery As String
         Dim dr As SqlDataReader
@@ -39,7 +40,7 @@ Partial Module General
         dr = Nothing
         cmd = Nothing
 
-        ' Reached only on success. If an error occurs, the count keeps its previous value.
+        ' Reached only on success. If an error occurs, the count stays at zero.
         InvClass_RowCount = i
 
         Exit Sub
