@@ -43,7 +43,7 @@ Public Class ListViewComparer
             ' The numeric check wins over the date check. A number against text, such as "12" vs
             ' "abc", falls back to string comparison.
             If IsNumeric(string_x) And IsNumeric(string_y) Then
-                Return Val(string_x).CompareTo(Val(string_y))
+                Return CDbl(string_x).CompareTo(CDbl(string_y))
             ElseIf IsDate(string_x) And IsDate(string_y) Then
                 Return DateTime.Parse(string_x).CompareTo(DateTime.Parse(string_y))
             Else
@@ -53,7 +53,7 @@ Public Class ListViewComparer
             ' Any order other than Ascending, None included, sorts descending by swapping the
             ' operands.
             If IsNumeric(string_x) And IsNumeric(string_y) Then
-                Return Val(string_y).CompareTo(Val(string_x))
+                Return CDbl(string_y).CompareTo(CDbl(string_x))
             ElseIf IsDate(string_x) And IsDate(string_y) Then
                 Return DateTime.Parse(string_y).CompareTo(DateTime.Parse(string_x))
             Else
