@@ -74,6 +74,7 @@ Partial Module PlantReceiving
             PRDEPT = RestoreHeader(6).ToString
 
             If GDEFDEPT <> PRDEPT And GLOCKDEFDEPT = True Then
+                If GPESSLOCKING Then ReleaseLockRec(PRTICK)
                 If GRec IsNot Nothing Then GRec.Close()
                 cn.Close()
                 MsgBox("You do not have permission to view Receiving Tickets of other departments.", MsgBoxStyle.Exclamation, "Receiving")
@@ -364,24 +365,24 @@ Partial Module PlantReceiving
             If UpdateAccount Then
                 ' With limited accounts, a "(Route)" account and a nonzero route, customers are
                 ' limited to that route. Otherwise the full supplier list is loaded. The previous
-                ' location is reselected by its text only when it is found.
+                ' customer is reselected by its text only when it is found.
                 If GLIMITACCOUNTS And f.cboPRAccount.SelectedValue = "(Route)" And RouteNo <> 0 Then
-                    Dim currText As String = f.cboPRItemLocation.SelectedText()
+                    Dim currText As String = f.cboPRItemCustomer.SelectedText()
                     Fill_Suppliers_Route(f.cboPRItemCustomer, RouteNo)
                     If currText <> "" Then
                         Dim iFC As Integer = Find_ComboDataField(f.cboPRItemCustomer, currText, 1)
                         If iFC <> -1 Then
-                            f.cboPRItemLocation.SelectedIndex = Find_ComboDataField(f.cboPRItemCustomer, currText, 1)
+                            f.cboPRItemCustomer.SelectedIndex = iFC
                         End If
                     End If
                     If cn.State = ConnectionState.Closed Then cn.Open()
                 Else
-                    Dim currText As String = f.cboPRItemLocation.SelectedText()
+                    Dim currText As String = f.cboPRItemCustomer.SelectedText()
                     Fill_Suppliers(f.cboPRItemCustomer, False, False, False)
                     If currText <> "" Then
                         Dim iFC As Integer = Find_ComboDataField(f.cboPRItemCustomer, currText, 1)
                         If iFC <> -1 Then
-                            f.cboPRItemLocation.SelectedIndex = Find_ComboDataField(f.cboPRItemCustomer, currText, 1)
+                            f.cboPRItemCustomer.SelectedIndex = iFC
                         End If
                         If cn.State = ConnectionState.Closed Then cn.Open()
                     End If
