@@ -324,7 +324,7 @@ Partial Module PlantReceiving
             f.PPO_ID = 0
 
             f.Price = 0
-            f.PriceUOM = IIf(GSCALEWTUOM = "L", "S", "M")
+            f.PriceUOM = IIf(GSCALEWTUOM = "L" Or GSCALEWTUOM = "LBS", "S", "M")
             f.lblPRItemDetailID.Left = 59
             f.cboPRItemUnitType.Enabled = True
             f.cboPRItemUnitType.SelectedIndex = 0
@@ -495,6 +495,9 @@ Partial Module PlantReceiving
             f.lblPRItemTotalWtVal.Text = IIf(InStr(f.lblPRTotalNetWt.Text, " ") > 0, GetField(f.lblPRTotalNetWt.Text, 1, " "), "")
 
             ' The panel is cleared first, so an empty list leaves it empty.
+            For iOld As Integer = f.PanelItemsPR.Controls.Count - 1 To 0 Step -1
+                f.PanelItemsPR.Controls(iOld).Dispose()
+            Next
             f.PanelItemsPR.Controls.Clear()
             For Each lvwsub As Telerik.WinControls.UI.ListViewDataItem In f.lvwPRItems.Items
                 iCount += 1
