@@ -134,6 +134,8 @@ Partial Module PlantReceiving
                 If buySellNo = "" Then
                     For a As Long = 0 To f.lvwPRItems.Items.Count - 1
                         If GetField(f.lvwPRItems.Items(a).Tag, 12, vbTab) = "2" Then
+                            sCpID = GetField(f.lvwPRItems.Items(a).Tag, 2, vbTab)
+                            sCpLocation = GetField(f.lvwPRItems.Items(a).Tag, 3, vbTab)
                             If sCpID = f.ItemCpID And sCpLocation = f.ItemLocation Then
                                 f.lvwPRItems.Items(a).Tag = ReplaceField(f.lvwPRItems.Items(a).Tag, 1, f.cboPRItemCustomer.Text.Trim, vbTab)
                                 f.lvwPRItems.Items(a).Tag = ReplaceField(f.lvwPRItems.Items(a).Tag, 2, f.cboPRItemCustomer.SelectedValue.ToString.Trim, vbTab)
@@ -418,8 +420,10 @@ Partial Module PlantReceiving
             If Not f.cmdPRItemSave.Tag = "NEW" Then
                 nSelIndex = f.lvwPRItems.SelectedIndex
             End If
-            f.lvwPRItems.SelectedItem.SubItems(0) = sText
-            f.lvwPRItems.SelectedItem.SubItems(1) = CStr(nNetWt) & " " & Declarations.GSCALEWTUOM
+            If f.TicketType <> "M" Then
+                lvi.SubItems(0) = sText
+                lvi.SubItems(1) = CStr(nNetWt) & " " & Declarations.GSCALEWTUOM
+            End If
             Item_BuildRcvList(f)
             If Not f.cmdPRItemSave.Tag = "NEW" Then
                 f.lvwPRItems.SelectedItem = f.lvwPRItems.Items(nSelIndex)
