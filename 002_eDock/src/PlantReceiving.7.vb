@@ -338,7 +338,7 @@ Partial Module PlantReceiving
                     sr.Close()
                     ' An empty contract currency counts as the system currency. Any other currency
                     ' stops the save.
-                    If sCurrency.Trim = "" Then sCurrency = Declarations.SYSCURRENCY
+                    If Trim(sCurrency) = "" Then sCurrency = Declarations.SYSCURRENCY
                     If Not sCurrency = Declarations.SYSCURRENCY Then
                         MsgBox("Contract Currency must be domicile.", vbExclamation, "Checking")
                         ' The rollback also undoes the line and bin deletes already made in this
@@ -483,10 +483,10 @@ Partial Module PlantReceiving
                     perEachPrice = dItemPrice ' Save original price
                     ' Per-each prices are converted into a price per scale weight unit: amount 150
                     ' over weight 2000 gives 0.075, rounded to 5 decimals. The original per-each
-                    ' price goes to @PerEachCnvPrice and @IsPerEachCnv is set to 1. A zero amount
-                    ' over a zero weight gives NaN, which the next line stores as 0.
+                    ' price goes to @PerEachCnvPrice and @IsPerEachCnv is set to 1. A zero
+                    ' weight gives NaN or infinity, which the next line stores as 0.
                     dItemPrice = Math.Round(dItemQty / sItemBWWt, 5)
-                    If dItemPrice.ToString = "NaN" Then dItemPrice = 0
+                    If Double.IsNaN(dItemPrice) OrElse Double.IsInfinity(dItemPrice) Then dItemPrice = 0
                     sItemPriceUOM = GSCALEWTUOM
                     isPerEach = 1
                 End If
@@ -648,7 +648,7 @@ Partial Module PlantReceiving
             sp.ExecuteNonQuery()
 
             ' Add Receiving LogEvent
-            If lTicketNo = 0 Then f.ID = p3.Value
+            If lTicketNo = 0 OrElse f.IsNewTicket = True Then f.ID = p3.Value
             Dim sLogDesc As String = "Ticket#-" & Trim(f.ID) _
                 & "   Whse-" & GWAREHOUSENM _
                 & "   " & UCase(PublicFunctions.GetField(f.cboPRAccount.Text, 1, vbTab).Trim) _
