@@ -36,6 +36,7 @@ Partial Module PlantReceiving
                     GradeCode = GetField(lvw.Tag, 1, vbTab)
                     CommodityCode = GetField(lvw.Tag, 3, vbTab)
                     RcvWt = CnvStgNum(GetField(lvw.Tag, 5, vbTab))
+                    RcvWtUOM = GetField(lvw.Tag, 6, vbTab)
                     strRefNo = GetField(lvw.Tag, 13, vbTab)
                     ' dblExpQty is a Long, so a fractional expected quantity is rounded before
                     ' formatting.
@@ -81,6 +82,7 @@ Partial Module PlantReceiving
                 For Each lvw As Telerik.WinControls.UI.ListViewDataItem In f.lvwPRItems.Items
                     CommodityCode = GetField(lvw.Tag, 3, vbTab)
                     RcvWt = CnvStgNum(GetField(lvw.Tag, 5, vbTab))
+                    RcvWtUOM = GetField(lvw.Tag, 6, vbTab)
                     strRefNo = GetField(lvw.Tag, 13, vbTab)
                     dblExpQty = CnvStgNum(GetField(lvw.Tag, 7, vbTab))
                     strExpQty = CnvUnitName(GetField(lvw.Tag, 8, vbTab))
@@ -116,7 +118,7 @@ Partial Module PlantReceiving
 
             ' And binds tighter than Or, so this exits on a bad receive date, on an empty item
             ' location, or when the location box is hidden and no route is set (PRROUTEID = 0).
-            If IsDate(f.txtReceiveDt.Value) = False Or f.cboPRItemLocation.Text = "" Or f.cboPRItemLocation.Visible = False And PRROUTEID = 0 Then Exit Sub
+            If IsDate(f.txtPRReceiveDt.Value) = False Or f.cboPRItemLocation.Text = "" Or f.cboPRItemLocation.Visible = False And PRROUTEID = 0 Then Exit Sub
 
             Dim sVendCode As String = ""
             Dim PONo As String = ""
@@ -161,10 +163,8 @@ Partial Module PlantReceiving
             End If
             rdr.Close()
 
-            ' The price lookup runs only when the contract PO differs from the one already on the
-            ' form. Otherwise Price, PriceUOM and PPO_ID keep the zero and empty values set at the
-            ' top.
-            If f.PONo <> PONo Then
+            ' The price lookup runs on every call, so Price, PriceUOM and PPO_ID follow the
+            ' current contract PO and grade.
                 f.PONo = PONo
                 Dim GradeCode As String = f.cboPRItemGrade.SelectedValue
                 If f.bGradeFromPO = False Then
@@ -221,7 +221,6 @@ Partial Module PlantReceiving
                 End If
                 rdr.Close()
                 rdr = Nothing
-            End If
 
             cn.Close()
 
