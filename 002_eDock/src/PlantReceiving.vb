@@ -81,11 +81,6 @@ Partial Module PlantReceiving
             Cursor.Current = Cursors.WaitCursor
             f.SuspendLayout()
 
-            ' Pending deletions from the previously loaded ticket are dropped here, so they cannot
-            ' be applied to this one.
-            ReDim RcvItemsToDelete(0)
-            f.PlantWksDeleteList.Clear()
-            f.PlantBinDeleteList.Clear()
             f.PanelPlantRcv.Enabled = True
 
             GRESTOREHEADER(0) = ScaleTicketID   'current ticketid
@@ -103,6 +98,12 @@ Partial Module PlantReceiving
                     End If
                 End If
             End If
+
+            ' Pending deletions from the previously loaded ticket are dropped here, so they cannot
+            ' be applied to this one.
+            ReDim RcvItemsToDelete(0)
+            f.PlantWksDeleteList.Clear()
+            f.PlantBinDeleteList.Clear()
 
             Dim qry As String
 
@@ -130,6 +131,9 @@ Partial Module PlantReceiving
                 If Trim(UCase(TicketStatus)) <> "OPEN" And Trim(UCase(TicketStatus)) <> "COMPLETED" And Trim(UCase(TicketStatus)) <> "GRADED" Then
                     rs.Close()
                     cn.Close()
+                    If GPESSLOCKING And CnvText(ScaleTicketID) <> GLASTRECEIVING Then
+                        Call ReleaseLockRec(ScaleTicketID)
+                    End If
                     MsgBox("Unable to open receiving ticket " & ScaleTicketID & "." & Chr(13) & Chr(10) & "The ticket is not in OPEN, COMPLETED OR GRADED status.", MsgBoxStyle.Exclamation, "Receiving")
                     NewTicket(f)
                     Exit Sub
@@ -138,7 +142,7 @@ Partial Module PlantReceiving
                 ticketdt = CDate(rs("ReceiveDtTm"))
 
                 ' An open ticket shows today's date, not its stored receive date.
-                If TicketStatus = "OPEN" Then
+                If Trim(UCase(TicketStatus)) = "OPEN" Then
                     ticketdt = Now.Date
                 End If
 
@@ -149,6 +153,9 @@ Partial Module PlantReceiving
                 If GDEFDEPT <> Dept And GLOCKDEFDEPT = True Then
                     rs.Close()
                     cn.Close()
+                    If GPESSLOCKING And CnvText(ScaleTicketID) <> GLASTRECEIVING Then
+                        Call ReleaseLockRec(ScaleTicketID)
+                    End If
                     MsgBox("You do not have permission to view Receiving Tickets of other departments.", MsgBoxStyle.Exclamation, "Receiving")
                     NewTicket(f)
                     Exit Sub
