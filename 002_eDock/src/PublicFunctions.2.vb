@@ -146,7 +146,7 @@ Partial Module PublicFunctions
                     If Trim(LENUOM) = "M" Then
                         LinearLen = LinearLen * 3.2808399
                     ElseIf Trim(LENUOM) = "MM" Then
-                        LinearLen = LinearLen * 3280.8399
+                        LinearLen = LinearLen / 304.8
                     ElseIf Trim(LENUOM) = "IN" Then
                         LinearLen = LinearLen / 12
                     End If
