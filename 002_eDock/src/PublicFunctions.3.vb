@@ -328,9 +328,11 @@ ExitProcedure:
                 RegKey = Registry.Users.OpenSubKey(Key, True)
             Case "HKEY_CURRENT_CONFIG"
                 RegKey = Registry.CurrentConfig.OpenSubKey(Key, True)
+            Case Else
+                RegKey = Registry.CurrentUser.OpenSubKey(Key, True)
         End Select
 
-        RegKey = Registry.CurrentUser.OpenSubKey(Key, True)
+        If RegKey Is Nothing Then Return ""
 
         ' A missing value name yields "" rather than Nothing.
         Value = RegKey.GetValue(ValueName, "")
@@ -435,10 +437,10 @@ ExitProcedure:
                 ' The result is in short tons of 2000 lbs, e.g. 1 MT gives 2204.6 / 2000 = 1.1023.
                 CnvToTons = Wt / 2000
 
-            Case "KILO", "K", "KG"
+            Case "KILO", "K", "KILOS", "KG"
                 CnvToTons = Wt * 2.2046 / 2000
 
-            Case "MT", "M", "ADMT", "A"
+            Case "MT", "M", "MTS", "ADMT", "A"
                 CnvToTons = Wt * 2204.6 / 2000
 
             Case "LT", "G"
@@ -550,6 +552,7 @@ ExitProcedure:
                 DecimalPlaceSeen = False
             End If
         Next
+        t = Replace(t, GDECIMALFORMAT, ".")
 
         ' Val always reads "." as the decimal point whatever the culture, and it stops at the
         ' first character it cannot parse.
