@@ -430,7 +430,7 @@ Fill_InvClassesError:
 
     Public Sub Fill_Colors(ByVal c As iCombo)
         c.cb.Items.Add(" ")
-        For I As Integer = 0 To UBound(ColorList) - 1
+        For I As Integer = 0 To UBound(ColorList)
             c.cb.Items.Add(StripOut(ColorList(I).Color, Chr(34)))
         Next
     End Sub
