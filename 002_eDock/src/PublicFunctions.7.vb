@@ -278,7 +278,7 @@ Partial Module PublicFunctions
         ' RowFilter expression.
         dv.RowFilter = "[CompanyNm] = '" & Replace(CPName, "'", "''") & "'"
         If dv.Count > 0 Then
-            sID = dv(0).Item("CompanyNm").ToString().Trim()
+            sID = dv(0).Item("CPID").ToString().Trim()
         End If
         Return sID
     End Function
