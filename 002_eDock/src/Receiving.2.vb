@@ -1,5 +1,6 @@
 Imports Telerik.WinControls
 Imports Telerik.WinControls.UI
+Imports System.Collections.Generic
 
 Partial Module Receiving
 
@@ -17,6 +18,7 @@ Partial Module Receiving
 		Dim WksStatus As String
 		Dim bPrevInvoiced As Boolean
 		Dim fieldCount As Integer
+		Dim newDetailItems As New List(Of ListViewDataItem)
 
 		Try
 			bPrevInvoiced = False
@@ -179,9 +181,9 @@ Partial Module Receiving
 							MsgBox(msg, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
 							Exit Sub
 						End If
-						s.Close()
-						cn.Close()
 					End If
+					s.Close()
+					cn.Close()
 				End Using
 			End If
 
@@ -254,8 +256,6 @@ Partial Module Receiving
 				Next deleteIndex
 			End If
 
-			'-Empty the RcvItemsToDelete array.
-			ReDim RcvItemsToDelete(0)
 			' This counter is reset again before the invoicing block.
 			fieldCount = 1
 			Dim lItem As ListViewDataItem
@@ -479,6 +479,7 @@ Partial Module Receiving
 						If sys_OldDetailID = 0 Then
 							sys_OldDetailID = CnvNum(SqlPrm.Value)
 							lItem.Tag = ReplaceField(lItemTag, 1, CStr(sys_OldDetailID), vbTab)
+							newDetailItems.Add(lItem)
 						End If
 					End With
 				End Using
@@ -530,9 +531,9 @@ Partial Module Receiving
 					End If
 					s.Close()
 				End Using
-				' This is the weight denominator for the freight share. It is stored as an
-				' Integer.
-				Dim totWt As Integer = CnvStgNum(f.lblWeight.Text)
+				' This is the weight denominator for the freight share. It is stored as a
+				' Double.
+				Dim totWt As Double = CnvStgNum(f.lblWeight.Text)
 				Dim ItemPct As Double
 				Dim FreightChrg As Double
 				Dim CumFreightChrg As Double = 0
@@ -650,6 +651,7 @@ Partial Module Receiving
 						' 1847 Check for changes here
 						If Check_InventorySold(f.ID, sys_LotNo) Then
 							sqlTran.Rollback()
+							ClearNewDetailIDs(newDetailItems)
 							cn.Close()
 							MsgBox("Item No. '" & sys_LotNo & "' has been modified in valneFen. Unable to save changes.", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
 							Exit Sub
@@ -803,6 +805,8 @@ Partial Module Receiving
 			' Commit Transaction
 			sqlTran.Commit()
 			sqlTranActive = False
+			'-Empty the RcvItemsToDelete array.
+			ReDim RcvItemsToDelete(0)
 			cn.Close()
 
 			' Print scaleticket if necessary
@@ -844,6 +848,7 @@ Partial Module Receiving
 			Cursor.Current = Cursors.Default
 			If sqlTranActive Then
 				sqlTran.Rollback()
+				ClearNewDetailIDs(newDetailItems)
 			End If
 			General.ErrorHandler("Receiving", "Save", ex.Message, 1, ex)
 
@@ -851,9 +856,17 @@ Partial Module Receiving
 			Cursor.Current = Cursors.Default
 			If sqlTranActive Then
 				sqlTran.Rollback()
+				ClearNewDetailIDs(newDetailItems)
 			End If
 			General.ErrorHandler("Receiving", "Save", ex.Message, 1, ex)
 		End Try
+	End Sub
+
+	Private Sub ClearNewDetailIDs(ByVal items As List(Of ListViewDataItem))
+		For Each item As ListViewDataItem In items
+			item.Tag = ReplaceField(CStr(item.Tag), 1, "0", vbTab)
+		Next item
+		items.Clear()
 	End Sub
 
 End Module
