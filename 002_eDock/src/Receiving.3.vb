@@ -223,7 +223,7 @@ Partial Module Receiving
 
             ' A nonzero PO loads grades from the contract. Otherwise the full grade list is
             ' loaded.
-            If PONo <> 0 Then
+            If CnvStgNum(PONo) <> 0 Then
                 f.bGradeFromPO = True
                 f.cmdItemGrade.BackColor = Color.White
                 f.cmdItemContract.BackColor = Color.Gainsboro
