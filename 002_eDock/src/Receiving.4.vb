@@ -17,14 +17,19 @@ Partial Module Receiving
             f.lblItemTotalWtVal.Text = IIf(InStr(f.lblWeight.Text, " ") > 0, GetField(f.lblWeight.Text, 1, " "), "")
             f.lblItemTotalItems.Text = f.lvwItems.Items.Count
             ' Old rows are removed first so a rebuild does not duplicate them.
+            Dim oldCtls(f.PanelItemsRcv.Controls.Count - 1) As Control
+            f.PanelItemsRcv.Controls.CopyTo(oldCtls, 0)
             f.PanelItemsRcv.Controls.Clear()
+            For Each oldCtl As Control In oldCtls
+                If TypeOf oldCtl Is iListItem Then oldCtl.Dispose()
+            Next
             For Each lvwItem In f.lvwItems.Items
                 lvwCount += 1
 
                 lstItem = New iListItem
 
                 'Title bar content
-                lstItem.col1 = GetField(lvwItem.Tag, 1, vbTab).Trim 'lblLotNo display
+                lstItem.col1 = GetField(lvwItem.Tag, 2, vbTab).Trim 'lblLotNo display
                 lstItem.col2 = lvwItem.Item(1).ToString.Trim 'lblRollNo display
                 ' The net weight column depends on the roll number setting: column 6 when it is
                 ' on, column 5 otherwise.
@@ -89,6 +94,7 @@ Partial Module Receiving
                         If Check_SerialNo(pf.txtRollNo.Text, pf.lblLotNo.Tag, pf.lvwItems.Items, pf.BuySellNo) Then
                             'check for unique serial number
                             MsgBox("Must enter unique Serial No.", MsgBoxStyle.Information, "Checking")
+                            pf.PanelRcvItem.ResumeLayout()
                             Exit Sub
                         End If
                     End If
