@@ -534,7 +534,7 @@ Item_Exit:
             Dim strItemNetUnitOfMeasure As String = GSCALEWTUOM
 
 
-            Dim decReceivingAdjustment As Integer
+            Dim decReceivingAdjustment As Decimal
             Dim decItemGrossWeight As Decimal
 
             Dim strComment As String = F2.txtComment.Text.Trim
@@ -564,7 +564,7 @@ Item_Exit:
             strLet5 = F2.cboPlasticsMelt.Text
 
             ' create x trays and load in the listview
-            Dim intTareTotal As Integer = decReceivingAdjustment * intUnits
+            Dim intTareTotal As Decimal = decReceivingAdjustment * intUnits
 
             ' The tare for all units also comes off the remaining weight. With 5 units at 20
             ' each, 4900 becomes 4800.
@@ -601,7 +601,7 @@ Item_Exit:
                 ' and rows added in earlier passes stay in the list.
                 If PublicFunctions.CnvStgNum(strItemNo) = 0 Then
                     MsgBox("Item No. required!", MsgBoxStyle.Critical, "Error")
-                    Exit Sub
+                    Exit For
                 Else
                     ' item no. entered
                 End If
