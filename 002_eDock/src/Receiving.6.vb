@@ -98,7 +98,7 @@ Partial Module Receiving
             ' lNo is placed inside a SQL string literal, so its single quotes are doubled. For ID
             ' 12, gross 1500, tare 200 and net 1300, this gives
             ' eDock_Doc_BreakDownSheetMaster('12', 1500, 200, 1300).
-            sSelectCmd = String.Format("eDock_Doc_BreakDownSheetMaster('{0}', {1}, {2}, {3})", _
+            sSelectCmd = String.Format(System.Globalization.CultureInfo.InvariantCulture, "eDock_Doc_BreakDownSheetMaster('{0}', {1}, {2}, {3})", _
                                        Replace(lNo, "'", "''"), GrossDbl, TareDbl, NetDbl)
 
             FormType.C1Report1.Load(filepath, sReportNm)
@@ -139,6 +139,8 @@ Partial Module Receiving
 
                 m_objManager.Print(printerSettings)
 
+                FormType.C1Report1.Dispose()
+                FormType.Dispose()
                 FormType = Nothing
             End If
 
@@ -497,6 +499,7 @@ Partial Module Receiving
                 'End Saving Document properties 
 
                 'Start xDoc Print
+                Try
                 FormType = New frmDocumentViewer
                 ' The temp template file is keyed by DocFormID, so each label format has its own
                 ' file, which is deleted before it is written again.
@@ -579,11 +582,13 @@ Partial Module Receiving
                     FormType = Nothing
                 End If
 
+                Finally
                 'Delete docid
                 sSQL = "xDoc_DeleteDoc " & DocID
-                cn.Open()
+                If cn.State.ToString <> "Open" Then cn.Open()
                 td = New SqlCommand(sSQL, cn).ExecuteNonQuery
                 cn.Close()
+                End Try
             End If
 
             ' Field 24 of each selected item's tag is set to "1". This only happens when no exit
