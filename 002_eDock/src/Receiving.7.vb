@@ -189,6 +189,7 @@ Partial Module Receiving
             frm.C1Report1.C1Document.PageLayout.PageSettings.LeftMargin = 0
             frm.C1Report1.C1Document.PageLayout.PageSettings.RightMargin = 0
             frm.C1Report1.C1Document.PageLayout.PageSettings.BottomMargin = 0
+            LA = frm.C1Report1.Layout.PaperSize
             frm.C1Report1.C1Document.PageLayout.PageSettings.PaperKind = LA
 
             frm.C1PrintPreviewControl1.Document = frm.C1Report1
@@ -221,6 +222,7 @@ Partial Module Receiving
                 objPrinterSettings.Copies = GLABELCOPIES
                 objPrintingManager.Document = frm.C1PrintPreviewControl1.Document
                 objPrintingManager.Print(objPrinterSettings)
+                frm.Dispose()
                 frm = Nothing
             End If
             Cursor.Current = Cursors.Default
