@@ -80,7 +80,7 @@ Partial Module Receiving
                 If dataSet.Tables("Documents").Rows.Count > 0 Then
                     rw = dataSet.Tables("Documents").Rows(0)
                     Bytes = rw("XMLTemplate")
-                    tmpSizeVar = UBound(Bytes)
+                    tmpSizeVar = Bytes.Length
                     SFile = New FileStream(FileName, FileMode.OpenOrCreate, FileAccess.Write)
                     SFile.Write(Bytes, 0, tmpSizeVar)
                     SFile.Close()
@@ -537,7 +537,7 @@ Partial Module Receiving
                 If dataSet.Tables("Documents").Rows.Count > 0 Then
                     dRow = dataSet.Tables("Documents").Rows(0)
                     Bytes = dRow("XMLTemplate")
-                    tmpSizeVar = UBound(Bytes)
+                    tmpSizeVar = Bytes.Length
                     SFile = New FileStream(sLabelFile, FileMode.OpenOrCreate, FileAccess.Write)
                     SFile.Write(Bytes, 0, tmpSizeVar)
                     SFile.Close()
