@@ -131,7 +131,7 @@ Module Shipping
                 End If
                 If f.cboShipCarrier.SelectedIndex = -1 Then
 
-                    f.cboCarrier.Text = ""
+                    f.cboShipCarrier.Text = ""
 
                 End If
                 f.txtShipEquipNo.Text = sEquipNo
@@ -1336,8 +1336,12 @@ Module Shipping
                     Exit Sub
                 End If
                 'Keep track of any inventory changes that need to be updated on save
-                For i As Integer = 0 To pf.lvwShipItems.SelectedItems.Count - 1
-                    row = pf.lvwShipItems.SelectedItems(i)
+                Dim selRows(pf.lvwShipItems.SelectedItems.Count - 1) As ListViewDataItem
+                For i As Integer = 0 To selRows.Length - 1
+                    selRows(i) = pf.lvwShipItems.SelectedItems(i)
+                Next
+                For i As Integer = 0 To selRows.Length - 1
+                    row = selRows(i)
                     Dim sLotNo As String = GetField(row.Tag, 1, vbTab)
                     If sLotNo.Trim <> "" Then
 
