@@ -112,8 +112,12 @@ Module Staging
       rs.Close()
       cn.Close()
 
-      ' A failure here, such as no selected item, goes to the catch, which clears the selection.
-      f.cboOrderNo.SelectedItem.Text = pono.Trim
+      ' The list entry matching the order number is selected; with no match the selection is cleared.
+      Dim idx As Integer = -1
+      For i As Integer = 0 To f.cboOrderNo.Items.Count - 1
+        If CStr(f.cboOrderNo.Items(i).Text).Trim = pono.Trim Then idx = i : Exit For
+      Next
+      f.cboOrderNo.SelectedIndex = idx
 
     Catch
       f.cboOrderNo.SelectedIndex = -1
