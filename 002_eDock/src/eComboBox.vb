@@ -26,8 +26,18 @@ Public Class eComboBox
     ''' Also records indexes set from code, so those are not reverted on close.
     ''' </summary>
     Protected Overrides Sub OnSelectedIndexChanged(ByVal e As System.EventArgs)
-        _CorrectSelectedIndex = MyBase.SelectedIndex
+        If Not Me.DroppedDown Then
+            _CorrectSelectedIndex = MyBase.SelectedIndex
+        End If
         MyBase.OnSelectedIndexChanged(e)
+    End Sub
+    ''' <summary>
+    ''' An index picked with the keys is kept, also in the open list, which raises no
+    ''' SelectionChangeCommitted for it under Mono.
+    ''' </summary>
+    Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
+        MyBase.OnKeyDown(e)
+        _CorrectSelectedIndex = MyBase.SelectedIndex
     End Sub
     ''' <summary>
     ''' After the list closes, any index that differs from the recorded one is undone. With no
