@@ -112,15 +112,15 @@ Public Class frmAddBulk
 
         If String.IsNullOrWhiteSpace(txtTarePer.Text) Then txtTarePer.Text = 0
 
-        iUnits = CInt(txtUnits.Text)
+        iUnits = CInt(CnvStgNum(txtUnits.Text))
         ' Zero units would divide by zero, so the net is shown as 0 instead.
         If iUnits = 0 Then
             txtQty.Text = "0"
             Exit Sub
         End If
 
-        iTare = CInt(txtTarePer.Text * iUnits)
-        txtQty.Text = Math.Round((CDbl(txtTotWt.Text) - iTare) / iUnits, 0)
+        iTare = CInt(CnvStgNum(txtTarePer.Text) * iUnits)
+        txtQty.Text = Math.Round((CDbl(CnvStgNum(txtTotWt.Text)) - iTare) / iUnits, 0)
 
     End Sub
 
