@@ -9,9 +9,9 @@ Public Class frmBalanceGrade
     Property PPO_ID As String = ""
     Property UnitType As String = ""
     Property AdjUnitType As String = ""
-    Property UnitTare As Integer = 0
+    Property UnitTare As Double = 0
     Property AdjUnits As Integer = 0
-    Property AdjWt As Integer = 0
+    Property AdjWt As Double = 0
     Property AdjUnitNm As String = ""
     Property UnitCount As String = ""
     Property Packaging As String = ""
