@@ -258,7 +258,7 @@ Partial Public Class frmMain
                 cmdOpenRefresh.PerformClick()
             End If
         Catch ex As Exception
-
+            Call General.ErrorHandler("Warehouse", "Warehouse Changed", ex.Message, 1, ex)
         End Try
     End Sub
 
