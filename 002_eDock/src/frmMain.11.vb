@@ -50,8 +50,8 @@ Partial Public Class frmMain
 
 
             'Lets count everything back up and see if our overall numbers have changed
-            Dim tQty As Long = 0
-            Dim tCnt As Long = 0
+            Dim tQty As Double = 0
+            Dim tCnt As Double = 0
             ' Totals are rebuilt from every row rather than adjusted by the change, so they always
             ' match the flags. Only a flag of exactly "1" counts here.
             For Row As Integer = 0 To lvwItems.Items.Count - 1
@@ -153,6 +153,7 @@ Partial Public Class frmMain
                     GCANUPDATEUI = True
                 Catch ex As Exception
                     GCANUPDATEUI = True
+                    ErrorHandler("ChkDisplaySerial_CheckedChanged", "Receiving Display Serial", ex.Message, 1, ex)
                     Try
                         ' `And` evaluates both sides. The ID test compares as non-empty, so
                         ' shutdown happens only when rows exist for a loaded record.
@@ -168,7 +169,7 @@ Partial Public Class frmMain
 
                         End If
                     Catch ex2 As Exception
-
+                        ErrorHandler("ChkDisplaySerial_CheckedChanged", "Receiving Display Serial", ex2.Message, 1, ex2)
                     End Try
 
                 End Try
@@ -209,6 +210,7 @@ Partial Public Class frmMain
                     GCANUPDATEUI = True
                 Catch ex As Exception
                     GCANUPDATEUI = True
+                    ErrorHandler("ChkDisplaySerial_CheckedChanged", "Receiving Display Serial", ex.Message, 1, ex)
                     Try
                         If lvwItems.Items.Count > 0 And ID.ToString() <> Nothing Then
                             MsgBox("Error resetting Receiving, program will now shut down.", vbInformation + vbOKOnly, "eDock")
@@ -220,7 +222,7 @@ Partial Public Class frmMain
 
                         End If
                     Catch ex2 As Exception
-
+                        ErrorHandler("ChkDisplaySerial_CheckedChanged", "Receiving Display Serial", ex2.Message, 1, ex2)
                     End Try
 
                 End Try
