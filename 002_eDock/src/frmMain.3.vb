@@ -519,7 +519,7 @@ Partial Public Class frmMain
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Saved before the logout check, so it is written even when the close is then cancelled.
         ' It is only read back when FullScreen is "False".
-        SaveSetting("eDock", "Window", "Maximized", WindowState)
+        If WindowState <> FormWindowState.Minimized Then SaveSetting("eDock", "Window", "Maximized", WindowState)
         'display a confirmation dialog
         If General.ValidateLogout(Me, True) = False Then
             ' Keeps the form open when logout validation fails.
