@@ -175,7 +175,7 @@ Partial Public Class frmMain
         ' No cancels printing. Yes saves first and then prints, using RcvID as read before the
         ' save.
         If Not SavedReceive Then
-            If MsgBox("Ticket changes must be saved in order to print Scale Ticket.", vbQuestion + vbYesNo + vbCritical, "Scale Ticket") = vbNo Then Exit Sub
+            If MsgBox("Ticket changes must be saved in order to print Scale Ticket.", vbQuestion + vbYesNo, "Scale Ticket") = vbNo Then Exit Sub
             Receiving.Save(Me)
         End If
 
@@ -401,25 +401,28 @@ Partial Public Class frmMain
                     Dim sSQL As String = "q_eDock_GetSession @SessionID, '', ''"
                     Dim cmdSearch As New SqlCommand(sSQL, cn)
                     cmdSearch.Parameters.AddWithValue("@SessionID", txtSessionID.Text)
-                    Dim dr As SqlDataReader
+                    Dim dr As SqlDataReader = Nothing
                     ' cn must be closed here, because SqlConnection.Open on an open connection
                     ' throws.
                     cn.Open()
-                    dr = cmdSearch.ExecuteReader
-                    If dr.Read Then
-                        txtSessionID.Text = dr(0).ToString.Trim
-                        ' Any unit other than KG, including MT, shows whole numbers with thousands
-                        ' separators here.
-                        If GSCALEWTUOM = "KG" Then
-                            txtSessionWeight.Text = Format(CnvStgNum(dr(1).ToString.Trim), "##0")
-                            txtSessionQuantity.Text = Format(CnvStgNum(dr(2).ToString.Trim), "##0")
-                        Else
-                            txtSessionWeight.Text = Format(CnvStgNum(dr(1).ToString.Trim), "#,##0")
-                            txtSessionQuantity.Text = Format(CnvStgNum(dr(2).ToString.Trim), "#,##0")
+                    Try
+                        dr = cmdSearch.ExecuteReader
+                        If dr.Read Then
+                            txtSessionID.Text = dr(0).ToString.Trim
+                            ' Any unit other than KG, including MT, shows whole numbers with thousands
+                            ' separators here.
+                            If GSCALEWTUOM = "KG" Then
+                                txtSessionWeight.Text = Format(CnvStgNum(dr(1).ToString.Trim), "##0")
+                                txtSessionQuantity.Text = Format(CnvStgNum(dr(2).ToString.Trim), "##0")
+                            Else
+                                txtSessionWeight.Text = Format(CnvStgNum(dr(1).ToString.Trim), "#,##0")
+                                txtSessionQuantity.Text = Format(CnvStgNum(dr(2).ToString.Trim), "#,##0")
+                            End If
                         End If
-                    End If
-                    dr.Close()
-                    cn.Close()
+                    Finally
+                        If dr IsNot Nothing Then dr.Close()
+                        cn.Close()
+                    End Try
                 End If
 
                 If txtSearch.Focused Then WksLkup(Me) 'Search Transaction
