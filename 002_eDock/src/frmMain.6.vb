@@ -547,7 +547,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub Panel15_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Panel15.Paint
-        e.Graphics.DrawRectangle(New Pen(Color.DarkGray, 2.0F), Panel15.ClientRectangle)
+        Using pen15 As New Pen(Color.DarkGray, 2.0F)
+            e.Graphics.DrawRectangle(pen15, Panel15.ClientRectangle)
+        End Using
     End Sub
 
     Private Sub Panel23_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Panel23.Paint
