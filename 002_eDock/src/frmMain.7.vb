@@ -126,8 +126,8 @@ Partial Public Class frmMain
 
         Dim code As String
         ' nWeight stays 0 when no equipment code is chosen or the tare lookup fails, so the tare
-        ' shows 0. Being an Integer, a tare of 12.6 from the lookup becomes 13 before formatting.
-        Dim nWeight As Integer
+        ' shows 0. A fractional tare such as 12.6 from the lookup is kept as it is before formatting.
+        Dim nWeight As Double
 
         Try
             code = GetField(cboPRItemEquip.SelectedValue, 1, vbTab)
@@ -140,7 +140,7 @@ Partial Public Class frmMain
                         txtPRItemEquipUnit.Text = "1"
                     End If
 
-                    nWeight = CInt(GetUnitTypeTareWt(code))
+                    nWeight = CDbl(GetUnitTypeTareWt(code))
                 Else
                     txtPRItemEquipUnit.Text = ""
                 End If
@@ -265,7 +265,7 @@ Partial Public Class frmMain
             ' contract selects its first grade, which fires the grade handler and loads that
             ' line's price and unit type.
             If cboPRItemGrade.Items.Count > 0 Then
-                If CType(sender, Button).Text = "Grade" Then
+                If bGradeFromPO = False Then
                     Try
                         cboPRItemGrade.SelectedIndex = Find_ComboValueField(cboPRItemGrade, GetField(sItem, 1, vbTab), 1)
                     Catch ex As Exception
