@@ -100,7 +100,7 @@ Partial Public Class frmMain
         ItemChanged = True
         PlantReceiving.CalcDetail(Me)
     End Sub
-    Private Sub txtPRItemEquipWt2_TabIndexChanged(sender As Object, e As System.EventArgs) Handles txtPRItemEquipWt2.TabIndexChanged
+    Private Sub txtPRItemEquipWt2_TabIndexChanged(sender As Object, e As System.EventArgs) Handles txtPRItemEquipWt2.TextChanged
         ItemChanged = True
         PlantReceiving.CalcDetail(Me)
     End Sub
@@ -154,7 +154,9 @@ Partial Public Class frmMain
     End Sub
     Private Sub PanelLoginFields_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelLoginFields.Paint
         ' A 2-pixel dark grey border is redrawn on every paint of the login fields panel.
-        e.Graphics.DrawRectangle(New Pen(Color.DarkGray, 2), PanelLoginFields.ClientRectangle)
+        Using borderPen As New Pen(Color.DarkGray, 2)
+            e.Graphics.DrawRectangle(borderPen, PanelLoginFields.ClientRectangle)
+        End Using
     End Sub
     Private Sub cmdPRBalance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPRBalance.Click
         PlantReceiving.BalanceGrade(Me)
@@ -434,7 +436,7 @@ Partial Public Class frmMain
             End If
             cmdStaging.Visible = False
             cmdCheck.TabIndex = 55
-            cmdCheck.TabStop = False
+            cmdStaging.TabStop = False
         End If
         SaveSetting("eDock", "Settings", "CreateWks", CStr(GCREATEWKSTAB))
     End Sub
@@ -473,6 +475,7 @@ Partial Public Class frmMain
             PanelSettings.Visible = False
             pnlNewWks.Visible = True
             PanelPlantShip.Visible = False
+            PanelPlantRcv.Visible = False
             PanelReceiving.Visible = False
             pnlCheck.Visible = False
             Staging.Setup(Me)
@@ -490,7 +493,7 @@ Partial Public Class frmMain
         If cmdCreateWks.Text = "CREATE" Then
 
             ' An order number is required for every activity except RECEIVING.
-            If cboOrderNo.SelectedIndex = -1 And cboActivity.SelectedItem.Text <> "RECEIVING" Then
+            If cboOrderNo.SelectedIndex = -1 AndAlso (cboActivity.SelectedItem Is Nothing OrElse cboActivity.SelectedItem.Text <> "RECEIVING") Then
                 MsgBox("Select an order number.", MsgBoxStyle.Information, "Staging")
                 Exit Sub
             End If
@@ -606,9 +609,9 @@ Partial Public Class frmMain
     End Sub
     Private Sub cmdSelectScale_Click(sender As Object, e As EventArgs) Handles cmdSelectScale.Click, cmdPSItemScale.Click, cmdPRItemScale.Click
         ' The scale picker is modal and shared by all three scale buttons.
-        Dim scale As New FrmScaleSelect(Me)
-        scale.ShowDialog()
-        scale.Dispose()
+        Using scale As New FrmScaleSelect(Me)
+            scale.ShowDialog()
+        End Using
     End Sub
     Private Sub cmdPRItemImages_Click(sender As Object, e As EventArgs) Handles cmdPRItemImages.Click
         ' Receiving images need ID, shipping images need ShipID. The images form opens modeless,
