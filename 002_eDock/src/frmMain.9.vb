@@ -21,6 +21,7 @@ Partial Public Class frmMain
         'Buildgrid?  change check button place and turn on check tab
         If chkCheckTab.Checked = True Then
             cmdStaging.TabStop = True
+            cmdCheck.TabStop = True
             ' When GCREATEWKSTAB is on, the staging button holds the 402 slot and tab index 55.
             ' The check button then goes to 528 with tab index 56, so it follows staging.
             If GCREATEWKSTAB = True Then
@@ -291,24 +292,28 @@ Partial Public Class frmMain
         Dim cmd As New SqlCommand(sSQL, cn)
         cmd.Parameters.AddWithValue("@SessionID", txtSessionID.Text)
         ' This assumes cn is closed at this point; opening an already-open SqlConnection throws.
+        Dim rs As SqlDataReader = Nothing
         cn.Open()
-        Dim rs As SqlDataReader = cmd.ExecuteReader
-        ' Only the first row is used: column 0 is the session ID, 1 the weight and 2 the quantity.
-        ' With no row, the session boxes keep their current text.
-        If rs.Read Then
-            txtSessionID.Text = rs(0).ToString.Trim
-            ' In KG mode the totals are shown with no thousands separator, e.g. 12345 becomes
-            ' "12345". Otherwise it becomes "12,345".
-            If GSCALEWTUOM = "KG" Then
-                txtSessionWeight.Text = Format(CnvStgNum(rs(1).ToString.Trim), "##0")
-                txtSessionQuantity.Text = Format(CnvStgNum(rs(2).ToString.Trim), "##0")
-            Else
-                txtSessionWeight.Text = Format(CnvStgNum(rs(1).ToString.Trim), "#,##0")
-                txtSessionQuantity.Text = Format(CnvStgNum(rs(2).ToString.Trim), "#,##0")
+        Try
+            rs = cmd.ExecuteReader
+            ' Only the first row is used: column 0 is the session ID, 1 the weight and 2 the quantity.
+            ' With no row, the session boxes keep their current text.
+            If rs.Read Then
+                txtSessionID.Text = rs(0).ToString.Trim
+                ' In KG mode the totals are shown with no thousands separator, e.g. 12345 becomes
+                ' "12345". Otherwise it becomes "12,345".
+                If GSCALEWTUOM = "KG" Then
+                    txtSessionWeight.Text = Format(CnvStgNum(rs(1).ToString.Trim), "##0")
+                    txtSessionQuantity.Text = Format(CnvStgNum(rs(2).ToString.Trim), "##0")
+                Else
+                    txtSessionWeight.Text = Format(CnvStgNum(rs(1).ToString.Trim), "#,##0")
+                    txtSessionQuantity.Text = Format(CnvStgNum(rs(2).ToString.Trim), "#,##0")
+                End If
             End If
-        End If
-        rs.Close()
-        cn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            cn.Close()
+        End Try
     End Sub
 
     Private Sub txtChkItemID_Leave(sender As Object, e As EventArgs) Handles txtChkItemId.Leave
