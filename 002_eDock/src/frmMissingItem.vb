@@ -64,6 +64,7 @@ Public Class frmMissingItem
         inTransaction = True
         Dim tx As SqlClient.SqlTransaction = cn.BeginTransaction()
         Cursor.Current = Cursors.WaitCursor
+        Try
 
         ' Every command on cn must carry tx while the transaction is open, or ADO.NET rejects it.
         Using com As New SqlClient.SqlCommand("q_eDock_SaveMissingItem", cn, tx)
@@ -90,6 +91,15 @@ Public Class frmMissingItem
         End Using
         tx.Commit()
         inTransaction = False
+        Catch
+            Try
+                If inTransaction Then tx.Rollback()
+            Finally
+                cn.Close()
+                Cursor.Current = Cursors.Default
+            End Try
+            Throw
+        End Try
         ' This relies on the title set in the constructor. Renaming "Add Missing Item" there shows
         ' the edit message for new items.
         If Me.Text = "Add Missing Item" Then
@@ -112,6 +122,7 @@ Public Class frmMissingItem
         inTransaction = True
         Dim tx As SqlClient.SqlTransaction = cn.BeginTransaction()
         Cursor.Current = Cursors.WaitCursor
+        Try
 
         Using com As New SqlClient.SqlCommand("q_eDock_DeleteMissingItem", cn, tx)
             With com
@@ -124,6 +135,15 @@ Public Class frmMissingItem
         End Using
         tx.Commit()
         inTransaction = False
+        Catch
+            Try
+                If inTransaction Then tx.Rollback()
+            Finally
+                cn.Close()
+                Cursor.Current = Cursors.Default
+            End Try
+            Throw
+        End Try
 
         cn.Close()
         Me.Close()
