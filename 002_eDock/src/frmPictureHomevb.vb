@@ -90,7 +90,9 @@ Public Class frmPictureHomevb
                     ' ImageIndex i works because each image is added to ImageList1 in the same
                     ' order as its item.
                     itm.ImageIndex = i
-                    ImageList1.Images.Add(Image.FromFile(imageFileLocations(0, i)))
+                    Using img As Image = Image.FromFile(imageFileLocations(0, i))
+                        ImageList1.Images.Add(New Bitmap(img))
+                    End Using
                     Me.ListView1.Items.Add(itm)
                     Me.ListView1.Items.Item(i).Text = ""
                     y = (ListView1.Items.Count * 175)
@@ -171,7 +173,9 @@ Public Class frmPictureHomevb
                 cmdDelete.Enabled = True
                 ' The selected item's index is also its column in imageFileLocations, because both
                 ' were filled in the same order.
+                Dim oldImage As Image = pbEnlarge.Image
                 pbEnlarge.Image = Image.FromFile(Me.imageFileLocations(0, CInt(Me.ListView1.SelectedIndices(0).ToString)).ToString)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 pbEnlarge.SizeMode = PictureBoxSizeMode.Zoom
                 SetMode("IMAGE")
             Else
