@@ -127,8 +127,8 @@ Public Class frmScaleReadInput
                                 Exit While
                             End If
                         Next
-                        ' bFlgNoDataReturned is never cleared. If the first pass is short, silent
-                        ' mode returns False even when a later pass fills OutT. Outside silent
+                        ' bFlgNoDataReturned follows the latest checked pass, so silent mode
+                        ' returns False only when that pass is short. Outside silent
                         ' mode the message is shown and the function still returns True.
                         If OutT.Length < 50 Then
                             If bSilentMode Then
@@ -137,6 +137,7 @@ Public Class frmScaleReadInput
                                 txtScaleData.Text = "The scale did not return sufficient data.  Please check your settings, and try again"
                             End If
                         Else
+                            bFlgNoDataReturned = False
                             ' Concatenating "" turns the Char from Chr into a String, so the
                             ' String overload of Replace is used. Every tag holds only '<',
                             ' digits, capital letters and '>', and none of these is in the
@@ -358,7 +359,7 @@ Public Class frmScaleReadInput
 
                     Try
                         ' Connect to server - listen for data
-                        Dim client As New TcpClient(strIP, Convert.ToInt32(dblPort))
+                        Using client As New TcpClient(strIP, Convert.ToInt32(dblPort))
 
                         ' Buffer to store the response bytes.
                         Dim data As [Byte]() = New [Byte](255) {}
@@ -382,6 +383,7 @@ Public Class frmScaleReadInput
 
                         stream.Close()
                         client.Close()
+                        End Using
 
                     Catch e As ArgumentNullException
                         ' The message box appears even in silent mode. OutT stays empty, so the
@@ -632,6 +634,8 @@ Public Class frmScaleReadInput
             General.ErrorHandler("frmScaleReadInput", "ReadScaleData", "Port does not exist.", 1, Nothing)
         Catch ex As Exception
             General.ErrorHandler("frmScaleReadInput", "ReadScaleData", "", 1, ex)
+        Finally
+            If Com1.IsOpen Then Com1.Close()
         End Try
 
     End Function
@@ -645,9 +649,9 @@ Public Class frmScaleReadInput
     End Sub
 
     Private Sub cmdCopyText_Click(sender As Object, e As EventArgs) Handles cmdCopyText.Click
-        ' Clipboard.SetText throws ArgumentNullException for an empty string, so copying an empty
-        ' box raises an error here.
-        Clipboard.SetText(Me.txtScaleData.Text)
+        ' Clipboard.SetText throws ArgumentNullException for an empty string, so an empty box is
+        ' not copied.
+        If Not String.IsNullOrEmpty(Me.txtScaleData.Text) Then Clipboard.SetText(Me.txtScaleData.Text)
     End Sub
 
     ''' <summary>
