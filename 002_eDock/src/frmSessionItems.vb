@@ -54,9 +54,10 @@ Public Class frmSessionItems
             Declarations.cn.Close()
 
         Catch ex As Exception
-            ' The error is dropped, and the dialog still opens with the rows read so far while the
+            ' The error is reported, and the dialog still opens with the rows read so far while the
             ' labels keep their designer text.
             Declarations.cn.Close()
+            MessageBox.Show(ex.Message, "Session Items", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -136,6 +137,10 @@ Public Class frmSessionItems
 
         Catch ex As Exception
             Cursor.Current = Cursors.Default
+            If xlAppXL IsNot Nothing Then
+                xlAppXL.DisplayAlerts = False
+                xlAppXL.Quit()
+            End If
             xlAppXL = Nothing
             xlBooksXL = Nothing
             xlShtXL = Nothing

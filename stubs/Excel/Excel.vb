@@ -51,6 +51,15 @@ Namespace Excel
                 Next
             End Set
         End Property
+
+        ''' <summary>Kept only so the caller can set it; the stand-in asks nothing on quitting.</summary>
+        Public Property DisplayAlerts As Boolean = True
+
+        ''' <summary>Closes the workbooks' windows and drops the workbooks.</summary>
+        Public Sub Quit()
+            Visible = False
+            books.Clear()
+        End Sub
     End Class
 
     Public Class Workbooks
