@@ -120,16 +120,22 @@ Public Class iListItem
         ' Panel1 sits at (-1,-1) and is 2 pixels larger than the row, so Me.Width and Me.Height in
         ' its coordinates are the row's last visible column and row. At width 215, panel x 215 is
         ' row x 214.
-        e.Graphics.DrawLine(New Pen(Color.DarkGray), New Point(0, Me.Height), New Point(Me.Width, Me.Height))
+        Using p As New Pen(Color.DarkGray)
+            e.Graphics.DrawLine(p, New Point(0, Me.Height), New Point(Me.Width, Me.Height))
+        End Using
 
         'TOP/RIGHT TO BOTTOM/RIGHT
-        e.Graphics.DrawLine(New Pen(Brushes.DarkGray), New Point(Me.Width, 0), New Point(Me.Width, Me.Height))
+        Using p As New Pen(Brushes.DarkGray)
+            e.Graphics.DrawLine(p, New Point(Me.Width, 0), New Point(Me.Width, Me.Height))
+        End Using
 
     End Sub
     '------------------------------------------------
     Private Sub Panel2_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
         ' Width - 1 is the last column inside Panel2, giving a separator on its right edge.
-        e.Graphics.DrawLine(New Pen(Brushes.DarkGray), New Point(Panel2.Width - 1, 0), New Point(Panel2.Width - 1, Me.Height))
+        Using p As New Pen(Brushes.DarkGray)
+            e.Graphics.DrawLine(p, New Point(Panel2.Width - 1, 0), New Point(Panel2.Width - 1, Me.Height))
+        End Using
     End Sub
     '------------------------------------------------
     Private Sub iListItem_Resize(sender As System.Object, e As System.EventArgs) Handles Me.Resize
