@@ -553,7 +553,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub Panel23_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Panel23.Paint
-        e.Graphics.DrawRectangle(New Pen(Color.DarkGray, 2.0F), Panel23.ClientRectangle)
+        Using pen23 As New Pen(Color.DarkGray, 2.0F)
+            e.Graphics.DrawRectangle(pen23, Panel23.ClientRectangle)
+        End Using
     End Sub
 
     Private Sub cmdRcvItemBack_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdRcvItemBack.Click
