@@ -546,7 +546,7 @@ Partial Module General
             End Try
 
             f.cboSTPrinterList.Enabled = False
-            If f.cboSTPrinterList.cb.SelectedItem.ToString() <> "No devices found" Then
+            If f.cboSTPrinterList.cb.SelectedItem.ToString() <> "No printers found" Then
                 f.cboSTPrinterList.Enabled = True
                 GSTPRINTER = f.cboSTPrinterList.SelectedItem.ToString
             End If
@@ -560,7 +560,7 @@ Partial Module General
             End If
 
             f.cboReportPrinterList.Enabled = False
-            If f.cboReportPrinterList.cb.SelectedItem.ToString() <> "No devices found" Then
+            If f.cboReportPrinterList.cb.SelectedItem.ToString() <> "No printers found" Then
                 f.cboReportPrinterList.Enabled = True
                 GREPORTPRINTER = f.cboReportPrinterList.SelectedItem.ToString
             End If
