@@ -46,11 +46,11 @@ Partial Module General
             Next
             OldSpec = Trim(OldSpec)
             If Len(OldSpec) > 0 Then
-                ' Drops the final character while the one before it is CR or LF, so "A" & vbCrLf &
-                ' vbCrLf ends as "A" & vbCr.
+                ' Drops the final character while it is CR or LF, so "A" & vbCrLf & vbCrLf ends
+                ' as "A".
                 Do While (True)
                     If Len(OldSpec) > 1 Then
-                        strNew = Asc(Mid(OldSpec, Len(OldSpec) - 1, 1))
+                        strNew = Asc(Mid(OldSpec, Len(OldSpec), 1))
                         If strNew = 10 Or strNew = 13 Then
                             OldSpec = Mid(OldSpec, 1, Len(OldSpec) - 1)
                         Else
@@ -207,6 +207,7 @@ Partial Module General
         ' With no rows, Grade_Array keeps one empty element while Grade_RowCount is -1; callers
         ' must go by the count.
         ReDim Grade_Array(0)
+        Grade_RowCount = -1
         Dim cmdGrades As SqlClient.SqlCommand
         Dim rdrGrades As SqlClient.SqlDataReader
         Dim lngGrades As Int64 = -1
@@ -299,6 +300,7 @@ Partial Module General
     End Sub
     Public Sub Setup_Equipment()
         ReDim Equipment(0)
+        Equipment_RowCount = -1
         Dim strSQL As String
         Dim cmd_Equipment As SqlClient.SqlCommand
         Dim rdr_Equipment As SqlClient.SqlDataReader
