@@ -440,10 +440,9 @@ Module Shipping
                             MsgBox(sShipCarrier, MsgBoxStyle.Critical, "Error")
                             Exit Sub
                         End If
-
-                        rs.Close()
-                        cn.Close()
                     End If
+                    rs.Close()
+                    cn.Close()
                 End Using
             End If
 
@@ -509,10 +508,6 @@ Module Shipping
                 Next
             End If
 
-            ' The list of removed lots is emptied here so the same lots are not cleared again on
-            ' the next save.
-            ReDim ShipItemsToDelete(0)
-
             ' Every lot on the list is written each time, not only lots added since the last save.
             For Each li As ListViewDataItem In f.lvwShipItems.Items
                 Dim sLotNo As String = GetField(li.Tag, 1, vbTab)
@@ -555,6 +550,9 @@ Module Shipping
             End Using
 
             tnQR.Commit()
+            ' The list of removed lots is emptied once the save is committed, so the same lots
+            ' are not cleared again on the next save.
+            ReDim ShipItemsToDelete(0)
             ' transBegan is cleared right after Commit, so an error while reading the new stamp
             ' does not call Rollback on a committed transaction.
             transBegan = False
