@@ -47,6 +47,7 @@ Module PlantShipping
                 ShipPrompt = CnvText(dr.Item(0))
                 If ShipPrompt <> "" Then
                     cn.Close()
+                    If GPESSLOCKING And BuySellNo <> GLASTSHIPPING Then ReleaseLock(BuySellNo)
                     MsgBox(ShipPrompt, vbOKOnly + vbExclamation, "Checking")
                     Call Clear(f)
                     Exit Sub
@@ -143,6 +144,7 @@ Module PlantShipping
                 f.BSTimeStamp = CnvNum(dr.Item("LastEdit"))
             Else
                 cn.Close()
+                If GPESSLOCKING And BuySellNo <> GLASTSHIPPING Then ReleaseLock(BuySellNo)
                 MsgBox("Selected pickup worksheet is not available for shipping.", vbOKOnly + vbExclamation, "Checking")
                 Call Clear(f)
                 Exit Sub
@@ -240,7 +242,7 @@ Module PlantShipping
                     End If
                 Else
                     f.cboPSCarrier.SelectedIndex = Find_ComboValueField(f.cboPSCarrier, PublicFunctions.CnvText(dr.Item("VendorID")).ToString.Trim(), 1)
-                    If f.cboShipCarrier.SelectedIndex = -1 Then f.cboCarrier.Text = ""
+                    If f.cboPSCarrier.SelectedIndex = -1 Then f.cboPSCarrier.Text = ""
                     f.cboPSCarrier.Enabled = True
                     f.txtPSCarrier.Enabled = True
                 End If
@@ -743,6 +745,9 @@ Module PlantShipping
             ' Takes the number in front of the UOM in the net total label, or nothing when the
             ' label has no space.
             f.lblPSItemTotalWtVal.Text = IIf(InStr(f.lblPSTotalNetWt.Text, " ") > 0, GetField(f.lblPSTotalNetWt.Text, 1, " "), "")
+            For iOld As Integer = f.PanelItemsPS.Controls.Count - 1 To 0 Step -1
+                f.PanelItemsPS.Controls(iOld).Dispose()
+            Next
             f.PanelItemsPS.Controls.Clear()
 
             For Each itmx As Telerik.WinControls.UI.ListViewDataItem In f.lvwPSItems.Items
