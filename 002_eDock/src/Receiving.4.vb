@@ -301,8 +301,12 @@ Partial Module Receiving
         Try
             ' Works only while the item is in edit mode.
             If pf.cmdItemSaveClose.Tag <> "EDIT" Then Exit Sub
-            For j = 0 To pf.lvwItems.SelectedItems.Count - 1
-                lvwItem = pf.lvwItems.SelectedItems(j)
+            Dim selRows(pf.lvwItems.SelectedItems.Count - 1) As Telerik.WinControls.UI.ListViewDataItem
+            For j = 0 To selRows.Length - 1
+                selRows(j) = pf.lvwItems.SelectedItems(j)
+            Next
+            For j = 0 To selRows.Length - 1
+                lvwItem = selRows(j)
                 ' Tab-separated Tag fields used here: 1 is the detail ID, 2 is the lot number and
                 ' 24 is the printed flag.
                 DetailID = CInt(GetField(lvwItem.Tag, 1, vbTab))
