@@ -608,10 +608,9 @@ Partial Public Class frmMain
             lblWtTotal.Text = Format(dTot + dEquiv, "#,##0") & " " & GSCALEWTUOM
         End If
 
-        ' These are Long, so each running sum is rounded to a whole number when the Double result
-        ' is assigned back.
-        Dim dCsgQty As Long = 0
-        Dim dUnitQty As Long = 0
+        ' These are Double, so fractional quantities are kept in the running sums.
+        Dim dCsgQty As Double = 0
+        Dim dUnitQty As Double = 0
 
         For ii = 0 To lvwItems.Items.Count - 1
             ' Only lines whose field 24 is "1" count toward the consignment and unit totals. Other
