@@ -328,7 +328,7 @@ Partial Module PlantReceiving
             If unitName = "(na)" Then unitName = ""
 
             Dim iUnits As Integer = CnvStgNum(dlg.UnitCount)
-            Dim iNetWeight As Integer = CnvStgNum(dlg.txtItemNetWt.Text)
+            Dim iNetWeight As Double = CnvStgNum(dlg.txtItemNetWt.Text)
             Dim sLotNo As String = ""
             Dim sBuySellID As String = ""
             Dim ItemBS_Name As String = ""
@@ -347,9 +347,9 @@ Partial Module PlantReceiving
 
 
             Dim AdjUNomeType As String = dlg.AdjUnitType
-            Dim iItemCarTare As Integer = dlg.UnitTare
+            Dim iItemCarTare As Double = dlg.UnitTare
             Dim iAdjNo As Integer = dlg.AdjUnits
-            Dim iAdjNwt As Integer = dlg.AdjWt
+            Dim iAdjNwt As Double = dlg.AdjWt
             Dim sAdjNm As String = dlg.AdjUnitNm
             Dim sGradeId As String = ""
             Dim iLoadDispatchNo As Integer = 0
@@ -386,7 +386,7 @@ Partial Module PlantReceiving
             Dim PropertySet As String = GetUnitTypePropertySet(dlg.UnitType)
 
             ' With no price unit, "S" is used on pound scales and "M" on all others.
-            If Trim(PriceUOM) = "" Then PriceUOM = IIf(GSCALEWTUOM = "L", "S", "M")
+            If Trim(PriceUOM) = "" Then PriceUOM = IIf(GSCALEWTUOM = "L" Or GSCALEWTUOM = "LBS", "S", "M")
 
             ' Weight is converted to the price unit. Example: 2,500 kg at 120 per "M" costs 120 ×
             ' 2.5 = 300.00. On a pound scale, 2,500 lb at 40 per "S" costs 40 × 1.25 = 50.00. For
