@@ -68,7 +68,7 @@ Partial Module PlantReceiving
             dRecvDt = CDate(RestoreHeader(3).ToString)
             ' An open ticket is always redated to today. The saved receive date is kept only for
             ' other statuses.
-            If PRSTATUS = "OPEN" Then dRecvDt = Now.Date()
+            If Trim(UCase(PRSTATUS)) = "OPEN" Then dRecvDt = Now.Date()
             PRACCOUNT = RestoreHeader(4).ToString
             PRLOCATION = RestoreHeader(5).ToString
             PRDEPT = RestoreHeader(6).ToString
@@ -465,10 +465,10 @@ Partial Module PlantReceiving
     ''' </summary>
     Sub CalcDetail(ByVal f As frmMain)
         Try
-            ' These are Integer variables, so fractional entries are rounded before multiplying.
-            Dim EquipWt As Integer = CnvStgNum(f.txtPRItemEquipWt.Text)
+            ' The tares are Double, so a fractional tare is kept; the unit counts are Integer.
+            Dim EquipWt As Double = CnvStgNum(f.txtPRItemEquipWt.Text)
             Dim EquipUnit As Integer = CnvStgNum(f.txtPRItemEquipUnit.Text)
-            Dim EquipAdjWt As Integer = EquipWt * EquipUnit
+            Dim EquipAdjWt As Double = EquipWt * EquipUnit
             If GSCALEWTUOM = "KG" Then
                 f.txtPRItemEquipAdjWt.Text = Format(EquipAdjWt, "##0")
             Else
@@ -477,7 +477,7 @@ Partial Module PlantReceiving
 
             EquipWt = CnvStgNum(f.txtPRItemEquipWt2.Text)
             EquipUnit = CnvStgNum(f.txtPRItemEquipUnit2.Text)
-            Dim EquipAdjWt2 As Integer = EquipWt * EquipUnit
+            Dim EquipAdjWt2 As Double = EquipWt * EquipUnit
             If GSCALEWTUOM = "KG" Then
                 f.txtPRItemEquipAdjWt2.Text = Format(EquipAdjWt2, "##0")
                 f.txtPRItemEquipAdjWtTotal.Text = Format(EquipAdjWt + EquipAdjWt2, "##0")

@@ -453,22 +453,22 @@ Partial Module PlantReceiving
                 ' The route-limited supplier list is used only when accounts are limited, the
                 ' account is "(Route)" and the ticket has a route.
                 If GLIMITACCOUNTS = True And f.cboPRAccount.SelectedValue = "(Route)" And hdr_routeid <> 0 Then
-                    Dim ItemLoc As String = f.cboPRItemLocation.SelectedText
+                    Dim ItemLoc As String = f.cboPRItemCustomer.SelectedText
                     Fill_Suppliers_Route(f.cboPRItemCustomer, hdr_routeid)
                     If ItemLoc <> "" Then
                         If Find_ComboDataField(f.cboPRItemCustomer, ItemLoc, 1) <> -1 Then
-                            f.cboPRItemLocation.SelectedIndex = Find_ComboDataField(f.cboPRItemCustomer, ItemLoc, 1)
+                            f.cboPRItemCustomer.SelectedIndex = Find_ComboDataField(f.cboPRItemCustomer, ItemLoc, 1)
                         End If
                     End If
                     If cn.State = ConnectionState.Closed Then
                         cn.Open()
                     End If
                 Else
-                    Dim ItemLoc As String = f.cboPRItemLocation.SelectedText
+                    Dim ItemLoc As String = f.cboPRItemCustomer.SelectedText
                     Fill_Suppliers(f.cboPRItemCustomer, False, False, False)
                     If ItemLoc <> "" Then
                         If Find_ComboDataField(f.cboPRItemCustomer, ItemLoc, 1) <> -1 Then
-                            f.cboPRItemLocation.SelectedIndex = Find_ComboDataField(f.cboPRItemCustomer, ItemLoc, 1)
+                            f.cboPRItemCustomer.SelectedIndex = Find_ComboDataField(f.cboPRItemCustomer, ItemLoc, 1)
                         End If
                         If cn.State = ConnectionState.Closed Then
                             cn.Open()
