@@ -652,7 +652,7 @@ Partial Module PlantReceiving
             Dim sLogDesc As String = "Ticket#-" & Trim(f.ID) _
                 & "   Whse-" & GWAREHOUSENM _
                 & "   " & UCase(PublicFunctions.GetField(f.cboPRAccount.Text, 1, vbTab).Trim) _
-                & "   Received:" & f.txtReceiveDt.Value.ToString() & ReceivingNotes & "   Net:" & f.txtNet.Text
+                & "   Received:" & f.txtPRReceiveDt.Value.ToString() & ReceivingNotes & "   Net:" & f.txtPRNet.Text
             ' The log entry is written in the same transaction. If logging fails, the whole save
             ' is undone.
             sqlUpdstr = "EXEC LogEvent @LogUserID, @LogNTUser, @LogModule, @LogKey, @LogAction, @LogDesc, @LogStatus, @LogFlag"
