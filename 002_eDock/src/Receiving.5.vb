@@ -426,7 +426,7 @@ Item_Exit:
 
             ' set pallet info on dynamic item
             ' UPDATE - 11/21/2013
-            dynItem.col1 = PublicFunctions.GetField(itmx.Tag, 1, vbTab).Trim
+            dynItem.col1 = PublicFunctions.GetField(itmx.Tag, 2, vbTab).Trim
             dynItem.col2 = itmx(1).ToString.Trim
             ' Net weight from Tag field 9 plus the scale unit, e.g. "450 KG".
             dynItem.col3 = PublicFunctions.GetField(itmx.Tag, 9, vbTab).Trim & " " & GSCALEWTUOM
@@ -455,7 +455,7 @@ Item_Exit:
     Public Sub Item_AddBulk(ByVal pf As frmMain)
         Dim oParam As SqlClient.SqlParameter
         Dim itmx As ListViewDataItem, strGrade1ID As String = "", strGrade1 As String = ""
-        Dim ctlItemsCt As Integer = 0
+        Dim ctlItemsCt As Decimal = 0
 
         Try
 
