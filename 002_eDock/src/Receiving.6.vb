@@ -579,6 +579,8 @@ Partial Module Receiving
 
                     m_objManager.Print(printerSettings)
 
+                    FormType.C1Report1.Dispose()
+                    FormType.Dispose()
                     FormType = Nothing
                 End If
 

@@ -162,9 +162,11 @@ Partial Module Receiving
 
                     pdoc.Document = v.C1PrintPreviewControl1.Document
                     pdoc.Print(pset)
+                    v.Dispose()
                     v = Nothing
                 End If
-
+            Else
+                v.Dispose()
             End If
 
             Cursor.Current = Cursors.Default
@@ -636,6 +638,7 @@ Partial Module Receiving
 
                 pdoc.Document = v.C1PrintPreviewControl1.Document
                 pdoc.Print(pset)
+                v.Dispose()
                 v = Nothing
             End If
 
