@@ -110,7 +110,7 @@ Partial Public Class frmMain
         If cboPRItemEquip2.SelectedIndex = -1 Then Exit Sub
 
         ItemChanged = True
-        Dim Wt As Integer
+        Dim Wt As Double
 
         Try
             ' SelectedValue is tab-delimited, and its first field is the equipment code.
@@ -527,7 +527,7 @@ Partial Public Class frmMain
             dtWksRcvDt.Enabled = False
             dtWksRcvDt.BackColor = Color.Gainsboro
 
-            If cboActivity.SelectedItem.Text = "RECEIVING" Then
+            If cboActivity.Text = "RECEIVING" Then
                 Text = "EDOCK - RECEIVING"
                 ' Receiving reports a missing permission. Shipping without permission opens
                 ' nothing and shows no message.
@@ -536,7 +536,7 @@ Partial Public Class frmMain
                 Else
                     MsgBox("Cannot open receiving tickets with current permissions.", MsgBoxStyle.Information, "Open")
                 End If
-            ElseIf cboActivity.SelectedItem.Text = "SHIPPING" Then
+            ElseIf cboActivity.Text = "SHIPPING" Then
                 Text = "EDOCK - SHIPPING"
                 If GCANUSESHIPPING Then Shipping.Properties(Me, TicketNo)
             End If
