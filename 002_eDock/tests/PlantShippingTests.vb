@@ -212,6 +212,14 @@ Public Class PlantShippingTests
             Assert.Equal(1, f.lvwPSItems.Items.Count)
             Assert.Equal("1,500 LBS", f.lblPSTotalNetWt.Text)
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM WksDetail WHERE BuySellNo = '" & no & "'")))
+
+            ' The line as a roll priced per MSF (code F), width and length in millimetres: cmdPSSave
+            ' prices it through CalcPrice, 1,000 mm x 304,800 mm = 3,281 sq ft at 40 = 131.24.
+            Dim rollLine = GetField(CStr(f.lvwPSItems.Items(0).Tag), 4, vbTab)
+            Exec("UPDATE WksDetail SET SPrice = 40, SPriceUOM = 'F', RollWd = 1000, RollWdUOM = 'MM', LinearLen = 304800, " &
+                 "LengthUOM = 'MM' WHERE DetailID = " & rollLine)
+            PlantShipping.Save(f)
+            Assert.Equal(131.24D, CDec(Scalar("SELECT SFxAmount FROM WksDetail WHERE DetailID = " & rollLine)))
         Finally
             GPRINTDIRECTTOPRINTER = direct
             For Each v In System.Windows.Forms.Application.OpenForms.OfType(Of frmDocumentViewer).ToList()
