@@ -63,6 +63,28 @@ Public Class ShippingTests
             Assert.Equal("SEAL-50", f.txtSealNo.Text)
             Assert.Equal(31000, CnvStgNum(f.txtShipGross.Text))
             Assert.Equal(18500, CnvStgNum(f.txtShipNet.Text))
+
+            ' The blank first row of the carrier list: its GL check finds no carrier, and the save
+            ' goes on. An error report (frmErrorHandler) is closed and kept, so the case fails, not hangs.
+            Dim report As String = Nothing
+            Dim closer As New System.Windows.Forms.Timer With {.Interval = 200}
+            AddHandler closer.Tick,
+                Sub()
+                    For Each d In System.Windows.Forms.Application.OpenForms.OfType(Of frmErrorHandler)().Where(Function(x) x.Visible).ToList()
+                        report = d.lblProcedure.Text & " " & d.lblDescription.Text
+                        d.Close()
+                    Next
+                End Sub
+            closer.Start()
+            f.cboShipCarrier.SelectedIndex = 0
+            Assert.Equal("", f.cboShipCarrier.SelectedValue)
+            f.txtShipBOL.Text = "BOL-51"
+            Shipping.Save(f)
+            closer.Dispose()
+            Assert.Null(report)
+            Assert.True(f.SavedShip)
+            Assert.Equal("BOL-51", Sql("SELECT BOL FROM BuySell WHERE BuySellNo = '1350'"))
+            Assert.Equal("", Sql("SELECT CarrierID FROM BuySell WHERE BuySellNo = '1350'"))
         Finally
             PutBackSeed()
             f.Dispose()
