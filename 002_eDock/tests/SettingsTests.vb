@@ -199,15 +199,17 @@ Public Class SettingsTests
 
     ' Picking the active scale: FrmScaleSelect saves the truck scale to the registry, and the next
     ' start's weighing (cboTruckScaleReceiving -> Scale_GetSettings -> Scale_GetWt) reads that scale.
+    ' In the recycling (bulk) mode the pick is the floor scale, and the truck scale stays as it was.
     <Fact>
     Public Sub PickedScaleIsSavedAndWeighsAfterANewStart()
-        Dim saved = Snapshot("TruckScaleID", "TruckScaleNm", "FloorScaleID", "FloorScaleNm")
+        Dim saved = Snapshot("TruckScaleID", "TruckScaleNm", "FloorScaleID", "FloorScaleNm", "GEDOCKRECYCLINGMODE")
         Dim weightFile As String = Path.GetTempFileName()
         Dim port As Integer
         Dim scale As Process = StartScale(weightFile, port)
         Dim oldIntegration As Boolean = GSCALEINTEGRATION
+        Dim oldMode As Boolean = GEDOCKRECYCLINGMODE
         Dim first As Integer = 0, second As Integer = 0
-        Dim f As frmMain = Nothing, f2 As frmMain = Nothing
+        Dim f As frmMain = Nothing, f2 As frmMain = Nothing, f3 As frmMain = Nothing
         Try
             f = TestSession.LoggedOnMain()
             first = InsertScale("18 PICK A", 1, "<2STX>", "<13CR>")
@@ -233,8 +235,30 @@ Public Class SettingsTests
             File.WriteAllText(weightFile, "31500")
             Dim settings As String = Scale_GetSettings(f2, CStr(CnvStgNum(GetField(f2.cboTruckScaleReceiving.Text, 2, vbTab))))
             Assert.Equal("31500", Scale_GetWt(settings))
+            f2.Dispose() : f2 = Nothing
+
+            SaveSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", "1")
+            f3 = TestSession.LoggedOnMain()
+            Assert.True(GEDOCKRECYCLINGMODE)
+            Dim truckID As Integer = GTRUCKSCALEID, truckNm As String = GTRUCKSCALENM
+            Assert.Equal(second, truckID)
+            Dim floorPick As New FrmScaleSelect(f3)
+            idx = Find_ComboField(floorPick.cboScaleReceivingSelect, CStr(first), 2)
+            Assert.True(idx >= 0)
+            floorPick.Show()
+            floorPick.cboScaleReceivingSelect.SelectedIndex = idx
+            Click(floorPick.btnSelect)
+            floorPick.Dispose()
+            Assert.Equal(truckID, GTRUCKSCALEID)
+            Assert.Equal(truckNm, GTRUCKSCALENM)
+            Assert.Equal(CStr(truckID), GetSetting("eDock", "Settings", "TruckScaleID", ""))
+            Assert.Equal(first, GFLOORSCALEID)
+            Assert.Equal("18 PICK A", GFLOORSCALENM)
+            Assert.Equal(CStr(first), GetSetting("eDock", "Settings", "FloorScaleID", ""))
+            Assert.Equal("18 PICK A", GetSetting("eDock", "Settings", "FloorScaleNm", ""))
         Finally
             GSCALEINTEGRATION = oldIntegration
+            GEDOCKRECYCLINGMODE = oldMode
             Restore(saved)
             If first > 0 Then DeleteScale(first)
             If second > 0 Then DeleteScale(second)
@@ -242,6 +266,7 @@ Public Class SettingsTests
             File.Delete(weightFile)
             If f IsNot Nothing Then f.Dispose()
             If f2 IsNot Nothing Then f2.Dispose()
+            If f3 IsNot Nothing Then f3.Dispose()
         End Try
     End Sub
 
