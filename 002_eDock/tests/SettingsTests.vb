@@ -330,6 +330,29 @@ Public Class SettingsTests
             Assert.True(f2.chkScale.Checked And GSCALEINTEGRATION)
             Assert.False(f2.chkWindowMode.Checked)
             Assert.Equal(FormBorderStyle.Sizable, f2.FormBorderStyle)
+            f2.Dispose() : f2 = Nothing
+
+            ' A saved printer or webcam index past its list (the printer or camera removed since)
+            ' falls back to the first entry, and the start goes on to the end. An error report
+            ' SetUp shows instead is closed (and recorded) so the test fails rather than waits.
+            SaveSetting("eDock", "Settings", "RPrinter", CStr(lastPrinter + 5))
+            SaveSetting("eDock", "Settings", "WebcamIndex", "9")
+            Dim reports As New List(Of String)
+            Using closer As New System.Windows.Forms.Timer With {.Interval = 300}
+                AddHandler closer.Tick,
+                    Sub()
+                        For Each r In Application.OpenForms.OfType(Of frmErrorHandler)().Where(Function(x) x.Visible).ToList()
+                            reports.Add(r.lblProcedure.Text & " " & r.lblDescription.Text)
+                            r.Close()
+                        Next
+                    End Sub
+                closer.Start()
+                f2 = TestSession.LoggedOnMain()
+            End Using
+            Assert.True(GDONELOADING, "SetUp stopped: " & String.Join("; ", reports))
+            Assert.Equal(0, f2.cboRPrinterList.SelectedIndex)
+            Assert.Equal(f2.cboRPrinterList.cb.Items(0).ToString, GRPRINTER)
+            Assert.Equal(0, f2.cboWebcamList.SelectedIndex)
         Finally
             Restore(saved)
             If f IsNot Nothing Then f.Dispose()
