@@ -111,7 +111,7 @@ Public Class PlantReceivingTests
 
     <Fact>
     Public Sub NewTicketIsSavedAndOpensAgainFromTheOpenList()
-        Dim oldMode As String = "", f As frmMain = Nothing
+        Dim oldMode As String = "", f As frmMain = Nothing, taken As String = ""
         Try
             f = BulkMain(oldMode)
             Using d As New DialogDriver()
@@ -147,9 +147,26 @@ Public Class PlantReceivingTests
                 Assert.Equal("45,000 LBS", f.lblPRGrossWt.Text)
                 Assert.Equal("30,000 LBS", f.lblPRTotalNetWt.Text)
                 Assert.Equal("1403", f.txtPRDispatchNo.Text)
+
+                ' A new ticket whose number was taken meanwhile (a row written after Save's stamp
+                ' check, which read stamp 0): saved under the number q_ReceivingSave gives it
+                ' instead, and reloaded under that number.
+                NewSupplierTicket(f)
+                taken = f.ID
+                Scalar("INSERT INTO PlantRcvTicket (ScaleTicketNo, ReceiveDtTm, Status, EditStamp) VALUES (" & taken & ", NOW(), 'OPEN', 0)")
+                f.txtPRRefNo.Text = "REF-14B"
+                PlantReceiving.Save(f, True)
+                Assert.Equal(CStr(Scalar("SELECT ScaleTicketNo FROM PlantRcvTicket WHERE RefNo = 'REF-14B'")), f.ID)
+                Assert.NotEqual(taken, f.ID)
+                Assert.Equal(f.ID, f.lblPRTicketNo.Text)
+                Assert.Equal("REF-14B", f.txtPRRefNo.Text)
                 Assert.Empty(d.Unexpected)
             End Using
         Finally
+            If taken <> "" Then
+                Scalar("DELETE FROM BuySell WHERE BuySellNo IN (SELECT CONCAT('PR', ScaleTicketNo) FROM PlantRcvTicket WHERE RefNo = 'REF-14B')")
+                Scalar("DELETE FROM PlantRcvTicket WHERE RefNo = 'REF-14B' OR ScaleTicketNo = " & taken)
+            End If
             RestoreMode(f, oldMode)
         End Try
     End Sub
