@@ -350,10 +350,12 @@ Public Class PlantReceivingTests
     <Fact>
     Public Sub UnsavedTicketIsRestoredFromWhatItemInsertLeftAndLocked()
         Dim oldMode As String = "", f As frmMain = Nothing, g As frmMain = Nothing
-        Dim id As String = ""
+        Dim id As String = "", seen As New List(Of String)
+        Dim oldLockDept As Boolean = GLOCKDEFDEPT, oldDept As String = GDEFDEPT
         Try
             f = BulkMain(oldMode)
-            Using d As New DialogDriver()
+            Using d As New DialogDriver(Answer("not in OPEN, COMPLETED OR GRADED status", System.Windows.Forms.DialogResult.OK, seen),
+                                        Answer("Receiving Tickets of other departments", System.Windows.Forms.DialogResult.OK, seen))
                 NewSupplierTicket(f)
                 id = f.ID
                 f.lblPRGrossWt.Text = "40,000 LBS"
@@ -388,10 +390,25 @@ Public Class PlantReceivingTests
                 PlantReceiving.Save(g, True)
                 Assert.Equal(7500, CInt(Scalar("SELECT SUM(Weight) FROM PlantRcvLine WHERE ScaleTicketNo = " & id)))
                 Assert.Equal("", CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Valnefen\eDock", "RestoreHeader", "")))
+
+                ' A ticket refused on opening (posted; of another department) is not left locked.
+                Scalar("UPDATE PlantRcvTicket SET Status = 'POSTED' WHERE ScaleTicketNo = 1499")
+                PlantReceiving.Properties(g, "1499", True, True)
+                Assert.Null(Scalar("SELECT UserID FROM SystemLocking WHERE ObjectNm = 'SCALETICKET' AND ObjectID = '1499'"))
+                GLOCKDEFDEPT = True
+                GDEFDEPT = "02"
+                FormatSave(g.cmdPRSave, True)
+                PlantReceiving.Properties(g, "1400", True, True)
+                Assert.Null(Scalar("SELECT UserID FROM SystemLocking WHERE ObjectNm = 'SCALETICKET' AND ObjectID = '1400'"))
+                Assert.Equal({"not in OPEN, COMPLETED OR GRADED status", "Receiving Tickets of other departments"}, seen.ToArray())
                 Assert.Empty(d.Unexpected)
             End Using
         Finally
             GPESSLOCKING = False
+            GLOCKDEFDEPT = oldLockDept
+            GDEFDEPT = oldDept
+            Scalar("UPDATE PlantRcvTicket SET Status = 'COMPLETED' WHERE ScaleTicketNo = 1499")
+            Scalar("DELETE FROM SystemLocking WHERE ObjectNm = 'SCALETICKET' AND ObjectID IN ('1499', '1400')")
             If id <> "" Then Scalar("DELETE FROM SystemLocking WHERE ObjectNm = 'SCALETICKET' AND ObjectID = '" & id & "'")
             If g IsNot Nothing Then g.Dispose()
             RestoreMode(f, oldMode)
