@@ -46,11 +46,11 @@ Partial Module General
             Next
             OldSpec = Trim(OldSpec)
             If Len(OldSpec) > 0 Then
-                ' Drops the final character while the one before it is CR or LF, so "A" & vbCrLf &
-                ' vbCrLf ends as "A" & vbCr.
+                ' Drops the final character while it is CR or LF, so "A" & vbCrLf & vbCrLf ends
+                ' as "A".
                 Do While (True)
                     If Len(OldSpec) > 1 Then
-                        strNew = Asc(Mid(OldSpec, Len(OldSpec) - 1, 1))
+                        strNew = Asc(Mid(OldSpec, Len(OldSpec), 1))
                         If strNew = 10 Or strNew = 13 Then
                             OldSpec = Mid(OldSpec, 1, Len(OldSpec) - 1)
                         Else
@@ -65,10 +65,10 @@ Partial Module General
             If InStr(OldSpec, "CORE SZ.") <> 0 Then OldSpec = Replace(OldSpec, "CORE SZ.", "CORESZ.")
             ' Lumber specs carry no offer text from OldSpec.
             If UnitProperty <> "Lumber" Then
-                ' Uses the length from before trimming, so this takes the text after the last
-                ' comma, or the whole spec when there is no comma. For example, a length of 10
-                ' with the comma at 7 gives lngDash 3 and a start of 8.
-                strSpecOffer = Trim(Mid(OldSpec, lngSpecLen - lngDash + 1))
+                ' Finds the last comma in the trimmed spec, so this takes the text after the last
+                ' comma, or the whole spec when there is no comma. For example, a comma at 7
+                ' gives a start of 8.
+                strSpecOffer = Trim(Mid(OldSpec, InStrRev(OldSpec, strSep) + 1))
                 If strSpecOffer <> "" Then
                     bSpecOffer = True
                     ' The empty branches are deliberate. Any listed tag, or the current color,
@@ -198,12 +198,16 @@ Partial Module General
             End If
         Catch ex As Exception
             Call ErrorHandler("General", "Refresh_Arrays", Err.Description, Err.Number, Nothing)
+            If blnFrmStatusClose Then
+                Call f.Close()
+            End If
         End Try
     End Sub
     Public Sub Grade_Array_Refresh()
         ' With no rows, Grade_Array keeps one empty element while Grade_RowCount is -1; callers
         ' must go by the count.
         ReDim Grade_Array(0)
+        Grade_RowCount = -1
         Dim cmdGrades As SqlClient.SqlCommand
         Dim rdrGrades As SqlClient.SqlDataReader
         Dim lngGrades As Int64 = -1
@@ -296,6 +300,7 @@ Partial Module General
     End Sub
     Public Sub Setup_Equipment()
         ReDim Equipment(0)
+        Equipment_RowCount = -1
         Dim strSQL As String
         Dim cmd_Equipment As SqlClient.SqlCommand
         Dim rdr_Equipment As SqlClient.SqlDataReader
@@ -392,9 +397,9 @@ Partial Module General
             rdr_User = Nothing
             cmd_User = Nothing
             cn.Close()
-            ' Shrinks only when there are at least two users. With zero or one user, all 2001
+            ' Shrinks whenever there is at least one user. With no users, all 2001
             ' slots remain.
-            If i > 0 Then
+            If i >= 0 Then
                 ReDim Preserve UserList(i)
             End If
         Catch ex

@@ -68,12 +68,13 @@ Partial Module PlantReceiving
             dRecvDt = CDate(RestoreHeader(3).ToString)
             ' An open ticket is always redated to today. The saved receive date is kept only for
             ' other statuses.
-            If PRSTATUS = "OPEN" Then dRecvDt = Now.Date()
+            If Trim(UCase(PRSTATUS)) = "OPEN" Then dRecvDt = Now.Date()
             PRACCOUNT = RestoreHeader(4).ToString
             PRLOCATION = RestoreHeader(5).ToString
             PRDEPT = RestoreHeader(6).ToString
 
             If GDEFDEPT <> PRDEPT And GLOCKDEFDEPT = True Then
+                If GPESSLOCKING Then ReleaseLockRec(PRTICK)
                 If GRec IsNot Nothing Then GRec.Close()
                 cn.Close()
                 MsgBox("You do not have permission to view Receiving Tickets of other departments.", MsgBoxStyle.Exclamation, "Receiving")
@@ -364,24 +365,24 @@ Partial Module PlantReceiving
             If UpdateAccount Then
                 ' With limited accounts, a "(Route)" account and a nonzero route, customers are
                 ' limited to that route. Otherwise the full supplier list is loaded. The previous
-                ' location is reselected by its text only when it is found.
+                ' customer is reselected by its text only when it is found.
                 If GLIMITACCOUNTS And f.cboPRAccount.SelectedValue = "(Route)" And RouteNo <> 0 Then
-                    Dim currText As String = f.cboPRItemLocation.SelectedText()
+                    Dim currText As String = f.cboPRItemCustomer.SelectedText()
                     Fill_Suppliers_Route(f.cboPRItemCustomer, RouteNo)
                     If currText <> "" Then
                         Dim iFC As Integer = Find_ComboDataField(f.cboPRItemCustomer, currText, 1)
                         If iFC <> -1 Then
-                            f.cboPRItemLocation.SelectedIndex = Find_ComboDataField(f.cboPRItemCustomer, currText, 1)
+                            f.cboPRItemCustomer.SelectedIndex = iFC
                         End If
                     End If
                     If cn.State = ConnectionState.Closed Then cn.Open()
                 Else
-                    Dim currText As String = f.cboPRItemLocation.SelectedText()
+                    Dim currText As String = f.cboPRItemCustomer.SelectedText()
                     Fill_Suppliers(f.cboPRItemCustomer, False, False, False)
                     If currText <> "" Then
                         Dim iFC As Integer = Find_ComboDataField(f.cboPRItemCustomer, currText, 1)
                         If iFC <> -1 Then
-                            f.cboPRItemLocation.SelectedIndex = Find_ComboDataField(f.cboPRItemCustomer, currText, 1)
+                            f.cboPRItemCustomer.SelectedIndex = iFC
                         End If
                         If cn.State = ConnectionState.Closed Then cn.Open()
                     End If
@@ -464,10 +465,10 @@ Partial Module PlantReceiving
     ''' </summary>
     Sub CalcDetail(ByVal f As frmMain)
         Try
-            ' These are Integer variables, so fractional entries are rounded before multiplying.
-            Dim EquipWt As Integer = CnvStgNum(f.txtPRItemEquipWt.Text)
+            ' The tares are Double, so a fractional tare is kept; the unit counts are Integer.
+            Dim EquipWt As Double = CnvStgNum(f.txtPRItemEquipWt.Text)
             Dim EquipUnit As Integer = CnvStgNum(f.txtPRItemEquipUnit.Text)
-            Dim EquipAdjWt As Integer = EquipWt * EquipUnit
+            Dim EquipAdjWt As Double = EquipWt * EquipUnit
             If GSCALEWTUOM = "KG" Then
                 f.txtPRItemEquipAdjWt.Text = Format(EquipAdjWt, "##0")
             Else
@@ -476,7 +477,7 @@ Partial Module PlantReceiving
 
             EquipWt = CnvStgNum(f.txtPRItemEquipWt2.Text)
             EquipUnit = CnvStgNum(f.txtPRItemEquipUnit2.Text)
-            Dim EquipAdjWt2 As Integer = EquipWt * EquipUnit
+            Dim EquipAdjWt2 As Double = EquipWt * EquipUnit
             If GSCALEWTUOM = "KG" Then
                 f.txtPRItemEquipAdjWt2.Text = Format(EquipAdjWt2, "##0")
                 f.txtPRItemEquipAdjWtTotal.Text = Format(EquipAdjWt + EquipAdjWt2, "##0")

@@ -17,14 +17,19 @@ Partial Module Receiving
             f.lblItemTotalWtVal.Text = IIf(InStr(f.lblWeight.Text, " ") > 0, GetField(f.lblWeight.Text, 1, " "), "")
             f.lblItemTotalItems.Text = f.lvwItems.Items.Count
             ' Old rows are removed first so a rebuild does not duplicate them.
+            Dim oldCtls(f.PanelItemsRcv.Controls.Count - 1) As Control
+            f.PanelItemsRcv.Controls.CopyTo(oldCtls, 0)
             f.PanelItemsRcv.Controls.Clear()
+            For Each oldCtl As Control In oldCtls
+                If TypeOf oldCtl Is iListItem Then oldCtl.Dispose()
+            Next
             For Each lvwItem In f.lvwItems.Items
                 lvwCount += 1
 
                 lstItem = New iListItem
 
                 'Title bar content
-                lstItem.col1 = GetField(lvwItem.Tag, 1, vbTab).Trim 'lblLotNo display
+                lstItem.col1 = GetField(lvwItem.Tag, 2, vbTab).Trim 'lblLotNo display
                 lstItem.col2 = lvwItem.Item(1).ToString.Trim 'lblRollNo display
                 ' The net weight column depends on the roll number setting: column 6 when it is
                 ' on, column 5 otherwise.
@@ -89,6 +94,7 @@ Partial Module Receiving
                         If Check_SerialNo(pf.txtRollNo.Text, pf.lblLotNo.Tag, pf.lvwItems.Items, pf.BuySellNo) Then
                             'check for unique serial number
                             MsgBox("Must enter unique Serial No.", MsgBoxStyle.Information, "Checking")
+                            pf.PanelRcvItem.ResumeLayout()
                             Exit Sub
                         End If
                     End If
@@ -295,8 +301,12 @@ Partial Module Receiving
         Try
             ' Works only while the item is in edit mode.
             If pf.cmdItemSaveClose.Tag <> "EDIT" Then Exit Sub
-            For j = 0 To pf.lvwItems.SelectedItems.Count - 1
-                lvwItem = pf.lvwItems.SelectedItems(j)
+            Dim selRows(pf.lvwItems.SelectedItems.Count - 1) As Telerik.WinControls.UI.ListViewDataItem
+            For j = 0 To selRows.Length - 1
+                selRows(j) = pf.lvwItems.SelectedItems(j)
+            Next
+            For j = 0 To selRows.Length - 1
+                lvwItem = selRows(j)
                 ' Tab-separated Tag fields used here: 1 is the detail ID, 2 is the lot number and
                 ' 24 is the printed flag.
                 DetailID = CInt(GetField(lvwItem.Tag, 1, vbTab))

@@ -131,7 +131,7 @@ Module Shipping
                 End If
                 If f.cboShipCarrier.SelectedIndex = -1 Then
 
-                    f.cboCarrier.Text = ""
+                    f.cboShipCarrier.Text = ""
 
                 End If
                 f.txtShipEquipNo.Text = sEquipNo
@@ -440,10 +440,9 @@ Module Shipping
                             MsgBox(sShipCarrier, MsgBoxStyle.Critical, "Error")
                             Exit Sub
                         End If
-
-                        rs.Close()
-                        cn.Close()
                     End If
+                    rs.Close()
+                    cn.Close()
                 End Using
             End If
 
@@ -509,10 +508,6 @@ Module Shipping
                 Next
             End If
 
-            ' The list of removed lots is emptied here so the same lots are not cleared again on
-            ' the next save.
-            ReDim ShipItemsToDelete(0)
-
             ' Every lot on the list is written each time, not only lots added since the last save.
             For Each li As ListViewDataItem In f.lvwShipItems.Items
                 Dim sLotNo As String = GetField(li.Tag, 1, vbTab)
@@ -555,6 +550,9 @@ Module Shipping
             End Using
 
             tnQR.Commit()
+            ' The list of removed lots is emptied once the save is committed, so the same lots
+            ' are not cleared again on the next save.
+            ReDim ShipItemsToDelete(0)
             ' transBegan is cleared right after Commit, so an error while reading the new stamp
             ' does not call Rollback on a committed transaction.
             transBegan = False
@@ -1336,8 +1334,12 @@ Module Shipping
                     Exit Sub
                 End If
                 'Keep track of any inventory changes that need to be updated on save
-                For i As Integer = 0 To pf.lvwShipItems.SelectedItems.Count - 1
-                    row = pf.lvwShipItems.SelectedItems(i)
+                Dim selRows(pf.lvwShipItems.SelectedItems.Count - 1) As ListViewDataItem
+                For i As Integer = 0 To selRows.Length - 1
+                    selRows(i) = pf.lvwShipItems.SelectedItems(i)
+                Next
+                For i As Integer = 0 To selRows.Length - 1
+                    row = selRows(i)
                     Dim sLotNo As String = GetField(row.Tag, 1, vbTab)
                     If sLotNo.Trim <> "" Then
 

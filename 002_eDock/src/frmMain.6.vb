@@ -547,11 +547,15 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub Panel15_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Panel15.Paint
-        e.Graphics.DrawRectangle(New Pen(Color.DarkGray, 2.0F), Panel15.ClientRectangle)
+        Using pen15 As New Pen(Color.DarkGray, 2.0F)
+            e.Graphics.DrawRectangle(pen15, Panel15.ClientRectangle)
+        End Using
     End Sub
 
     Private Sub Panel23_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Panel23.Paint
-        e.Graphics.DrawRectangle(New Pen(Color.DarkGray, 2.0F), Panel23.ClientRectangle)
+        Using pen23 As New Pen(Color.DarkGray, 2.0F)
+            e.Graphics.DrawRectangle(pen23, Panel23.ClientRectangle)
+        End Using
     End Sub
 
     Private Sub cmdRcvItemBack_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdRcvItemBack.Click
