@@ -1105,7 +1105,7 @@ Module Check
                 ' anything is written.
                 RollWdthUOM = CnvToLengthUOM(CType(wdth, Double), wdthUOM, "CM")
                 DiameterCM = CnvToLengthUOM(CType(Diameter, Double), DiameterUOM, "CM")
-                Dim instructionsToFB As String = f.txtChkTarePer.Text.Trim
+                Dim AvgBaleWt As String = f.txtChkTarePer.Text.Trim
                 TranTime = Date.Now.ToString("HH:mm")
                 Dim Unit As Integer = CnvStgNum(f.txtChkUnits.Text)
 
@@ -1224,7 +1224,7 @@ Module Check
                     .Parameters.AddWithValue("@UserName", CType(GUSERNM, String))
                     .Parameters.AddWithValue("@Supplier", "Supplier")
                     .Parameters.AddWithValue("@BOL", "BOL")
-                    .Parameters.AddWithValue("@AvgBaleWt", instructionsToFB)
+                    .Parameters.AddWithValue("@AvgBaleWt", AvgBaleWt)
                     .Parameters.AddWithValue("@Hold", Hold)
                     .Parameters.AddWithValue("@AddrType", AddrType)
                     .Parameters.AddWithValue("@Time", CType(TranTime, String))

@@ -22,15 +22,15 @@ Partial Module General
         Dim bFound As Boolean
         Dim Group As String
 
-        Dim acsc1 As New AutoCompleteStringCollection()
+        Dim carrierSuggestions As New AutoCompleteStringCollection()
 
-        Dim acsc2 As New AutoCompleteStringCollection
-        Dim acsc3 As New AutoCompleteStringCollection
-        Dim acsc4 As New AutoCompleteStringCollection
-        Dim acsc5 As New AutoCompleteStringCollection
-        Dim acsc6 As New AutoCompleteStringCollection
-        Dim acsc7 As New AutoCompleteStringCollection
-        Dim acsc8 As New AutoCompleteStringCollection
+        Dim truckNoSuggestions As New AutoCompleteStringCollection
+        Dim sheetSizeSuggestions As New AutoCompleteStringCollection
+        Dim rollClassSuggestions As New AutoCompleteStringCollection
+        Dim rollColorSuggestions As New AutoCompleteStringCollection
+        Dim rollFinishSuggestions As New AutoCompleteStringCollection
+        Dim sheetConditionSuggestions As New AutoCompleteStringCollection
+        Dim rollConditionSuggestions As New AutoCompleteStringCollection
 
         Try
 
@@ -343,12 +343,12 @@ Partial Module General
             ' cboPSCarrier is filled above only in recycling mode. Otherwise this copies whatever
             ' the combo already holds, which may be nothing.
             For Each item In f.cboPSCarrier.Items
-                acsc1.Add(item.Text)
+                carrierSuggestions.Add(item.Text)
             Next
 
-            f.txtPSCarrier.AutoCompleteCustomSource = acsc1
+            f.txtPSCarrier.AutoCompleteCustomSource = carrierSuggestions
             ' These are the WinForms enum values: 1 is Suggest and 64 is CustomSource, so
-            ' suggestions come only from acsc1.
+            ' suggestions come only from carrierSuggestions.
             f.txtPSCarrier.AutoCompleteMode = 1
             f.txtPSCarrier.AutoCompleteSource = 64
 
@@ -405,10 +405,10 @@ Partial Module General
                 ' The truck autocomplete mirrors the combo, so it reflects whatever Fill_Trucks
                 ' loaded.
                 For Each itm In f.cboPRTruckNo.Items
-                    acsc2.Add(itm.Text)
+                    truckNoSuggestions.Add(itm.Text)
                 Next
 
-                f.txtPRTruckNo.AutoCompleteCustomSource = acsc2
+                f.txtPRTruckNo.AutoCompleteCustomSource = truckNoSuggestions
                 f.txtPRTruckNo.AutoCompleteMode = 1
                 f.txtPRTruckNo.AutoCompleteSource = 64
 
@@ -428,40 +428,40 @@ Partial Module General
             ' Each text box gets its own collection, built after its combo is filled. Reusing one
             ' collection would mix the lists.
             For Each itm In f.cboChkSheetSheetSize.Items
-                acsc3.Add(itm.Text)
+                sheetSizeSuggestions.Add(itm.Text)
             Next
 
-            f.txtChkSheetSize.AutoCompleteCustomSource = acsc3
+            f.txtChkSheetSize.AutoCompleteCustomSource = sheetSizeSuggestions
             f.txtChkSheetSize.AutoCompleteMode = 1
             f.txtChkSheetSize.AutoCompleteSource = 64
 
             Fill_InvClasses(f.cboChkRollClass)
 
             For Each itm In f.cboChkRollClass.Items
-                acsc4.Add(itm.Text)
+                rollClassSuggestions.Add(itm.Text)
             Next
 
-            f.txtChkRollClass.AutoCompleteCustomSource = acsc4
+            f.txtChkRollClass.AutoCompleteCustomSource = rollClassSuggestions
             f.txtChkRollClass.AutoCompleteMode = 1
             f.txtChkRollClass.AutoCompleteSource = 64
 
             Fill_Colors(f.cboChkRollColor)
 
             For Each itm In f.cboChkRollColor.Items
-                acsc5.Add(itm.Text)
+                rollColorSuggestions.Add(itm.Text)
             Next
 
-            f.txtChkRollColor.AutoCompleteCustomSource = acsc5
+            f.txtChkRollColor.AutoCompleteCustomSource = rollColorSuggestions
             f.txtChkRollColor.AutoCompleteMode = 1
             f.txtChkRollColor.AutoCompleteSource = 64
 
             Fill_Finishes(f.cboChkRollFinish)
 
             For Each itm In f.cboChkRollFinish.Items
-                acsc6.Add(itm.Text)
+                rollFinishSuggestions.Add(itm.Text)
             Next
 
-            f.txtChkRollFinish.AutoCompleteCustomSource = acsc6
+            f.txtChkRollFinish.AutoCompleteCustomSource = rollFinishSuggestions
             f.txtChkRollFinish.AutoCompleteMode = 1
             f.txtChkRollFinish.AutoCompleteSource = 64
 
@@ -470,20 +470,20 @@ Partial Module General
             Fill_Conditions(f.cboChkSheetCondition)
 
             For Each itm In f.cboChkSheetCondition.Items
-                acsc7.Add(itm.Text)
+                sheetConditionSuggestions.Add(itm.Text)
             Next
 
-            f.txtChkSheetCondition.AutoCompleteCustomSource = acsc7
+            f.txtChkSheetCondition.AutoCompleteCustomSource = sheetConditionSuggestions
             f.txtChkSheetCondition.AutoCompleteMode = 1
             f.txtChkSheetCondition.AutoCompleteSource = 64
 
             Fill_Conditions(f.cboChkRollCondition)
 
             For Each itm In f.cboChkRollCondition.Items
-                acsc8.Add(itm.Text)
+                rollConditionSuggestions.Add(itm.Text)
             Next
 
-            f.txtChkRollCondition.AutoCompleteCustomSource = acsc8
+            f.txtChkRollCondition.AutoCompleteCustomSource = rollConditionSuggestions
             f.txtChkRollCondition.AutoCompleteMode = 1
             f.txtChkRollCondition.AutoCompleteSource = 64
 

@@ -90,16 +90,16 @@ Partial Module PlantReceiving
     ''' is no Try here, so errors reach the caller.
     ''' </summary>
     Public Sub SaveItemList(f As frmMain)
-        Dim s As String = ""
-        Dim z As String = ""
+        Dim records As String = ""
+        Dim record As String = ""
         Dim QtyIn As Double
-        Dim Ea As Integer
+        Dim isEachUnit As Integer
         Dim WtIn As Double
         Dim WtInUOM As String
 
         For Each itm As ListViewDataItem In f.lvwPRItems.Items
             QtyIn = 0
-            Ea = 0
+            isEachUnit = 0
             WtIn = GetField(itm.Tag, 9, vbTab)
             WtInUOM = GetField(itm.Tag, 10, vbTab)
             ' For an "E" unit line, field 9 is a count, so it moves to QtyIn and WtIn becomes
@@ -111,68 +111,68 @@ Partial Module PlantReceiving
                 ' A 0/0 division gives NaN rather than throwing, so it is stored as 0.
                 If WtIn.ToString = "NaN" Then WtIn = 0
                 WtInUOM = GSCALEWTUOM
-                Ea = 1
+                isEachUnit = 1
             End If
-            z = GetField(itm.Tag, 47, vbTab)
+            record = GetField(itm.Tag, 47, vbTab)
             ' For ticket type "M", the name fields come from tag fields 1-3 and column 2.
             ' Otherwise they come from fields 0-2 and column 0. Both branches fill the same slots,
             ' so the record layout stays the same.
             If f.TicketType = "M" Then
-                z &= "~" & GetField(itm.Tag, 1, vbTab)
-                z &= "~" & GetField(itm.Tag, 2, vbTab)
-                z &= "~" & GetField(itm.Tag, 3, vbTab)
-                z &= "~" & itm(2).ToString
+                record &= "~" & GetField(itm.Tag, 1, vbTab)
+                record &= "~" & GetField(itm.Tag, 2, vbTab)
+                record &= "~" & GetField(itm.Tag, 3, vbTab)
+                record &= "~" & itm(2).ToString
             Else
-                z &= "~" & GetField(itm.Tag, 0, vbTab)
-                z &= "~" & GetField(itm.Tag, 1, vbTab)
-                z &= "~" & GetField(itm.Tag, 2, vbTab)
-                z &= "~" & itm(0).ToString
+                record &= "~" & GetField(itm.Tag, 0, vbTab)
+                record &= "~" & GetField(itm.Tag, 1, vbTab)
+                record &= "~" & GetField(itm.Tag, 2, vbTab)
+                record &= "~" & itm(0).ToString
             End If
-            z &= "~" & GetField(itm.Tag, 13, vbTab)
-            z &= "~" & GetField(itm.Tag, 33, vbTab)
-            z &= "~" & GetField(itm.Tag, 15, vbTab)
+            record &= "~" & GetField(itm.Tag, 13, vbTab)
+            record &= "~" & GetField(itm.Tag, 33, vbTab)
+            record &= "~" & GetField(itm.Tag, 15, vbTab)
             ' The fixed "0" keeps its slot so the fields after it stay at their positions.
-            z &= "~" & "0"
+            record &= "~" & "0"
 
-            z &= "~" & GetField(itm.Tag, 4, vbTab)
+            record &= "~" & GetField(itm.Tag, 4, vbTab)
 
-            z &= "~" & GetField(itm.Tag, 5, vbTab)
+            record &= "~" & GetField(itm.Tag, 5, vbTab)
 
-            z &= "~" & GSCALEWTUOM
+            record &= "~" & GSCALEWTUOM
 
-            z &= "~" & GetField(itm.Tag, 28, vbTab)
-            z &= "~" & GetField(itm.Tag, 12, vbTab)
-            z &= "~" & GetField(itm.Tag, 7, vbTab) 'Gross by pallet
-            z &= "~" & GetField(itm.Tag, 8, vbTab) 'Tare by pallet
+            record &= "~" & GetField(itm.Tag, 28, vbTab)
+            record &= "~" & GetField(itm.Tag, 12, vbTab)
+            record &= "~" & GetField(itm.Tag, 7, vbTab) 'Gross by pallet
+            record &= "~" & GetField(itm.Tag, 8, vbTab) 'Tare by pallet
 
-            z &= "~" & GetField(itm.Tag, 14, vbTab)
-            z &= "~" & GetField(itm.Tag, 29, vbTab)
-            z &= "~" & GetField(itm.Tag, 30, vbTab)
-            z &= "~" & GetField(itm.Tag, 34, vbTab)
-            z &= "~" & CnvText(WtIn)
-            z &= "~" & CnvText(WtInUOM)
+            record &= "~" & GetField(itm.Tag, 14, vbTab)
+            record &= "~" & GetField(itm.Tag, 29, vbTab)
+            record &= "~" & GetField(itm.Tag, 30, vbTab)
+            record &= "~" & GetField(itm.Tag, 34, vbTab)
+            record &= "~" & CnvText(WtIn)
+            record &= "~" & CnvText(WtInUOM)
 
-            z &= "~" & GetField(itm.Tag, 35, vbTab)
-            z &= "~" & GetField(itm.Tag, 36, vbTab)
-            z &= "~" & GetField(itm.Tag, 38, vbTab) ' Item Type
-            z &= "~" & GetField(itm.Tag, 39, vbTab)
-            z &= "~" & GetField(itm.Tag, 40, vbTab) ' Transit NO
-            z &= "~" & GetField(itm.Tag, 41, vbTab) ' STD/Barging Pack (P,N)
-            z &= "~" & GetField(itm.Tag, 43, vbTab)
-            z &= "~" & GetField(itm.Tag, 44, vbTab)
-            z &= "~" & GetField(itm.Tag, 45, vbTab)
-            z &= "~" & GetField(itm.Tag, 46, vbTab)
-            z &= "~" & CnvText(Ea)
-            z &= "~" & CnvText(QtyIn)
-            z &= "~" & GetField(itm.Tag, 11, vbTab)
-            s &= "|" & z
+            record &= "~" & GetField(itm.Tag, 35, vbTab)
+            record &= "~" & GetField(itm.Tag, 36, vbTab)
+            record &= "~" & GetField(itm.Tag, 38, vbTab) ' Item Type
+            record &= "~" & GetField(itm.Tag, 39, vbTab)
+            record &= "~" & GetField(itm.Tag, 40, vbTab) ' Transit NO
+            record &= "~" & GetField(itm.Tag, 41, vbTab) ' STD/Barging Pack (P,N)
+            record &= "~" & GetField(itm.Tag, 43, vbTab)
+            record &= "~" & GetField(itm.Tag, 44, vbTab)
+            record &= "~" & GetField(itm.Tag, 45, vbTab)
+            record &= "~" & GetField(itm.Tag, 46, vbTab)
+            record &= "~" & CnvText(isEachUnit)
+            record &= "~" & CnvText(QtyIn)
+            record &= "~" & GetField(itm.Tag, 11, vbTab)
+            records &= "|" & record
         Next
 
         ' Drops the leading "|". An empty list writes an empty string, which replaces any earlier
         ' item backup.
-        If s.Length > 0 Then s = s.Remove(0, 1)
+        If records.Length > 0 Then records = records.Remove(0, 1)
 
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Valnefen\eDock", "RestoreItemList", s)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Valnefen\eDock", "RestoreItemList", records)
 
     End Sub
 

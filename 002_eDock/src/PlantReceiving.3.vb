@@ -18,7 +18,7 @@ Partial Module PlantReceiving
         Dim sGrade As String
         Dim sWtUOM As String
         Dim sBinNo As String
-        Dim mFuturesPrice As Decimal
+        Dim dItemNetWt As Decimal
         Dim sCustomerID As String
         Dim sLocation As String
         Dim sPONo As String
@@ -67,7 +67,7 @@ Partial Module PlantReceiving
             sGrade = GetField(sItem, 8, vbTab)
             sBinNo = ""
             sUOM = GetField(sItem, 7, vbTab)
-            mFuturesPrice = CDec(GetField(sItem, 5, vbTab))
+            dItemNetWt = CDec(GetField(sItem, 5, vbTab))
             sWtUOM = GetField(sItem, 6, vbTab)
             sPONo = GetField(sItem, 33, vbTab)
             sEquip = GetField(sItem, 15, vbTab)
@@ -87,7 +87,7 @@ Partial Module PlantReceiving
             ' Field 5 is shown below as the net weight, so the total adds both equipment
             ' adjustment weights to it. For example, 1,200 + 150 + 50 = 1,400. CInt rounds halves
             ' to the nearest even number.
-            iTotalWt = CInt(mFuturesPrice + CDec(iEquipAdjWt) + CDec(iEquip2AdjWt))
+            iTotalWt = CInt(dItemNetWt + CDec(iEquipAdjWt) + CDec(iEquip2AdjWt))
 
             sCustomerID = GetField(sItem, 2, vbTab)
             sLocation = GetField(sItem, 3, vbTab)
@@ -171,10 +171,10 @@ Partial Module PlantReceiving
             ' Other units show "12,345".
             If GSCALEWTUOM = "KG" Then
                 f.txtPRItemWt.Text = Format(iTotalWt, "##0")
-                f.txtPRItemNetWt.Text = Format(mFuturesPrice, "##0")
+                f.txtPRItemNetWt.Text = Format(dItemNetWt, "##0")
             Else
                 f.txtPRItemWt.Text = Format(iTotalWt, "#,##0")
-                f.txtPRItemNetWt.Text = Format(mFuturesPrice, "#,##0")
+                f.txtPRItemNetWt.Text = Format(dItemNetWt, "#,##0")
             End If
             f.txtPRItemAlloc.Text = ""
             ' This is the item's share of the ticket net as a percent, rounded to 4 places before
@@ -478,7 +478,7 @@ Partial Module PlantReceiving
     ''' </summary>
     Public Sub Item_BuildRcvList(ByVal f As frmMain)
 
-        Dim area As iListItem
+        Dim panelItem As iListItem
         Dim iHt As Integer
         Dim iCount As Integer
         Dim ItemCtl() As Control
@@ -501,25 +501,25 @@ Partial Module PlantReceiving
             f.PanelItemsPR.Controls.Clear()
             For Each lvwsub As Telerik.WinControls.UI.ListViewDataItem In f.lvwPRItems.Items
                 iCount += 1
-                area = New iListItem
-                area.col1 = lvwsub.SubItems(0).Trim
-                area.col2 = lvwsub.SubItems(1).Trim
+                panelItem = New iListItem
+                panelItem.col1 = lvwsub.SubItems(0).Trim
+                panelItem.col2 = lvwsub.SubItems(1).Trim
                 ' col3 shows the 1-based row number, while iIndex holds the 0-based position.
-                area.col3 = iCount
-                area.Label3.Size = New Size(37, 15)
-                area.Label3.Location = New Point(164, 13)
-                area.Name = "col" & iCount
-                area.Tag = lvwsub.Tag
-                area.iIndex = iCount - 1
-                area.iSelected = False
-                AddHandler area.iListItem_iClick, AddressOf iLstItem_ClickEvent
-                AddHandler area.iListItem_iHover, AddressOf iLstItem_HoverEvent
-                AddHandler area.iListItem_iMouseDown, AddressOf iLstItem_MouseDownEvent
-                AddHandler area.iListItem_iMouseMove, AddressOf iLstItem_MouseMoveEvent
+                panelItem.col3 = iCount
+                panelItem.Label3.Size = New Size(37, 15)
+                panelItem.Label3.Location = New Point(164, 13)
+                panelItem.Name = "col" & iCount
+                panelItem.Tag = lvwsub.Tag
+                panelItem.iIndex = iCount - 1
+                panelItem.iSelected = False
+                AddHandler panelItem.iListItem_iClick, AddressOf iLstItem_ClickEvent
+                AddHandler panelItem.iListItem_iHover, AddressOf iLstItem_HoverEvent
+                AddHandler panelItem.iListItem_iMouseDown, AddressOf iLstItem_MouseDownEvent
+                AddHandler panelItem.iListItem_iMouseMove, AddressOf iLstItem_MouseMoveEvent
                 ' Rows are stacked 61 pixels apart. For example, the third row sits at Top 122.
-                area.Top = iHt
+                panelItem.Top = iHt
                 ReDim Preserve ItemCtl(iCount - 1)
-                ItemCtl(iCount - 1) = DirectCast(area, Control)
+                ItemCtl(iCount - 1) = DirectCast(panelItem, Control)
                 iHt += 61
 
             Next lvwsub

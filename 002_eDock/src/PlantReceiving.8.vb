@@ -346,7 +346,7 @@ Partial Module PlantReceiving
             End If
 
 
-            Dim AdjUNomeType As String = dlg.AdjUnitType
+            Dim AdjUnitType As String = dlg.AdjUnitType
             Dim iItemCarTare As Double = dlg.UnitTare
             Dim iAdjNo As Integer = dlg.AdjUnits
             Dim iAdjNwt As Double = dlg.AdjWt
@@ -473,7 +473,7 @@ Partial Module PlantReceiving
                       & poNo & vbTab _
                       & IIf(uf1ChkBox, "1", "0") _
                       & vbTab & CStr(iAdjNo) _
-                      & vbTab & AdjUNomeType _
+                      & vbTab & AdjUnitType _
                       & vbTab & sAdjNm _
                       & vbTab & "" _
                       & vbTab & CStr(ILvSerial) _

@@ -82,7 +82,7 @@ Partial Module PublicFunctions
                 Dim hr As Integer
                 Dim min As String
                 Dim sec As String
-                Dim hr2dg As String
+                Dim hour12 As String
                 Dim GetAMPM As String
                 Dim AMPM As String
 
@@ -94,7 +94,7 @@ Partial Module PublicFunctions
                 sec = Second(Dt)
                 If CnvStgNum(sec) < 10 Then sec = "0" & sec
 
-                hr2dg = IIf(hr > 12, hr - 12, hr)
+                hour12 = IIf(hr > 12, hr - 12, hr)
                 ' The AM/PM marker comes from the text after the second colon, e.g. "05 PM" from
                 ' "1/5/2020 3:04:05 PM". Input with no seconds part gets no marker. A 24-hour
                 ' value such as "15:04:05" gets its marker from the hour.
@@ -108,7 +108,7 @@ Partial Module PublicFunctions
                 Else
                     AMPM = " " & IIf(hr >= 12, "PM", "AM")
                 End If
-                TimeDisplay = hr2dg & ":" & min & ":" & sec & AMPM
+                TimeDisplay = hour12 & ":" & min & ":" & sec & AMPM
             Else
                 TimeDisplay = Format(Dt, TimeFmt)
             End If

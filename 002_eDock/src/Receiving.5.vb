@@ -71,13 +71,13 @@ Partial Module Receiving
             Dim strUnitType As String = PublicFunctions.GetField(f.cboUnitType.SelectedValue, 1, vbTab).Trim
             Dim strUnitCode As String = PublicFunctions.GetField(f.cboUnitType.Text, 1, vbTab).Trim
 
-            Dim intUnits As String = f.txtUnits.Text
-            Dim iSpec As String = f.Spec
+            Dim strUnits As String = f.txtUnits.Text
+            Dim strSpec As String = f.Spec
 
             ' With clearSpec False, the current f.Spec is passed to FillSpec as its starting
             ' value.
             If clearSpec Then
-                iSpec = "" ' will get filled next
+                strSpec = "" ' will get filled next
             End If
 
 
@@ -87,51 +87,51 @@ Partial Module Receiving
             Dim decItemGrossWeight As Decimal = PublicFunctions.CnvStgNum(f.txtItemGross.Text)
             Dim strWhse As String
             Dim strComment As String
-            Dim strLet1 As String
-            Dim strLet2 As String
-            Dim strLet3 As String
-            Dim strLet4 As String
-            Dim strLet5 As String
+            Dim strInvClass As String
+            Dim strColor As String
+            Dim strCondition As String
+            Dim strFinish As String
+            Dim strMelt As String
 
             strWhse = f.txtWhseLoc.Text
 
 
-            ' Field 2 of the unit type decides which set of controls feeds the Let fields.
+            ' Field 2 of the unit type decides which set of controls feeds the spec fields.
             ' Sheet reads the Roll controls, and an unrecognised type falls back to the
-            ' Default set. Let5 always comes from cboPlasticsMelt.
+            ' Default set. strMelt always comes from cboPlasticsMelt.
             If PublicFunctions.GetField(f.cboUnitType.SelectedValue, 2, vbTab) = "Plastic" Then
                 strComment = f.txtComment.Text
-                strLet1 = f.cboInvClass.Text
-                strLet2 = f.cboColor.Text
-                strLet3 = f.cboLCondition.Text
-                strLet4 = f.cboFinish.Text
+                strInvClass = f.cboInvClass.Text
+                strColor = f.cboColor.Text
+                strCondition = f.cboLCondition.Text
+                strFinish = f.cboFinish.Text
             ElseIf PublicFunctions.GetField(f.cboUnitType.SelectedValue, 2, vbTab) = "Roll" Then
                 strComment = f.txtComment.Text
-                strLet1 = f.cboInvClassRoll.Text
-                strLet2 = f.cboColorRoll.Text
-                strLet3 = f.cboConditionRoll.Text
-                strLet4 = f.cboFinishRoll.Text
+                strInvClass = f.cboInvClassRoll.Text
+                strColor = f.cboColorRoll.Text
+                strCondition = f.cboConditionRoll.Text
+                strFinish = f.cboFinishRoll.Text
             ElseIf PublicFunctions.GetField(f.cboUnitType.SelectedValue, 2, vbTab) = "Default" Then
                 strComment = f.txtCommentDefault.Text
-                strLet1 = f.cboInvClassDefault.Text
-                strLet2 = f.cboColorDefault.Text
-                strLet3 = f.cboConditionDefault.Text
-                strLet4 = f.cboFinish.Text
+                strInvClass = f.cboInvClassDefault.Text
+                strColor = f.cboColorDefault.Text
+                strCondition = f.cboConditionDefault.Text
+                strFinish = f.cboFinish.Text
             ElseIf PublicFunctions.GetField(f.cboUnitType.SelectedValue, 2, vbTab) = "Sheet" Then
                 strComment = f.txtComment.Text
-                strLet1 = f.cboInvClassRoll.Text
-                strLet2 = f.cboColorRoll.Text
-                strLet3 = f.cboConditionRoll.Text
-                strLet4 = f.cboFinishRoll.Text
+                strInvClass = f.cboInvClassRoll.Text
+                strColor = f.cboColorRoll.Text
+                strCondition = f.cboConditionRoll.Text
+                strFinish = f.cboFinishRoll.Text
             Else
                 strComment = f.txtCommentDefault.Text
-                strLet1 = f.cboInvClassDefault.Text
-                strLet2 = f.cboColorDefault.Text
-                strLet3 = f.cboConditionDefault.Text
-                strLet4 = f.cboFinish.Text
+                strInvClass = f.cboInvClassDefault.Text
+                strColor = f.cboColorDefault.Text
+                strCondition = f.cboConditionDefault.Text
+                strFinish = f.cboFinish.Text
             End If
 
-            strLet5 = f.cboPlasticsMelt.Text
+            strMelt = f.cboPlasticsMelt.Text
 
             Dim strPONo As String = f.PONo
             Dim strPPO_ID As String = f.PPO_ID
@@ -165,17 +165,17 @@ Partial Module Receiving
                 strGrade1ID = PublicFunctions.GetField(f.cboGrade.Text, 2, "|").Trim
             End If
 
-            Dim intDetailType As String = PublicFunctions.GetField(f.cboUnitType.SelectedValue, 2, vbTab).Trim
+            Dim strUnitProperty As String = PublicFunctions.GetField(f.cboUnitType.SelectedValue, 2, vbTab).Trim
             ' FillSpec gets "Default" when the unit type has no second field.
-            If intDetailType = "" Then intDetailType = "Default"
+            If strUnitProperty = "" Then strUnitProperty = "Default"
 
             ' fetch the spec
-            iSpec = General.FillSpec(iSpec, intDetailType, False, f)
+            strSpec = General.FillSpec(strSpec, strUnitProperty, False, f)
 
             ' An empty price unit becomes "M" when GSCALEWTUOM is "K" and "S" otherwise.
             If (Trim(strPriceUOM) = "") Then strPriceUOM = IIf(GSCALEWTUOM = "K", "M", "S")
             ' For example, unit code "BL" with 3 units shows as "BL-3".
-            Dim sScaledItemUnits As String = strUnitCode & "-" & intUnits
+            Dim sScaledItemUnits As String = strUnitCode & "-" & strUnits
 
             ' add or edit tray in listbox
             If f.cmdItemSaveClose.Tag = "NEW" Then
@@ -186,7 +186,7 @@ Partial Module Receiving
                 itmx.SubItems.Add(strPalletSerial)
                 itmx.SubItems.Add(GradeName)
                 itmx.SubItems.Add(sScaledItemUnits)
-                itmx.SubItems.Add(iSpec)
+                itmx.SubItems.Add(strSpec)
                 ' Add roll no (if specified in session option)
                 If CBool(GUSEROLLNORECEIVING) Then
                     itmx.SubItems.Add(strRollNo)
@@ -207,7 +207,7 @@ Partial Module Receiving
                 itmx(0) = strPalletSerial
                 itmx(1) = GradeName
                 itmx(2) = sScaledItemUnits
-                itmx(3) = iSpec
+                itmx(3) = strSpec
                 ' Add roll no (if specified in session option)
                 If CBool(GUSEROLLNORECEIVING) Then
                     itmx(4) = strRollNo
@@ -234,15 +234,15 @@ Partial Module Receiving
 
             ' The Tag is a tab-separated record read by position elsewhere. Field 1 is the
             ' detail ID, 9 is net weight and 12 is the receiving adjustment, which
-            ' Item_AddBulk sums. Let fields go into 14-18 in the order 1, 3, 4, 2, 5. Fields
+            ' Item_AddBulk sums. Class, condition, finish, color and melt go into 14-18. Fields
             ' 8, 24 and 37-41 are empty here, and sheet size and its unit are 42 and 43.
             ' Adding or removing a field moves every later position.
             itmx.Tag = iDetDetailID & vbTab _
              & strPalletSerial & vbTab _
              & GradeID & vbTab _
              & strUnitType & vbTab _
-             & intUnits & vbTab _
-             & iSpec & vbTab _
+             & strUnits & vbTab _
+             & strSpec & vbTab _
              & strWhse & vbTab _
              & s & vbTab _
              & dblItemNetWeight & vbTab _
@@ -250,11 +250,11 @@ Partial Module Receiving
              & strComment & vbTab _
              & decReceivingAdjustment & vbTab _
              & decItemGrossWeight & vbTab _
-             & strLet1 & vbTab _
-             & strLet3 & vbTab _
-             & strLet4 & vbTab _
-             & strLet2 & vbTab _
-             & strLet5 & vbTab _
+             & strInvClass & vbTab _
+             & strCondition & vbTab _
+             & strFinish & vbTab _
+             & strColor & vbTab _
+             & strMelt & vbTab _
              & strPONo & vbTab _
              & strPPO_ID & vbTab _
              & strPrice & vbTab _
@@ -548,20 +548,20 @@ Item_Exit:
             Dim strPrice As String = F2.Price
             Dim strPriceUOM As String = F2.PriceUOM
 
-            Dim strLet1 As String = ""
-            Dim strLet2 As String = ""
-            Dim strLet3 As String = ""
-            Dim strLet4 As String = ""
-            Dim strLet5 As String = ""
+            Dim strSpec As String = ""
+            Dim strColor As String = ""
+            Dim strCondition As String = ""
+            Dim strFinish As String = ""
+            Dim strMelt As String = ""
             Dim strWhse As String = ""
             Dim strReserved As String = ""
             Dim strInvClass As String = ""
             Dim strRollNo As String = ""
 
-            strLet3 = F2.cboLCondition.Text
-            strLet4 = F2.cboFinish.Text
-            strLet2 = F2.cboColor.Text
-            strLet5 = F2.cboPlasticsMelt.Text
+            strCondition = F2.cboLCondition.Text
+            strFinish = F2.cboFinish.Text
+            strColor = F2.cboColor.Text
+            strMelt = F2.cboPlasticsMelt.Text
 
             ' create x trays and load in the listview
             Dim intTareTotal As Decimal = decReceivingAdjustment * intUnits
@@ -584,9 +584,9 @@ Item_Exit:
 
             End If
 
-            Dim intDetailType As String = PublicFunctions.GetField(F2.cboUnitType.SelectedValue, 2, vbTab).Trim
+            Dim strUnitProperty As String = PublicFunctions.GetField(F2.cboUnitType.SelectedValue, 2, vbTab).Trim
             F2.Dispose()
-            strLet1 = General.FillSpec(strLet1, intDetailType, False, strLet2, strLet3, strLet4, strLet5)
+            strSpec = General.FillSpec(strSpec, strUnitProperty, False, strColor, strCondition, strFinish, strMelt)
 
             If Trim(strPriceUOM) = "" Then strPriceUOM = IIf(GSCALEWTUOM = "K", "M", "S")
 
@@ -624,7 +624,7 @@ Item_Exit:
                 itmx.SubItems.Add(strItemNo)
                 itmx.SubItems.Add(strGrade1)
                 itmx.SubItems.Add(strTrayNo)
-                itmx.SubItems.Add(strLet1)
+                itmx.SubItems.Add(strSpec)
                 ' Add roll no (if specified in session option)
                 If CBool(GUSEROLLNORECEIVING) Then
                     itmx.SubItems.Add(strRollNo)
@@ -650,7 +650,7 @@ Item_Exit:
                & strGrade1ID & vbTab _
                & strUnitType & vbTab _
                & "1" & vbTab _
-               & strLet1 & vbTab _
+               & strSpec & vbTab _
                & strWhse & vbTab _
                & strReserved & vbTab _
                & decItemNetWeight & vbTab _
@@ -659,10 +659,10 @@ Item_Exit:
                & decReceivingAdjustment & vbTab _
                & decItemGrossWeight & vbTab _
                & strInvClass & vbTab _
-               & strLet3 & vbTab _
-               & strLet4 & vbTab _
-               & strLet2 & vbTab _
-               & strLet5 & vbTab _
+               & strCondition & vbTab _
+               & strFinish & vbTab _
+               & strColor & vbTab _
+               & strMelt & vbTab _
                & strPONo & vbTab _
                & strPPO_ID & vbTab _
                & strPrice & vbTab _

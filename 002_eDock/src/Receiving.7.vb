@@ -145,14 +145,14 @@ Partial Module Receiving
                 cn.Open()
                 da.Fill(ds, "Documents")
                 If ds.Tables("Documents").Rows.Count > 0 Then
-                    Dim You As DataRow = ds.Tables("Documents").Rows(0)
-                    Dim Oread() As Byte = You.Item("XMLTemplate")
+                    Dim templateRow As DataRow = ds.Tables("Documents").Rows(0)
+                    Dim templateBytes() As Byte = templateRow.Item("XMLTemplate")
                     ' UBound is the last index, not the length. A 2048-byte template gives 2047,
                     ' so FileSz + 1 writes all 2048 bytes.
-                    Dim FileSz As Long = UBound(Oread)
+                    Dim FileSz As Long = UBound(templateBytes)
 
                     Dim fs As New FileStream(sTmp, FileMode.OpenOrCreate, FileAccess.Write)
-                    fs.Write(Oread, 0, FileSz + 1)
+                    fs.Write(templateBytes, 0, FileSz + 1)
                     fs.Close()
                     fs = Nothing
                     xCmd = Nothing

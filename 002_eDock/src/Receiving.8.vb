@@ -295,7 +295,7 @@ Partial Module Receiving
             Dim PaperType As String = ""
             Dim Ticket As String
 
-            Dim SO3 As String = f.txtSupplier.Text.Trim
+            Dim Supplier As String = f.txtSupplier.Text.Trim
             Dim BOL As String = f.txtBOL.Text.Trim
             Dim PONo As String = f.PONo
             Dim Location As String = Trim(f.lblWarehouse.Text)
@@ -503,7 +503,7 @@ Partial Module Receiving
                 .Parameters.AddWithValue("@SHEETSIZEUOM", "")
                 .Parameters.AddWithValue("@UserID", GUSERID)
                 .Parameters.AddWithValue("@UserName", GUSERNM)
-                .Parameters.AddWithValue("@Supplier", SO3)
+                .Parameters.AddWithValue("@Supplier", Supplier)
                 .Parameters.AddWithValue("@BOL", BOL)
                 .Parameters.AddWithValue("@AvgBaleWt", 0)
                 .Parameters.AddWithValue("@Hold", sHoldFlag)

@@ -316,7 +316,7 @@ Module Shipping
     ''' </summary>
     Public Sub Save(ByVal f As frmMain, Optional ByVal LogComment As String = "")
 
-        Dim tnQR As SqlClient.SqlTransaction
+        Dim saveTrans As SqlClient.SqlTransaction
         Dim transBegan As Boolean = False
 
         Try
@@ -448,10 +448,10 @@ Module Shipping
 
             cn.Open()
 
-            ' From here every write uses tnQR, so the header, cleared lots, pick list, ship
+            ' From here every write uses saveTrans, so the header, cleared lots, pick list, ship
             ' locations and log entry commit or roll back together.
             transBegan = True
-            tnQR = cn.BeginTransaction()
+            saveTrans = cn.BeginTransaction()
 
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
@@ -467,7 +467,7 @@ Module Shipping
 
             End If
 
-            Using cmdMain As New SqlClient.SqlCommand("q_eDock_SaveShipment", cn, tnQR)
+            Using cmdMain As New SqlClient.SqlCommand("q_eDock_SaveShipment", cn, saveTrans)
                 cmdMain.CommandType = CommandType.StoredProcedure
                 cmdMain.Parameters.AddWithValue("@BuySellNo", f.ShipID)
                 cmdMain.Parameters.AddWithValue("@WarehouseStatus", f.cboShipStatus.Text)
@@ -499,7 +499,7 @@ Module Shipping
                 Dim iCount As Integer
                 For iCount = 0 To iItems
                     If Trim(ShipItemsToDelete(iCount)) <> "" Then
-                        Using cmdInv As New SqlClient.SqlCommand("UPDATE Inventory SET PackingSlipNo = '' WHERE LotNo = @LotNo", cn, tnQR)
+                        Using cmdInv As New SqlClient.SqlCommand("UPDATE Inventory SET PackingSlipNo = '' WHERE LotNo = @LotNo", cn, saveTrans)
                             cmdInv.Parameters.AddWithValue("@LotNo", ShipItemsToDelete(iCount))
                             cmdInv.ExecuteNonQuery()
                         End Using
@@ -515,7 +515,7 @@ Module Shipping
                 Dim sRepBin As String = GetField(li.Tag, 6, vbTab)
 
                 'Save pick list
-                Using cmdPick As New SqlClient.SqlCommand("q_eDock_SavePickList", cn, tnQR)
+                Using cmdPick As New SqlClient.SqlCommand("q_eDock_SavePickList", cn, saveTrans)
                     cmdPick.CommandType = CommandType.StoredProcedure
                     cmdPick.Parameters.AddWithValue("@LotNo", sLotNo)
                     cmdPick.Parameters.AddWithValue("@BuySellNo", Trim(f.ShipID))
@@ -524,7 +524,7 @@ Module Shipping
                 End Using
 
                 'Save Shipping Location
-                Using cmdShipLot As New SqlClient.SqlCommand("q_eDock_SaveShipLoc", cn, tnQR)
+                Using cmdShipLot As New SqlClient.SqlCommand("q_eDock_SaveShipLoc", cn, saveTrans)
                     cmdShipLot.CommandType = CommandType.StoredProcedure
 
                     cmdShipLot.Parameters.AddWithValue("@LotNo", sLotNo)
@@ -541,7 +541,7 @@ Module Shipping
             ' eDock. [L1, L2] Scanned."
             Dim sLogText As String = "Updated by eDock. " & LogComment
             'Log Event
-            Using cmdLog As New SqlClient.SqlCommand("LogEvent @UserID, @NTUserName, 'BUYSELL', @BuySellNo, 'UPDATE', @LogText, 'WORK', 0", cn, tnQR)
+            Using cmdLog As New SqlClient.SqlCommand("LogEvent @UserID, @NTUserName, 'BUYSELL', @BuySellNo, 'UPDATE', @LogText, 'WORK', 0", cn, saveTrans)
                 cmdLog.Parameters.AddWithValue("@UserID", If(GUSERID, ""))
                 cmdLog.Parameters.AddWithValue("@NTUserName", If(NTUSERNAME, ""))
                 cmdLog.Parameters.AddWithValue("@BuySellNo", If(f.ShipID, ""))
@@ -549,7 +549,7 @@ Module Shipping
                 cmdLog.ExecuteNonQuery()
             End Using
 
-            tnQR.Commit()
+            saveTrans.Commit()
             ' The list of removed lots is emptied once the save is committed, so the same lots
             ' are not cleared again on the next save.
             ReDim ShipItemsToDelete(0)
@@ -586,11 +586,11 @@ Module Shipping
 
         Catch ex As SqlClient.SqlException
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-            If transBegan Then tnQR.Rollback()
+            If transBegan Then saveTrans.Rollback()
             ErrorHandler("Shipping", "Save", ex.Message, 1, ex)
         Catch ex As Exception
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-            If transBegan Then tnQR.Rollback()
+            If transBegan Then saveTrans.Rollback()
             ErrorHandler("Shipping", "Save", ex.Message, 1, ex)
         End Try
     End Sub

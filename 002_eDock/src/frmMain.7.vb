@@ -34,7 +34,7 @@ Partial Public Class frmMain
     ''' The list raises this before the MouseUp of the same click, so the flag tells
     ''' lvwItems_MouseUp that the click only toggled a check box.
     ''' </summary>
-    Private Sub lvwItems_WOOOORK(ByVal sender As Object, ByVal e As ListViewItemEventArgs) Handles lvwItems.ItemCheckedChanged
+    Private Sub lvwItems_CheckBoxToggled(ByVal sender As Object, ByVal e As ListViewItemEventArgs) Handles lvwItems.ItemCheckedChanged
         IsBoxClick = True
     End Sub
 
