@@ -4,7 +4,7 @@ Imports Telerik.WinControls.UI
 Partial Module PlantReceiving
 
     Sub RestoreProperties(ByVal f As frmMain, Optional ByVal bShowPanel As Boolean = True, Optional ByVal UpdateAccount As Boolean = True)
-        Dim GRec As SqlDataReader
+        Dim periodReader As SqlDataReader
         Dim iLDI() As ListViewDataItem
         Dim bTransfer As Boolean
         Dim GrandTotalRcv As Double
@@ -75,7 +75,7 @@ Partial Module PlantReceiving
 
             If GDEFDEPT <> PRDEPT And GLOCKDEFDEPT = True Then
                 If GPESSLOCKING Then ReleaseLockRec(PRTICK)
-                If GRec IsNot Nothing Then GRec.Close()
+                If periodReader IsNot Nothing Then periodReader.Close()
                 cn.Close()
                 MsgBox("You do not have permission to view Receiving Tickets of other departments.", MsgBoxStyle.Exclamation, "Receiving")
                 NewTicket(f)
@@ -405,8 +405,8 @@ Partial Module PlantReceiving
             Dim sOpenPeriod As String = ""
             ' Only the first column of the first row is read. An empty result leaves ClosedPeriod
             ' False.
-            GRec = New SqlCommand("q_GetOpenPeriod", cn).ExecuteReader()
-            If GRec.Read() Then sOpenPeriod = (GRec.Item(0).ToString.Trim)
+            periodReader = New SqlCommand("q_GetOpenPeriod", cn).ExecuteReader()
+            If periodReader.Read() Then sOpenPeriod = (periodReader.Item(0).ToString.Trim)
             If sOpenPeriod <> "" Then
                 Dim dOpenPeriod As Date? = CDate(DateValue(sOpenPeriod))
                 Dim dOpenPeriodPlusOne As Date? = CDate(DateAdd("m", 1, dOpenPeriod))

@@ -177,7 +177,7 @@ Partial Module PlantReceiving
             Dim nEquip2AdjWt As Integer = CnvStgNum(f.txtPRItemEquipAdjWt2.Text)
             Dim sEquip2Name As String = GetField(f.cboPRItemEquip2.Text, 1, vbTab).Trim
 
-            Dim nWtUnit As String = f.WeightUOM
+            Dim sWtUnit As String = f.WeightUOM
 
             ' Grades that come from a PO may show "|"-separated text, and their key is the first
             ' tab field. Other grades use the whole selected value as the key.
@@ -259,9 +259,9 @@ Partial Module PlantReceiving
                     lvi.SubItems.Add(CpLocation.Trim)
                     lvi.SubItems.Add(sText.Trim)
                     If Declarations.GSCALEWTUOM = "KG" Then
-                        lvi.SubItems.Add(Format(nNetWt, "##0") & " " & CnvUOM_Name(nWtUnit))
+                        lvi.SubItems.Add(Format(nNetWt, "##0") & " " & CnvUOM_Name(sWtUnit))
                     Else
-                        lvi.SubItems.Add(Format(nNetWt, "#,##0") & " " & CnvUOM_Name(nWtUnit))
+                        lvi.SubItems.Add(Format(nNetWt, "#,##0") & " " & CnvUOM_Name(sWtUnit))
                     End If
                     If nUnit = 0 And UnitName.Trim = "" Then
                         lvi.SubItems.Add(" ")
@@ -275,9 +275,9 @@ Partial Module PlantReceiving
                 Else
                     lvi.SubItems.Add(sText.Trim)
                     If Declarations.GSCALEWTUOM = "KG" Then
-                        lvi.SubItems.Add(Format(nNetWt, "##0") & " " & CnvUOM_Name(nWtUnit))
+                        lvi.SubItems.Add(Format(nNetWt, "##0") & " " & CnvUOM_Name(sWtUnit))
                     Else
-                        lvi.SubItems.Add(Format(nNetWt, "#,##0") & " " & CnvUOM_Name(nWtUnit))
+                        lvi.SubItems.Add(Format(nNetWt, "#,##0") & " " & CnvUOM_Name(sWtUnit))
                     End If
                     If nUnit = 0 And UnitName.Trim = "" Then
                         lvi.SubItems.Add(" ")
@@ -299,7 +299,7 @@ Partial Module PlantReceiving
                           CpLocation & vbTab &
                           sKey & vbTab &
                           nNetWt & vbTab &
-                          nWtUnit & vbTab &
+                          sWtUnit & vbTab &
                           nUnit & vbTab &
                           Unit & vbTab &
                           nPrice & vbTab &
@@ -352,9 +352,9 @@ Partial Module PlantReceiving
                     lvi(1) = CpLocation.Trim
                     lvi(2) = sText.Trim
                     If Declarations.GSCALEWTUOM = "KG" Then
-                        lvi(3) = Format(nNetWt, "##0") & " " & CnvUOM_Name(nWtUnit)
+                        lvi(3) = Format(nNetWt, "##0") & " " & CnvUOM_Name(sWtUnit)
                     Else
-                        lvi(3) = Format(nNetWt, "#,##0") & " " & CnvUOM_Name(nWtUnit)
+                        lvi(3) = Format(nNetWt, "#,##0") & " " & CnvUOM_Name(sWtUnit)
                     End If
                     If nUnit = 0 And UnitName.Trim = "" Then
                         lvi(4) = " "
@@ -368,9 +368,9 @@ Partial Module PlantReceiving
                 Else
                     lvi(0) = sText.Trim
                     If Declarations.GSCALEWTUOM = "KG" Then
-                        lvi(1) = Format(nNetWt, "##0") & " " & CnvUOM_Name(nWtUnit)
+                        lvi(1) = Format(nNetWt, "##0") & " " & CnvUOM_Name(sWtUnit)
                     Else
-                        lvi(1) = Format(nNetWt, "#,##0") & " " & CnvUOM_Name(nWtUnit)
+                        lvi(1) = Format(nNetWt, "#,##0") & " " & CnvUOM_Name(sWtUnit)
                     End If
                     If nUnit = 0 And UnitName.Trim = "" Then
                         lvi(2) = " "
@@ -390,7 +390,7 @@ Partial Module PlantReceiving
                 lvi.Tag = ReplaceField(lvi.Tag, 3, CpLocation, vbTab)
                 lvi.Tag = ReplaceField(lvi.Tag, 4, sKey, vbTab)
                 lvi.Tag = ReplaceField(lvi.Tag, 5, CStr(nNetWt), vbTab)
-                lvi.Tag = ReplaceField(lvi.Tag, 6, nWtUnit, vbTab)
+                lvi.Tag = ReplaceField(lvi.Tag, 6, sWtUnit, vbTab)
                 lvi.Tag = ReplaceField(lvi.Tag, 7, CStr(nUnit), vbTab)
                 lvi.Tag = ReplaceField(lvi.Tag, 8, Unit, vbTab)
                 lvi.Tag = ReplaceField(lvi.Tag, 9, CStr(nPrice), vbTab)

@@ -169,12 +169,12 @@ Partial Module PlantReceiving
             Dim sqlUpdstr As String
             Dim udCmd As SqlClient.SqlCommand
             ' Deleted Item List
-            For Each sTmBS As String In f.PlantWksDeleteList
+            For Each sDeletedBuySellNo As String In f.PlantWksDeleteList
                 ' GL distribution rows are removed only for the IP client.
                 If Declarations.GISIP Then
                     sqlUpdstr = "DELETE FROM WksGLAcctDist WITH(ROWLOCK) WHERE BuySellNo = @BuySellNo"
                     udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
-                    udCmd.Parameters.AddWithValue("@BuySellNo", sTmBS)
+                    udCmd.Parameters.AddWithValue("@BuySellNo", sDeletedBuySellNo)
                     Dim iSdRows As Integer
                     iSdRows = udCmd.ExecuteNonQuery()
                 End If
@@ -182,33 +182,33 @@ Partial Module PlantReceiving
                 ' deleted.
                 sqlUpdstr = "UPDATE BuySell SET Approved = 0, invoiced = 0 WHERE BuySellNo = @BuySellNo"
                 udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
-                udCmd.Parameters.AddWithValue("@BuySellNo", sTmBS)
+                udCmd.Parameters.AddWithValue("@BuySellNo", sDeletedBuySellNo)
                 Dim iNuRows As Integer
                 iNuRows = udCmd.ExecuteNonQuery()
                 sqlUpdstr = "DELETE FROM BuySell WHERE BuySellNo = @BuySellNo"
                 udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
-                udCmd.Parameters.AddWithValue("@BuySellNo", sTmBS)
+                udCmd.Parameters.AddWithValue("@BuySellNo", sDeletedBuySellNo)
                 Dim iDsRows As Integer
                 iDsRows = udCmd.ExecuteNonQuery()
                 sqlUpdstr = "DELETE FROM WksDetailSoldAs WHERE BuySellNo = @BuySellNo"
                 udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
-                udCmd.Parameters.AddWithValue("@BuySellNo", sTmBS)
+                udCmd.Parameters.AddWithValue("@BuySellNo", sDeletedBuySellNo)
                 Dim iSaRows As Integer
                 iSaRows = udCmd.ExecuteNonQuery()
             Next
-            For Each sTmBN As String In f.PlantBinDeleteList
+            For Each sDeletedBinTicketNo As String In f.PlantBinDeleteList
                 sqlUpdstr = "EXEC q_BinTicket_Delete @BinTicketNo"
                 udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
-                udCmd.Parameters.AddWithValue("@BinTicketNo", sTmBN)
+                udCmd.Parameters.AddWithValue("@BinTicketNo", sDeletedBinTicketNo)
                 Dim iDsRows As Integer
                 iDsRows = udCmd.ExecuteNonQuery()
             Next
             ' Clear SoldAs
             If f.PlantWksDeleteList.Count > 0 Or f.HasSoldAsGrades Then
-                For Each sTmBS As String In f.PlantWksDeleteList
+                For Each sDeletedBuySellNo As String In f.PlantWksDeleteList
                     sqlUpdstr = "DELETE FROM WksDetailSoldAs WHERE BuySellNo = @BuySellNo"
                     udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
-                    udCmd.Parameters.AddWithValue("@BuySellNo", sTmBS)
+                    udCmd.Parameters.AddWithValue("@BuySellNo", sDeletedBuySellNo)
                     Dim iSdRows As Integer
                     iSdRows = udCmd.ExecuteNonQuery()
                 Next
@@ -252,7 +252,7 @@ Partial Module PlantReceiving
 
             Dim lDisp As Long
             Dim sBreak As String
-            Dim sngSingleStopBuySellno As String
+            Dim sSingleStopBuySellNo As String
             Dim lOldJobNo As Long = 0
             Dim sCRV_DR6 As String = ""
             Dim lCRV_DR6Count As Long = 0
@@ -261,24 +261,24 @@ Partial Module PlantReceiving
             'List Item Vars
             Dim sBuySellNo As String
             Dim sCurrency As String
-            Dim sItemAllocType As Integer
+            Dim iItemAllocType As Integer
             Dim sItemCpID As String
             Dim sItemLocation As String
             Dim dItemPrice As Double
             Dim sItemPriceUOM As String
             Dim dItemQty As Double
             Dim sItemUnitType As String
-            Dim sItemUnits As Integer
-            Dim sItemPOId As Double
+            Dim iItemUnits As Integer
+            Dim dItemPOId As Double
             Dim sItemBWGradeID As String
             Dim sItemBWGradeDesc As String
-            Dim sItemBWWt As Integer
-            Dim sItemTareWtAdj As Integer
+            Dim iItemBWWt As Integer
+            Dim iItemTareWtAdj As Integer
             Dim sItemGLAcctNo As String
-            Dim sItemDetailID As Integer
+            Dim iItemDetailID As Integer
             Dim sItemAdjDesc As String
             Dim sNotes1 As String
-            Dim sItemAdjUnits As Integer
+            Dim iItemAdjUnits As Integer
             Dim sItemAdjUnitType As String
             Dim sQty As String
             Dim sUnits As String
@@ -294,9 +294,9 @@ Partial Module PlantReceiving
             Dim sASG03 As String
             Dim dASGPrct03 As Double
             Dim varGradeString As String
-            Dim sTareWtAdj2 As Integer
-            Dim sAdjUnits2 As Integer
-            Dim sUnitTare2 As Integer
+            Dim iTareWtAdj2 As Integer
+            Dim iAdjUnits2 As Integer
+            Dim iUnitTare2 As Integer
             Dim sUnitType2 As String
 
             'Catches, standard vs calculated grades
@@ -314,7 +314,7 @@ Partial Module PlantReceiving
             ' Ticket types other than "M" and "1" keep the defaults 0 and Nothing for these
             ' values.
             If f.TicketType = "M" Then
-                sngSingleStopBuySellno = ""
+                sSingleStopBuySellNo = ""
                 lDisp = CnvStgNum(f.txtPRDispatchNo.Text)
                 sBreak = "Specific"
                 sPurchOrderNo = ""
@@ -322,7 +322,7 @@ Partial Module PlantReceiving
 
             ' Or Process Purchase
             If f.TicketType = "1" Then
-                sngSingleStopBuySellno = f.BuySellNo
+                sSingleStopBuySellNo = f.BuySellNo
                 lOldJobNo = CnvStgNum(f.txtPRDispatchNo.Text)
                 ' 05/28/09
                 lDisp = 0
@@ -386,7 +386,7 @@ Partial Module PlantReceiving
                 ' BuySellNo
                 sBuySellNo = PublicFunctions.GetField(sQty, 28, vbTab)
                 ' BuySell Type - Alloc
-                sItemAllocType = CInt(PublicFunctions.GetField(sQty, 12, vbTab))
+                iItemAllocType = CInt(PublicFunctions.GetField(sQty, 12, vbTab))
                 ' Purchase tickets use the header customer and location for every item. Other
                 ' ticket types take them from each item's own fields.
                 If f.TicketType = "1" Then
@@ -408,18 +408,18 @@ Partial Module PlantReceiving
                 ' Item PONumber
                 sUnits = PublicFunctions.GetField(sQty, 33, vbTab)
                 ' Item POID
-                sItemPOId = CnvStgNum(PublicFunctions.GetField(sQty, 15, vbTab))
+                dItemPOId = CnvStgNum(PublicFunctions.GetField(sQty, 15, vbTab))
                 ' Item Units
-                sItemUnits = CnvNum(PublicFunctions.GetField(sQty, 7, vbTab))
+                iItemUnits = CnvNum(PublicFunctions.GetField(sQty, 7, vbTab))
                 ' The unit count over all items is sent as @TotalUnitCnt.
-                lTotalUnitCnt += sItemUnits
+                lTotalUnitCnt += iItemUnits
                 ' Item UnitType
                 sItemUnitType = PublicFunctions.GetField(sQty, 8, vbTab)
                 ' Item UnitTare
-                sItemTareWtAdj = CnvNum(PublicFunctions.GetField(sQty, 14, vbTab))
+                iItemTareWtAdj = CnvNum(PublicFunctions.GetField(sQty, 14, vbTab))
                 sItemBWGradeID = PublicFunctions.GetField(sQty, 4, vbTab)
                 sItemBWGradeDesc = PublicFunctions.GetField(sQty, 13, vbTab)
-                sItemBWWt = CnvNum(PublicFunctions.GetField(sQty, 5, vbTab))
+                iItemBWWt = CnvNum(PublicFunctions.GetField(sQty, 5, vbTab))
                 AdjWt = CnvNum(PublicFunctions.GetField(sQty, 29, vbTab))
                 AdjPrice = CnvNumStg(PublicFunctions.GetField(sQty, 31, vbTab), 0)
                 CostAmt = CnvNumStg(PublicFunctions.GetField(sQty, 32, vbTab), 0)
@@ -428,21 +428,21 @@ Partial Module PlantReceiving
                 sItemGLAcctNo = PublicFunctions.GetBWVendor(sCpID)
                 sItemGLAcctNo = PublicFunctions.GetField(sItemGLAcctNo, 2, vbTab)
                 ' Item Detail ID
-                sItemDetailID = CnvNum(PublicFunctions.GetField(sQty, 34, vbTab))
+                iItemDetailID = CnvNum(PublicFunctions.GetField(sQty, 34, vbTab))
                 ' Item Adj Desc
                 sItemAdjDesc = PublicFunctions.GetField(sQty, 30, vbTab)
                 ' Item Adj Units
-                sItemAdjUnits = CnvNum(PublicFunctions.GetField(sQty, 35, vbTab))
+                iItemAdjUnits = CnvNum(PublicFunctions.GetField(sQty, 35, vbTab))
                 ' Item Adj Unit Type
                 sItemAdjUnitType = CnvText(PublicFunctions.GetField(sQty, 36, vbTab))
                 ' Item TareWtAdj2
-                sTareWtAdj2 = CnvStgNum(PublicFunctions.GetField(sQty, 39, vbTab))
+                iTareWtAdj2 = CnvStgNum(PublicFunctions.GetField(sQty, 39, vbTab))
                 ' Item AdjUnits2
-                sAdjUnits2 = CnvStgNum(PublicFunctions.GetField(sQty, 40, vbTab))
+                iAdjUnits2 = CnvStgNum(PublicFunctions.GetField(sQty, 40, vbTab))
                 ' Item AdjUnitType2
                 sUnitType2 = CnvText(PublicFunctions.GetField(sQty, 41, vbTab))
                 ' Item UnitTare2
-                sUnitTare2 = CnvStgNum(PublicFunctions.GetField(sQty, 43, vbTab))
+                iUnitTare2 = CnvStgNum(PublicFunctions.GetField(sQty, 43, vbTab))
                 ' Calculated GradeID
                 sCalcGradeID = PublicFunctions.GetField(sQty, 45, vbTab)
                 ' Calculated UnitType
@@ -485,7 +485,7 @@ Partial Module PlantReceiving
                     ' over weight 2000 gives 0.075, rounded to 5 decimals. The original per-each
                     ' price goes to @PerEachCnvPrice and @IsPerEachCnv is set to 1. A zero
                     ' weight gives NaN or infinity, which the next line stores as 0.
-                    dItemPrice = Math.Round(dItemQty / sItemBWWt, 5)
+                    dItemPrice = Math.Round(dItemQty / iItemBWWt, 5)
                     If Double.IsNaN(dItemPrice) OrElse Double.IsInfinity(dItemPrice) Then dItemPrice = 0
                     sItemPriceUOM = GSCALEWTUOM
                     isPerEach = 1
@@ -511,20 +511,20 @@ Partial Module PlantReceiving
                     ' SeqNo is the 1-based position of the item in the list view.
                     .Parameters.AddWithValue("@SeqNo", lItemCnt)
                     .Parameters.AddWithValue("@BuySellNo", sBuySellNo)
-                    .Parameters.AddWithValue("@ItemAllocType", sItemAllocType)
+                    .Parameters.AddWithValue("@ItemAllocType", iItemAllocType)
                     .Parameters.AddWithValue("@ItemCpID", sItemCpID)
                     .Parameters.AddWithValue("@ItemLocation", sItemLocation)
                     .Parameters.AddWithValue("@ItemPrice", dItemPrice)
                     .Parameters.AddWithValue("@ItemPriceUOM", sItemPriceUOM)
                     .Parameters.AddWithValue("@ItemAmount", dItemQty)
                     .Parameters.AddWithValue("@ItemPONumber", sUnits)
-                    .Parameters.AddWithValue("@ItemPOID", sItemPOId)
-                    .Parameters.AddWithValue("@ItemUnits", sItemUnits)
+                    .Parameters.AddWithValue("@ItemPOID", dItemPOId)
+                    .Parameters.AddWithValue("@ItemUnits", iItemUnits)
                     .Parameters.AddWithValue("@ItemUnitType", sItemUnitType)
-                    .Parameters.AddWithValue("@ItemUnitTare", sItemTareWtAdj)
+                    .Parameters.AddWithValue("@ItemUnitTare", iItemTareWtAdj)
                     .Parameters.AddWithValue("@ItemGradeID", sItemBWGradeID)
                     .Parameters.AddWithValue("@ItemGradeDesc", sItemBWGradeDesc)
-                    .Parameters.AddWithValue("@ItemWeight", sItemBWWt)
+                    .Parameters.AddWithValue("@ItemWeight", iItemBWWt)
                     .Parameters.AddWithValue("@ItemTareWtAdj", AdjWt)
                     .Parameters.AddWithValue("@ItemTareWtAdjPrice", AdjPrice)
                     .Parameters.AddWithValue("@ItemTareWtAdjPriceUOM", "")
@@ -533,10 +533,10 @@ Partial Module PlantReceiving
                     ' @ItemDetailID is always sent as 0. The value read from field 34 goes to
                     ' @UseAvgBaleWt instead.
                     .Parameters.AddWithValue("@ItemDetailID", 0)
-                    .Parameters.AddWithValue("@UseAvgBaleWt", sItemDetailID)
+                    .Parameters.AddWithValue("@UseAvgBaleWt", iItemDetailID)
                     .Parameters.AddWithValue("@ItemAdjDescription", sItemAdjDesc)
                     .Parameters.AddWithValue("@AdjNotes", sNotes1)
-                    .Parameters.AddWithValue("@ItemAdjUnits", sItemAdjUnits)
+                    .Parameters.AddWithValue("@ItemAdjUnits", iItemAdjUnits)
                     .Parameters.AddWithValue("@ItemAdjUnitType", sItemAdjUnitType)
                     .Parameters.AddWithValue("@ItemCRVPrice", 0)
                     .Parameters.AddWithValue("@ItemCRVPriceUOM", "")
@@ -556,9 +556,9 @@ Partial Module PlantReceiving
                     .Parameters.AddWithValue("@SoldAsGradePrct02", dASGPrct02)
                     .Parameters.AddWithValue("@SoldAsGrade03", sASG03)
                     .Parameters.AddWithValue("@SoldAsGradePrct03", dASGPrct03)
-                    .Parameters.AddWithValue("@ItemTareWtAdj2", sTareWtAdj2)
-                    .Parameters.AddWithValue("@ItemUnitTare2", sUnitTare2)
-                    .Parameters.AddWithValue("@ItemAdjUnits2", sAdjUnits2)
+                    .Parameters.AddWithValue("@ItemTareWtAdj2", iTareWtAdj2)
+                    .Parameters.AddWithValue("@ItemUnitTare2", iUnitTare2)
+                    .Parameters.AddWithValue("@ItemAdjUnits2", iAdjUnits2)
                     .Parameters.AddWithValue("@ItemAdjUnitType2", sUnitType2)
                     .Parameters.AddWithValue("@ItemCalcGradeID", sCalcGradeID)
                     .Parameters.AddWithValue("@ItemCalcUnitType", sCalcUnitType)
@@ -617,7 +617,7 @@ Partial Module PlantReceiving
                 ' CRV
                 .Parameters.AddWithValue("@CRV_DR6", sCRV_DR6)
                 .Parameters.AddWithValue("@CRV_DR6Count", lCRV_DR6Count)
-                .Parameters.AddWithValue("@SingleStopBuySellno", sngSingleStopBuySellno)
+                .Parameters.AddWithValue("@SingleStopBuySellno", sSingleStopBuySellNo)
                 .Parameters.AddWithValue("@TranRecordCnt", lItemCnt)
                 ' The loaded paid and closed flags are passed so the procedure can check them
                 ' again inside the transaction.

@@ -58,11 +58,11 @@ Partial Module PlantReceiving
     Public Function CheckRoute(ByVal ScaleTicketNo As Double, ByVal Route As Double) As Double
         CheckRoute = 0
         Try
-            Dim e_CheckIfRouteIsUnlinked As System.Data.SqlClient.SqlCommand
+            Dim checkRouteCmd As System.Data.SqlClient.SqlCommand
             Dim prmAssigned_ScaleTicketNo As System.Data.SqlClient.SqlParameter
             Dim RtnValue As Double = 0
-            e_CheckIfRouteIsUnlinked = New System.Data.SqlClient.SqlCommand("q_CheckIfRouteIsUnlinked", cn)
-            With e_CheckIfRouteIsUnlinked
+            checkRouteCmd = New System.Data.SqlClient.SqlCommand("q_CheckIfRouteIsUnlinked", cn)
+            With checkRouteCmd
                 .CommandType = CommandType.StoredProcedure
                 .CommandTimeout = 0
                 .Parameters.AddWithValue("@ScaleTicketNo", ScaleTicketNo)
@@ -78,7 +78,7 @@ Partial Module PlantReceiving
                 .ExecuteNonQuery()
             End With
             RtnValue = CnvStgNum(prmAssigned_ScaleTicketNo.Value)
-            e_CheckIfRouteIsUnlinked = Nothing
+            checkRouteCmd = Nothing
             cn.Close()
             If RtnValue <> 0 Then CheckRoute = RtnValue
             Exit Function
@@ -101,25 +101,25 @@ Partial Module PlantReceiving
     Public Function CheckJob(ByVal ScaleTicketNo As Long, ByVal JobNo As Long) As Boolean
         CheckJob = True
         Try
-            Dim e_CheckIfJobIsUnlinked As System.Data.SqlClient.SqlCommand
+            Dim checkJobCmd As System.Data.SqlClient.SqlCommand
             Dim RtnValue As Long = 0
             Cursor.Current = Cursors.WaitCursor
-            e_CheckIfJobIsUnlinked = New System.Data.SqlClient.SqlCommand("q_CheckIfJobIsUnlinked", cn2)
-            e_CheckIfJobIsUnlinked.CommandType = CommandType.StoredProcedure
+            checkJobCmd = New System.Data.SqlClient.SqlCommand("q_CheckIfJobIsUnlinked", cn2)
+            checkJobCmd.CommandType = CommandType.StoredProcedure
             Dim prmAssigned_ScaleTicketNo As System.Data.SqlClient.SqlParameter
-            With e_CheckIfJobIsUnlinked
+            With checkJobCmd
                 .Parameters.AddWithValue("@ScaleTicketNo", ScaleTicketNo)
                 .Parameters.AddWithValue("@NewJobNo", JobNo)
 
                 prmAssigned_ScaleTicketNo = New System.Data.SqlClient.SqlParameter("@Assigned_ScaleTicketNo", 0)
                 prmAssigned_ScaleTicketNo.Direction = ParameterDirection.Output
                 prmAssigned_ScaleTicketNo.SqlDbType = SqlDbType.Int
-                e_CheckIfJobIsUnlinked.Parameters.Add(prmAssigned_ScaleTicketNo)
+                checkJobCmd.Parameters.Add(prmAssigned_ScaleTicketNo)
                 cn2.Open()
                 .ExecuteNonQuery()
             End With
             RtnValue = CLng(prmAssigned_ScaleTicketNo.Value)
-            e_CheckIfJobIsUnlinked = Nothing
+            checkJobCmd = Nothing
             cn2.Close()
             If RtnValue <> 0 Then CheckJob = False
             Exit Function

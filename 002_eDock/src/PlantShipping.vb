@@ -434,7 +434,7 @@ Module PlantShipping
             f.cmdPSItemNew.Visible = True
 
             Dim strGradeID, strUnitType, strItemDetail, strUnits, strUOM, strSPO_ID As String
-            Dim strPrice As Decimal
+            Dim decGrossWt As Decimal
             Dim intEquipWt, intEquipAdjWt, intNetWt As Integer
             Dim strInvDesc, strPONo, strGradeName As String
 
@@ -446,8 +446,8 @@ Module PlantShipping
             strUnitType = GetField(str1, 2, vbTab)
             strItemDetail = ""
             strUnits = GetField(str1, 3, vbTab)
-            ' Despite its name, this is Tag field 5, the gross weight, not a price.
-            strPrice = CDec(GetField(str1, 5, vbTab))
+            ' This is Tag field 5, the gross weight.
+            decGrossWt = CDec(GetField(str1, 5, vbTab))
             strUOM = GSCALEWTUOM
             strSPO_ID = GetField(str1, 11, vbTab)
 
@@ -464,7 +464,7 @@ Module PlantShipping
             End If
 
             ' Net = gross minus total tare (field 8). For example, 2,000 − 200 = 1,800.
-            intNetWt = CInt(strPrice - intEquipWt)
+            intNetWt = CInt(decGrossWt - intEquipWt)
 
             f.chkPSItemAdjust.Checked = False
             ' The adjustment box is ticked whenever the row carries a total tare.
@@ -515,7 +515,7 @@ Module PlantShipping
             f.txtPSItemUOM.Text = GSCALEWTUOM
 
             If GSCALEWTUOM = "KG" Then
-                f.txtPSItemWt.Text = Format(strPrice, "##0")
+                f.txtPSItemWt.Text = Format(decGrossWt, "##0")
                 f.txtPSItemNetWt.Text = Format(intNetWt, "##0")
                 f.txtPSItemAltName.Text = strInvDesc
                 ' The first tare box shows the per-unit tare (field 7), and the adjusted box shows
@@ -524,13 +524,13 @@ Module PlantShipping
                 f.txtPSItemEquipWt.Text = Format(intEquipAdjWt, "##0")
                 f.txtPSItemEquipAdjWt.Text = Format(intEquipWt, "##0")
             ElseIf GSCALEWTUOM = "MT" Then
-                f.txtPSItemWt.Text = Format(strPrice, "##0.000")
+                f.txtPSItemWt.Text = Format(decGrossWt, "##0.000")
                 f.txtPSItemNetWt.Text = Format(intNetWt, "##0.000")
                 f.txtPSItemAltName.Text = strInvDesc
                 f.txtPSItemEquipWt.Text = Format(intEquipAdjWt, "##0.000")
                 f.txtPSItemEquipAdjWt.Text = Format(intEquipWt, "##0.000")
             Else
-                f.txtPSItemWt.Text = Format(strPrice, "#,##0")
+                f.txtPSItemWt.Text = Format(decGrossWt, "#,##0")
                 f.txtPSItemNetWt.Text = Format(intNetWt, "#,##0")
                 f.txtPSItemAltName.Text = strInvDesc
                 f.txtPSItemEquipWt.Text = Format(intEquipAdjWt, "#,##0")
@@ -735,10 +735,10 @@ Module PlantShipping
 
     Public Sub Item_BuildShipList(ByVal f As frmMain)
         Try
-            Dim icnta, ictlcnt As Integer
-            Dim citmns() As Control
-            icnta = 0
-            ictlcnt = 0
+            Dim iNextTop, iItemCount As Integer
+            Dim itemControls() As Control
+            iNextTop = 0
+            iItemCount = 0
 
             f.lblPSItemOrder.Text = f.lblPSOrder.Text
             f.lblPSItemTotalWtText.Text = "Total Wt (" & IIf(GSCALEWTUOM = "KG", "KG", "LBS") & ")"
@@ -751,14 +751,14 @@ Module PlantShipping
             f.PanelItemsPS.Controls.Clear()
 
             For Each itmx As Telerik.WinControls.UI.ListViewDataItem In f.lvwPSItems.Items
-                ictlcnt += 1
+                iItemCount += 1
                 Dim iLstItem1 As New iListItem
                 iLstItem1.col1 = CStr(itmx.SubItems(0).Trim)
                 iLstItem1.col2 = itmx.SubItems(1).Trim
-                iLstItem1.col3 = CStr(ictlcnt)
-                iLstItem1.Name = "col" & CStr(ictlcnt)
+                iLstItem1.col3 = CStr(iItemCount)
+                iLstItem1.Name = "col" & CStr(iItemCount)
                 iLstItem1.Tag = itmx.Tag
-                iLstItem1.iIndex = ictlcnt - 1
+                iLstItem1.iIndex = iItemCount - 1
 
                 AddHandler iLstItem1.iListItem_iClick, AddressOf iLstItem_ClickEvent
                 AddHandler iLstItem1.iListItem_iHover, AddressOf iLstItem_HoverEvent
@@ -767,18 +767,18 @@ Module PlantShipping
 
                 ' Each control sits 61 pixels below the previous one, and iIndex keeps its
                 ' position in lvwPSItems.
-                iLstItem1.Top = icnta
-                ReDim Preserve citmns(ictlcnt - 1)
-                citmns(ictlcnt - 1) = iLstItem1
-                icnta = icnta + 61
+                iLstItem1.Top = iNextTop
+                ReDim Preserve itemControls(iItemCount - 1)
+                itemControls(iItemCount - 1) = iLstItem1
+                iNextTop = iNextTop + 61
 
 
             Next
 
             ' The array is never allocated when the list is empty.
-            If Not citmns Is Nothing Then
-                If citmns.Length > 0 Then
-                    f.PanelItemsPS.Controls.AddRange(citmns)
+            If Not itemControls Is Nothing Then
+                If itemControls.Length > 0 Then
+                    f.PanelItemsPS.Controls.AddRange(itemControls)
                 End If
             End If
 
@@ -795,19 +795,19 @@ Module PlantShipping
             f.lblPSItemTotalWtVal.Text = IIf(InStr(f.lblPSTotalNetWt.Text, " ") > 0, GetField(f.lblPSTotalNetWt.Text, 1, " "), "")
 
             Dim iLstItem1 As iListItem
-            Dim iaddnew As Boolean = True
+            Dim bAddNew As Boolean = True
 
             ' The selected panel control is updated in place; otherwise a new control is added at
             ' the bottom.
             For Each ctlx As iListItem In f.PanelItemsPS.Controls
                 If ctlx.iSelected = True Then
                     iLstItem1 = ctlx
-                    iaddnew = False
+                    bAddNew = False
                     Exit For
                 End If
             Next
 
-            If iaddnew = True Then
+            If bAddNew = True Then
                 iLstItem1 = New iListItem
                 AddHandler iLstItem1.iListItem_iClick, AddressOf iLstItem_ClickEvent
                 AddHandler iLstItem1.iListItem_iHover, AddressOf iLstItem_HoverEvent
@@ -821,7 +821,7 @@ Module PlantShipping
 
             iLstItem1.col1 = CStr(itmx(0).Trim)
             iLstItem1.col2 = itmx(1).Trim
-            If iaddnew = True Then
+            If bAddNew = True Then
                 iLstItem1.col3 = CStr(icnt)
             End If
             iLstItem1.Name = "col" & CStr(icnt)
@@ -1217,17 +1217,17 @@ clearhere:
             If GPRINTDIRECTTOPRINTER = False Then
                 oFrmDocViewer.Show()
             Else
-                Dim prSet1 As New Printing.PrinterSettings
-                Dim prPreview As New C1PrintManager
+                Dim printSettings As New Printing.PrinterSettings
+                Dim printManager As New C1PrintManager
 
-                prSet1.PrinterName = GSTPRINTER
+                printSettings.PrinterName = GSTPRINTER
 
                 ' Direct printing uses the station printer and the label copy count; otherwise the
                 ' viewer is shown.
-                prSet1.Copies = GLABELCOPIES
+                printSettings.Copies = GLABELCOPIES
 
-                prPreview.Document = oFrmDocViewer.C1PrintPreviewControl1.Document
-                prPreview.Print(prSet1)
+                printManager.Document = oFrmDocViewer.C1PrintPreviewControl1.Document
+                printManager.Print(printSettings)
                 oFrmDocViewer = Nothing
             End If
 
@@ -1693,12 +1693,12 @@ clearhere:
                 Dim RemItem As Integer = New SqlClient.SqlCommand(strSQL, cn, sqlTrans).ExecuteNonQuery
                 If GISIP = True Then
                     strSQL = "DELETE FROM WksGLAcctDist WITH(ROWLOCK) WHERE WksDetailID = '" & DetailIDl & "'"
-                    Dim DelStp1 As New SqlClient.SqlCommand(strSQL, cn, sqlTrans)
-                    Dim Stp1 As Integer = DelStp1.ExecuteNonQuery
+                    Dim deleteGLDistCmd As New SqlClient.SqlCommand(strSQL, cn, sqlTrans)
+                    Dim Stp1 As Integer = deleteGLDistCmd.ExecuteNonQuery
 
-                    Dim newStp1 As New SqlClient.SqlCommand("EXEC IP_AssignGLAcctDist @BuySellNo, '', '', ''", cn, sqlTrans)
-                    newStp1.Parameters.AddWithValue("@BuySellNo", BuySellNo)
-                    Dim Stp2 As Integer = newStp1.ExecuteNonQuery
+                    Dim assignGLDistCmd As New SqlClient.SqlCommand("EXEC IP_AssignGLAcctDist @BuySellNo, '', '', ''", cn, sqlTrans)
+                    assignGLDistCmd.Parameters.AddWithValue("@BuySellNo", BuySellNo)
+                    Dim Stp2 As Integer = assignGLDistCmd.ExecuteNonQuery
 
                 End If
             Next
@@ -1873,9 +1873,9 @@ clearhere:
 
                         If GISIP = True Then
                             'assign shipment
-                            Dim newStp1Cur As New SqlClient.SqlCommand("EXEC IP_AssignGLAcctDist @BuySellNo, '', '', ''", cn, sqlTrans)
-                            newStp1Cur.Parameters.AddWithValue("@BuySellNo", BuySellNo)
-                            Dim Stp1Cur As Integer = newStp1Cur.ExecuteNonQuery
+                            Dim assignGLDistCmd As New SqlClient.SqlCommand("EXEC IP_AssignGLAcctDist @BuySellNo, '', '', ''", cn, sqlTrans)
+                            assignGLDistCmd.Parameters.AddWithValue("@BuySellNo", BuySellNo)
+                            Dim Stp1Cur As Integer = assignGLDistCmd.ExecuteNonQuery
                         End If
                     Else
                         Dim Rcv_BasisWt As String
