@@ -21,12 +21,12 @@ Module FormCollectionClass
 
         Public Sub Remove(ByVal f As System.Windows.Forms.Form)
 
-            Dim e As Integer
+            Dim i As Integer
             ' c.Count is read once at loop start. Continuing after a removal would index past the
             ' end, so the loop exits after removing the first match. An absent form is ignored.
-            For e = 1 To c.Count
-                If f Is c.Item(e) Then
-                    c.Remove(e)
+            For i = 1 To c.Count
+                If f Is c.Item(i) Then
+                    c.Remove(i)
                     Exit For
                 End If
             Next

@@ -142,12 +142,12 @@ Partial Module General
 
                     ' The constructor connects at once, before ReceiveTimeout and SendTimeout are
                     ' set, so the 5000 ms limits do not cover the connect.
-                    Using tcpj As TcpClient = New TcpClient(IPAddress, CInt(Port))
-                    tcpj.ReceiveTimeout = 5000
-                    tcpj.SendTimeout = 5000
+                    Using Client As TcpClient = New TcpClient(IPAddress, CInt(Port))
+                    Client.ReceiveTimeout = 5000
+                    Client.SendTimeout = 5000
                     Dim byteSend As Byte() = New [Byte](255) {}
 
-                    Dim ns As NetworkStream = tcpj.GetStream()
+                    Dim ns As NetworkStream = Client.GetStream()
                     byteSend = New [Byte](1023) {}
 
                     Threading.Thread.Sleep(500)
@@ -159,7 +159,7 @@ Partial Module General
                     Buffer = System.Text.Encoding.ASCII.GetString(byteSend, 0, SLen)
                     ' Close everything.
                     ns.Close()
-                    tcpj.Close()
+                    Client.Close()
                     End Using
 
                 Catch e As ArgumentNullException
@@ -347,53 +347,53 @@ Partial Module General
             Buffer = Buffer.Replace(Chr(254), "<254CHR>")
             Buffer = Buffer.Replace(Chr(255), "<255CHR>")
 
-            Dim sStart As Integer
+            Dim StartPos As Integer
 
-            Dim q1 As Integer
+            Dim StartLen As Integer
 
-            Dim q2 As Integer
+            Dim EndPos As Integer
             Dim Delimiter2 As String
 
 
             Delimiter2 = Delimiter
-            q1 = Delimiter2.Length
+            StartLen = Delimiter2.Length
 
             ' InStr is 1-based and returns 0 on no match. Only the first start match is used, so
             ' when the buffer holds several frames the value comes from the earliest one, not the
             ' latest.
-            sStart = InStr(Buffer, Delimiter2, CompareMethod.Binary)
-            ' Example: Buffer "<2STX>12.50<13CR>", start "<2STX>" (q1 = 6), end "<13CR>". Then
-            ' sStart = 1, the end search starts at 7 and finds q2 = 12, so q3 = 5 and Mid returns
-            ' "12.50". With no start match sStart is 0 and the end search starts at position q1.
-            q2 = InStr(sStart + q1, Buffer, IIf(EndChar <> "", EndChar, Delimiter2), CompareMethod.Binary)
+            StartPos = InStr(Buffer, Delimiter2, CompareMethod.Binary)
+            ' Example: Buffer "<2STX>12.50<13CR>", start "<2STX>" (StartLen = 6), end "<13CR>". Then
+            ' StartPos = 1, the end search starts at 7 and finds EndPos = 12, so ValueLen = 5 and Mid returns
+            ' "12.50". With no start match StartPos is 0 and the end search starts at position StartLen.
+            EndPos = InStr(StartPos + StartLen, Buffer, IIf(EndChar <> "", EndChar, Delimiter2), CompareMethod.Binary)
 
 
-            Dim q3 As Integer
+            Dim ValueLen As Integer
 
-            ' q3 is the length of the text between the two delimiters. It is negative when no end
-            ' follows the start (q2 = 0) and zero when the end comes straight after it.
-            q3 = q2 - (sStart + q1)
+            ' ValueLen is the length of the text between the two delimiters. It is negative when no end
+            ' follows the start (EndPos = 0) and zero when the end comes straight after it.
+            ValueLen = EndPos - (StartPos + StartLen)
 
 
-            If q3 <= 0 Then
+            If ValueLen <= 0 Then
                 MsgBox("Unable to read scale weight Error(a). Buffer='" & Buffer & "'", MsgBoxStyle.Information)
                 Cursor.Current = Cursors.Default
                 Exit Function
             End If
 
             ' Rejects a start match that falls on or next to the last character of the buffer.
-            If sStart + 1 >= Len(Buffer) Then
+            If StartPos + 1 >= Len(Buffer) Then
                 MsgBox("Unable to read scale weight. Error(b) Buffer='" & Buffer & "'", MsgBoxStyle.Information)
                 Cursor.Current = Cursors.Default
                 Exit Function
             End If
 
-            Dim str1 As String = Mid$(Buffer, sStart + q1, q3)
+            Dim str1 As String = Mid$(Buffer, StartPos + StartLen, ValueLen)
 
-            ' This is reached with sStart = 0 only when an end match was found, and q3 > 0 makes
+            ' This is reached with StartPos = 0 only when an end match was found, and ValueLen > 0 makes
             ' str1 non-empty. A missing start delimiter is therefore reported here rather than
-            ' returning text taken from position q1.
-            If sStart = 0 Then
+            ' returning text taken from position StartLen.
+            If StartPos = 0 Then
                 If str1 <> "" Then
                     MsgBox("Unable to find delimiter '" & Delimiter2 & "' to read weight from scale.Buffer='" & Buffer & "'", MsgBoxStyle.Information)
                     Cursor.Current = Cursors.Default

@@ -451,7 +451,7 @@ exitfunction:
 
     End Sub
 
-    Public Sub GetTicketImages(ByVal TicketNo As Integer, ByRef iList As String(,))
+    Public Sub GetTicketImages(ByVal TicketNo As Integer, ByRef ImageFiles As String(,))
         Dim cmdD As SqlClient.SqlCommand
         Dim dr As SqlClient.SqlDataReader
         Dim counter As Integer
@@ -494,15 +494,15 @@ exitfunction:
                         If FileExists(filePath) Then
                             If fileExt.ToUpper <> "PDF" And fileExt.ToUpper <> "MSG" And fileExt.ToUpper <> "JPG" And fileExt.ToUpper <> "JPEG" And fileExt.ToUpper <> "GIF" And fileExt.ToUpper <> "PNG" And fileExt.ToUpper <> "TIF" And fileExt.ToUpper <> "TIFF" Then
                                 ' Files outside the viewer's list prompt first. Answering No stops
-                                ' the whole loop, and entries already added stay in iList.
+                                ' the whole loop, and entries already added stay in ImageFiles.
                                 If MsgBox(fileName & " has been opened and the form has not been saved.  Any changes will be lost.  Do you wish to continue?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.No Then dr.Close() : cn.Close() : Exit Sub
                             End If
                             ' ReDim Preserve may only resize the last dimension, so the file count
-                            ' runs along the second index: iList(0, n) holds the temp path and
-                            ' iList(1, n) the document's first column.
-                            ReDim Preserve iList(1, counter)
-                            iList(0, counter) = filePath
-                            iList(1, counter) = CnvText(dr(0))
+                            ' runs along the second index: ImageFiles(0, n) holds the temp path and
+                            ' ImageFiles(1, n) the document's first column.
+                            ReDim Preserve ImageFiles(1, counter)
+                            ImageFiles(0, counter) = filePath
+                            ImageFiles(1, counter) = CnvText(dr(0))
                             counter += 1
                         End If
                     Loop

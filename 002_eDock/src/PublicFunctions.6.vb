@@ -109,7 +109,7 @@ Partial Module PublicFunctions
     ''' </summary>
     Public Function GetUnitTypeAdj(ByVal TypeID As String) As Double
         GetUnitTypeAdj = 0
-        On Error GoTo GetUnitrTypeAdjError
+        On Error GoTo GetUnitTypeAdjError
         Dim sql As String = "SELECT tarewt FROM unittype WITH (NOLOCK) where TypeID = @TypeID "
         cn.Open()
         Dim cmd As New SqlCommand(sql, cn)
@@ -123,7 +123,7 @@ Partial Module PublicFunctions
         GetUnitTypeAdj = CnvNum(dr.Item(0))
         cn.Close()
         Exit Function
-GetUnitrTypeAdjError:
+GetUnitTypeAdjError:
         dr = Nothing
         ErrorHandler("LocalFunctions", "GetUnitTypeAdj", Err.Description, Err.Number)
     End Function
@@ -149,7 +149,7 @@ GetUnitrTypeAdjError:
     ''' </summary>
     Public Function GetUnitTypeTareWt(ByVal TypeID As String) As Double
         GetUnitTypeTareWt = 0
-        On Error GoTo GetUnitrTypeAdjError
+        On Error GoTo GetUnitTypeTareWtError
         Dim sql As String
         sql = "SELECT TareWt FROM UnitTypeWarehouse WITH (NOLOCK) INNER JOIN CounterParty ON UnitTypeWarehouse.WarehouseID = CounterParty.CpID "
         sql = sql & " WHERE TypeID = @TypeID AND CompanyNm = @CompanyNm"
@@ -166,7 +166,7 @@ GetUnitrTypeAdjError:
         cn.Close()
         Exit Function
 
-GetUnitrTypeAdjError:
+GetUnitTypeTareWtError:
         dr = Nothing
         ErrorHandler("LocalFunctions", "GetUnitTypeTareWt", Err.Description, Err.Number)
     End Function

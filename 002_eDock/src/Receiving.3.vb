@@ -134,7 +134,7 @@ Partial Module Receiving
         '   Selecting AddRcv to Create A New Item
         '   From KeyDown - CtrlUp Or CtrlDown
 
-        Dim ItmID As String
+        Dim ItemTag As String
         Dim DetailID As Long
         Dim Lot As String, Grade As String, PlantID As String, UnitTypeID As String
         Dim InvID As String, Units As String, Spec As String
@@ -157,7 +157,7 @@ Partial Module Receiving
 
 
             'Fill UI With Info For This Record
-            ItmID = CType(f.lvwItems.SelectedItems(0).Tag, String)
+            ItemTag = CType(f.lvwItems.SelectedItems(0).Tag, String)
 
             ' Background loads fill the editing controls but leave the save status, the panels,
             ' the receiving list and the tile selection untouched.
@@ -168,46 +168,46 @@ Partial Module Receiving
                 f.cmdRcvItemNew.Visible = True
             End If
 
-            DetailID = CType(GetField(ItmID, 1, vbTab), Integer) 'eppro or receiving id
-            Lot = GetField(ItmID, 2, vbTab) 'lot no
-            Grade = GetField(ItmID, 3, vbTab)
+            DetailID = CType(GetField(ItemTag, 1, vbTab), Integer) 'eppro or receiving id
+            Lot = GetField(ItemTag, 2, vbTab) 'lot no
+            Grade = GetField(ItemTag, 3, vbTab)
             PlantID = ""
-            UnitTypeID = GetField(ItmID, 4, vbTab)
+            UnitTypeID = GetField(ItemTag, 4, vbTab)
             InvID = ""
-            Units = GetField(ItmID, 5, vbTab)
-            Spec = GetField(ItmID, 6, vbTab)
-            WHSE = GetField(ItmID, 7, vbTab)
-            quarantine = GetField(ItmID, 8, vbTab)
+            Units = GetField(ItemTag, 5, vbTab)
+            Spec = GetField(ItemTag, 6, vbTab)
+            WHSE = GetField(ItemTag, 7, vbTab)
+            quarantine = GetField(ItemTag, 8, vbTab)
             ' Fields 9, 12 and 13 use CType, so a blank or non-numeric weight throws here and
             ' nothing below is loaded. The roll fields below go through CnvNum instead.
-            Qty = CType(GetField(ItmID, 9, vbTab), Decimal)
-            WeightUOM = GetField(ItmID, 10, vbTab)
-            Comment = GetField(ItmID, 11, vbTab)
-            WtAdj = CType(GetField(ItmID, 12, vbTab), Decimal)
-            ItemGross = CType(GetField(ItmID, 13, vbTab), Decimal)
-            InvClass = GetField(ItmID, 14, vbTab)
-            LotCondition = GetField(ItmID, 15, vbTab)
-            Finish = GetField(ItmID, 16, vbTab)
-            LotColor = GetField(ItmID, 17, vbTab)
-            Melt = GetField(ItmID, 18, vbTab)
-            PlantLot = GetField(ItmID, 19, vbTab)
-            PONo = GetField(ItmID, 20, vbTab) 'po no
-            Price = GetField(ItmID, 21, vbTab)
-            PriceUOM = GetField(ItmID, 22, vbTab)
-            RollNo = GetField(ItmID, 23, vbTab)
-            BasisWt = CnvNum(GetField(ItmID, 25, vbTab))
-            BasisWtUOM = GetField(ItmID, 26, vbTab)
-            Caliper = CnvNum(GetField(ItmID, 27, vbTab))
-            Diameter = CnvNum(GetField(ItmID, 28, vbTab))
-            DiameterUOM = GetField(ItmID, 29, vbTab)
-            RollWidth = CnvNum(GetField(ItmID, 30, vbTab))
-            RollWidthUOM = GetField(ItmID, 31, vbTab)
-            CoreSize = CnvNum(GetField(ItmID, 32, vbTab))
-            CoreSizeUOM = GetField(ItmID, 33, vbTab)
-            LinearLength = CnvNum(GetField(ItmID, 34, vbTab))
-            LinearLengthUOM = GetField(ItmID, 35, vbTab)
-            SheetSize = GetField(ItmID, 42, vbTab)
-            SheetSizeUOM = GetField(ItmID, 43, vbTab)
+            Qty = CType(GetField(ItemTag, 9, vbTab), Decimal)
+            WeightUOM = GetField(ItemTag, 10, vbTab)
+            Comment = GetField(ItemTag, 11, vbTab)
+            WtAdj = CType(GetField(ItemTag, 12, vbTab), Decimal)
+            ItemGross = CType(GetField(ItemTag, 13, vbTab), Decimal)
+            InvClass = GetField(ItemTag, 14, vbTab)
+            LotCondition = GetField(ItemTag, 15, vbTab)
+            Finish = GetField(ItemTag, 16, vbTab)
+            LotColor = GetField(ItemTag, 17, vbTab)
+            Melt = GetField(ItemTag, 18, vbTab)
+            PlantLot = GetField(ItemTag, 19, vbTab)
+            PONo = GetField(ItemTag, 20, vbTab) 'po no
+            Price = GetField(ItemTag, 21, vbTab)
+            PriceUOM = GetField(ItemTag, 22, vbTab)
+            RollNo = GetField(ItemTag, 23, vbTab)
+            BasisWt = CnvNum(GetField(ItemTag, 25, vbTab))
+            BasisWtUOM = GetField(ItemTag, 26, vbTab)
+            Caliper = CnvNum(GetField(ItemTag, 27, vbTab))
+            Diameter = CnvNum(GetField(ItemTag, 28, vbTab))
+            DiameterUOM = GetField(ItemTag, 29, vbTab)
+            RollWidth = CnvNum(GetField(ItemTag, 30, vbTab))
+            RollWidthUOM = GetField(ItemTag, 31, vbTab)
+            CoreSize = CnvNum(GetField(ItemTag, 32, vbTab))
+            CoreSizeUOM = GetField(ItemTag, 33, vbTab)
+            LinearLength = CnvNum(GetField(ItemTag, 34, vbTab))
+            LinearLengthUOM = GetField(ItemTag, 35, vbTab)
+            SheetSize = GetField(ItemTag, 42, vbTab)
+            SheetSizeUOM = GetField(ItemTag, 43, vbTab)
 
 
             ' An empty plant lot falls back to the order number on the form.

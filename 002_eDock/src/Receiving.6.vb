@@ -12,7 +12,7 @@ Partial Module Receiving
     Public Sub PrintBreakDown(f As frmMain)
 
         Dim sReportNm As String
-        Dim FormType As frmDocumentViewer
+        Dim Viewer As frmDocumentViewer
         Dim filepath As String
         Dim sConnectionString As String
         Dim cbCmd As SqlCommandBuilder
@@ -23,16 +23,16 @@ Partial Module Receiving
         Dim arrBytes() As Byte
         Dim numbytes As Long
         Dim fstr As FileStream
-        Dim ExploreBarcode As String
-        Dim lNo As String
+        Dim DocTitle As String
+        Dim sTicketNo As String
         Dim prod_desc As String
         Dim NetDbl, GrossDbl, TareDbl As Double
-        Dim Temp As String
+        Dim DocPrefix As String
         Dim Printed As Boolean
         Dim l_FormID As String
         Try
             Printed = False
-            lNo = f.ID
+            sTicketNo = f.ID
             TareDbl = 0
             GrossDbl = 0
             NetDbl = 0
@@ -46,15 +46,15 @@ Partial Module Receiving
             Cursor.Current = Cursors.WaitCursor
 
             l_FormID = "ERCVBRKDN"
-            ExploreBarcode = "Breakdown Sheet"
+            DocTitle = "Breakdown Sheet"
             prod_desc = "Breakdown Sheet"
-            Temp = "Receiving"
+            DocPrefix = "Receiving"
 
             Printed = False
 
             Dim PrintDt As DateTime = DateTime.Now
 
-            FormType = New frmDocumentViewer
+            Viewer = New frmDocumentViewer
 
             ' The temp file name is fixed per form ID. Any existing copy is deleted first, so the
             ' template is always rewritten from the database instead of reusing an earlier file.
@@ -95,39 +95,39 @@ Partial Module Receiving
             End If
 
             sReportNm = "EDOCK BREAKDOWN SHEET"
-            ' lNo is placed inside a SQL string literal, so its single quotes are doubled. For ID
+            ' sTicketNo is placed inside a SQL string literal, so its single quotes are doubled. For ID
             ' 12, gross 1500, tare 200 and net 1300, this gives
             ' eDock_Doc_BreakDownSheetMaster('12', 1500, 200, 1300).
             sSelectCmd = String.Format(System.Globalization.CultureInfo.InvariantCulture, "eDock_Doc_BreakDownSheetMaster('{0}', {1}, {2}, {3})", _
-                                       Replace(lNo, "'", "''"), GrossDbl, TareDbl, NetDbl)
+                                       Replace(sTicketNo, "'", "''"), GrossDbl, TareDbl, NetDbl)
 
-            FormType.C1Report1.Load(filepath, sReportNm)
+            Viewer.C1Report1.Load(filepath, sReportNm)
             ' The report opens its own connection, using a string derived from the application's
             ' connection.
             sConnectionString = SetRptConnection(cn.ConnectionString)
-            FormType.C1Report1.DataSource.ConnectionString = sConnectionString
-            FormType.C1Report1.DataSource.RecordSource = sSelectCmd
-            FormType.C1Report1.Layout.Orientation = C1.C1Report.OrientationEnum.Landscape
-            FormType.C1PrintPreviewControl1.NavigationPanelVisible = False
-            FormType.C1PrintPreviewControl1.Document = FormType.C1Report1
-            FormType.C1PrintPreviewControl1.PreviewPane.ZoomMode = C1.Win.C1Preview.ZoomModeEnum.PageWidth
-            FormType.C1PrintPreviewControl1.PreviewPane.ShowRulers = C1.Win.C1Preview.ShowRulersFlags.None
-            FormType.C1PrintPreviewControl1.Refresh()
+            Viewer.C1Report1.DataSource.ConnectionString = sConnectionString
+            Viewer.C1Report1.DataSource.RecordSource = sSelectCmd
+            Viewer.C1Report1.Layout.Orientation = C1.C1Report.OrientationEnum.Landscape
+            Viewer.C1PrintPreviewControl1.NavigationPanelVisible = False
+            Viewer.C1PrintPreviewControl1.Document = Viewer.C1Report1
+            Viewer.C1PrintPreviewControl1.PreviewPane.ZoomMode = C1.Win.C1Preview.ZoomModeEnum.PageWidth
+            Viewer.C1PrintPreviewControl1.PreviewPane.ShowRulers = C1.Win.C1Preview.ShowRulersFlags.None
+            Viewer.C1PrintPreviewControl1.Refresh()
             ' The report definition has already been loaded from the temp XML, so the file is no
             ' longer needed.
             Kill(filepath)
 
-            filepath = System.IO.Path.GetTempPath & Temp & "BreakdownSheet" & CnvStgNum(lNo) & ".pdf"
+            filepath = System.IO.Path.GetTempPath & DocPrefix & "BreakdownSheet" & CnvStgNum(sTicketNo) & ".pdf"
 
-            FormType.C1Report1.RenderToFile(filepath, C1.C1Report.FileFormatEnum.PDF)
+            Viewer.C1Report1.RenderToFile(filepath, C1.C1Report.FileFormatEnum.PDF)
             ' This runs before AttachDocument with the same title and description, so any earlier
             ' attachment under these names is handled before the new PDF is attached.
-            DeleteDocument(lNo, Temp & " BreakdownSheet", "eDock " & Temp & " BreakdownSheet")
-            AttachDocument(lNo, filepath, Temp & " BreakdownSheet", "eDock " & Temp & " BreakdownSheet")
+            DeleteDocument(sTicketNo, DocPrefix & " BreakdownSheet", "eDock " & DocPrefix & " BreakdownSheet")
+            AttachDocument(sTicketNo, filepath, DocPrefix & " BreakdownSheet", "eDock " & DocPrefix & " BreakdownSheet")
 
             ' The PDF is rendered and attached whether the sheet is previewed or printed directly.
             If Not GPRINTDIRECTTOPRINTER Then
-                FormType.Show()
+                Viewer.Show()
             Else
                 Dim printerSettings As New System.Drawing.Printing.PrinterSettings()
                 Dim m_objManager As New C1.C1Preview.C1PrintManager()
@@ -135,13 +135,13 @@ Partial Module Receiving
                 printerSettings.PrinterName = GSTPRINTER
                 ' The breakdown sheet uses the same copy count as labels.
                 printerSettings.Copies = GLABELCOPIES
-                m_objManager.Document = FormType.C1PrintPreviewControl1.Document
+                m_objManager.Document = Viewer.C1PrintPreviewControl1.Document
 
                 m_objManager.Print(printerSettings)
 
-                FormType.C1Report1.Dispose()
-                FormType.Dispose()
-                FormType = Nothing
+                Viewer.C1Report1.Dispose()
+                Viewer.Dispose()
+                Viewer = Nothing
             End If
 
             Cursor.Current = Cursors.Default
@@ -164,7 +164,7 @@ Partial Module Receiving
         Dim Printed As Boolean
         Dim td As Integer
         Dim DocID As Long
-        Dim FormType As frmDocumentViewer
+        Dim Viewer As frmDocumentViewer
         Dim da As SqlDataAdapter
         Dim LotNo As String
         Dim ReceiveDate As String
@@ -172,7 +172,7 @@ Partial Module Receiving
         Dim UOM As String
         Dim TareWt As String
         Dim typedesc As String
-        Dim Bgcolor As String
+        Dim ItemColor As String
         Dim lblComment As String
         Dim FinishedRollFields As String
         Dim rwFinishes As String
@@ -198,7 +198,7 @@ Partial Module Receiving
         Dim DocFormID As Long
         Dim sSQL As String
         Dim prod_desc As String
-        Dim ExploreBarcode As String
+        Dim DocTitle As String
         Dim Barcd As String
         Dim PONo As String
         Dim cmd As SqlCommand
@@ -261,7 +261,7 @@ Partial Module Receiving
             End If
 
             prod_desc = "Label"
-            ExploreBarcode = "Label"
+            DocTitle = "Label"
             Barcd = f.ID
             Printed = False
 
@@ -316,7 +316,7 @@ Partial Module Receiving
                 GrossWt = CnvStgNum(TareWt) + CnvStgNum(NetWt)
 
                 typedesc = f.cboInvClass.Text
-                Bgcolor = f.cboColor.Text
+                ItemColor = f.cboColor.Text
                 lblComment = f.txtComment.Text
 
                 ' Only Roll and Sheet units read the dimension fields. Every other unit type reads
@@ -407,7 +407,7 @@ Partial Module Receiving
                     .CommandType = CommandType.StoredProcedure
                     .Parameters.AddWithValue("@DocFormID", DocFormID)
                     .Parameters.AddWithValue("@SourceID", Barcd)
-                    .Parameters.AddWithValue("@DocTitle", ExploreBarcode)
+                    .Parameters.AddWithValue("@DocTitle", DocTitle)
                     .Parameters.AddWithValue("@CreatedDt", Now())
                     .Parameters.AddWithValue("@CreatedBy", "DALVODOR")
                     .Parameters.AddWithValue("@ModifiedDt", Now())
@@ -439,7 +439,7 @@ Partial Module Receiving
                     .CommandType = CommandType.StoredProcedure
                     .Parameters.AddWithValue("@DocID", CStr(DocID))
                     .Parameters.AddWithValue("@Class", typedesc)
-                    .Parameters.AddWithValue("@Color", Bgcolor)
+                    .Parameters.AddWithValue("@Color", ItemColor)
                     .Parameters.AddWithValue("@Comments", lblComment)
                     .Parameters.AddWithValue("@Form", FinishedRollFields)
                     .Parameters.AddWithValue("@Grade", UOM)
@@ -500,7 +500,7 @@ Partial Module Receiving
 
                 'Start xDoc Print
                 Try
-                FormType = New frmDocumentViewer
+                Viewer = New frmDocumentViewer
                 ' The temp template file is keyed by DocFormID, so each label format has its own
                 ' file, which is deleted before it is written again.
                 filepath = System.IO.Path.GetTempPath & DocFormID & "Label" & ".xml"
@@ -539,17 +539,17 @@ Partial Module Receiving
                 cmd = New SqlCommand("xDoc_GetReportName " & DocFormID, cn)
                 rpName = cmd.ExecuteScalar
                 cn.Close()
-                FormType.C1Report1.Load(filepath, rpName)
+                Viewer.C1Report1.Load(filepath, rpName)
                 Dim rptconnstr As String = SetRptConnection(cn.ConnectionString)
-                FormType.C1Report1.DataSource.ConnectionString = rptconnstr
+                Viewer.C1Report1.DataSource.ConnectionString = rptconnstr
                 ' The report reads the values saved above through DocID. Both saves must therefore
                 ' finish before this point, and the delete below must come after it.
-                FormType.C1Report1.DataSource.RecordSource = "xDoc_GetDocValues(" & DocID & ")"
-                FormType.C1PrintPreviewControl1.NavigationPanelVisible = False
-                FormType.C1PrintPreviewControl1.Document = FormType.C1Report1
-                FormType.C1PrintPreviewControl1.PreviewPane.ZoomMode = C1.Win.C1Preview.ZoomModeEnum.PageWidth
-                FormType.C1PrintPreviewControl1.PreviewPane.ShowRulers = C1.Win.C1Preview.ShowRulersFlags.None
-                FormType.C1PrintPreviewControl1.Refresh()
+                Viewer.C1Report1.DataSource.RecordSource = "xDoc_GetDocValues(" & DocID & ")"
+                Viewer.C1PrintPreviewControl1.NavigationPanelVisible = False
+                Viewer.C1PrintPreviewControl1.Document = Viewer.C1Report1
+                Viewer.C1PrintPreviewControl1.PreviewPane.ZoomMode = C1.Win.C1Preview.ZoomModeEnum.PageWidth
+                Viewer.C1PrintPreviewControl1.PreviewPane.ShowRulers = C1.Win.C1Preview.ShowRulersFlags.None
+                Viewer.C1PrintPreviewControl1.Refresh()
                 Kill(filepath)
 
                 'end xDoc Print
@@ -563,7 +563,7 @@ Partial Module Receiving
                 If bDirPrint = False Then
 
                     'Open the Print Preview
-                    FormType.Show()
+                    Viewer.Show()
 
                 Else
 
@@ -575,13 +575,13 @@ Partial Module Receiving
                     printerSettings.PrinterName = GRPRINTER
                     printerSettings.Copies = GLABELCOPIES
 
-                    m_objManager.Document = FormType.C1PrintPreviewControl1.Document
+                    m_objManager.Document = Viewer.C1PrintPreviewControl1.Document
 
                     m_objManager.Print(printerSettings)
 
-                    FormType.C1Report1.Dispose()
-                    FormType.Dispose()
-                    FormType = Nothing
+                    Viewer.C1Report1.Dispose()
+                    Viewer.Dispose()
+                    Viewer = Nothing
                 End If
 
                 Finally

@@ -36,7 +36,7 @@ Partial Module Receiving
         Dim dr As SqlDataReader
         Dim cm As SqlCommand
         Dim DocID As Long
-        Dim sPrnt As String
+        Dim sFormIdSql As String
         Dim FORMNM As String
         Dim DOTYPE As String
         Dim RCPTID As String
@@ -79,13 +79,13 @@ Partial Module Receiving
             DocID = 0
 
             If GLABELFORMAT = "Inbound Label" Then
-                sPrnt = "xDoc_GetFormIDbyName 'INBNDLABEL'"
+                sFormIdSql = "xDoc_GetFormIDbyName 'INBNDLABEL'"
             Else
-                sPrnt = "xDoc_GetFormIDbyName 'EDOCKALTLB'"
+                sFormIdSql = "xDoc_GetFormIDbyName 'EDOCKALTLB'"
             End If
             cn.Open()
             ' If the lookup returns no row, DocID stays 0 and the check below ends the run.
-            DocID = New SqlCommand(sPrnt, cn).ExecuteScalar()
+            DocID = New SqlCommand(sFormIdSql, cn).ExecuteScalar()
             cn.Close()
             If DocID = 0 Then
                 MsgBox("Unable to find Label template." & vbCrLf & vbCrLf & _

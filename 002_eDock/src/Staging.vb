@@ -11,13 +11,13 @@ Module Staging
         Exit Function
       End If
       Dim pid As String, pono As String = "", rcvdt As String, cpid As String, loc As String, strt As String = "", rs As SqlDataReader
-      Dim sta As String, sql As String
+      Dim activity As String, sql As String
 
       rcvdt = CnvIntlDate(f.dtWksRcvDt.Text, 4, False)
       cpid = f.cboWksAccount.SelectedValue
       loc = f.cboWksLocation.Text.Trim
       strt = ""
-      sta = f.cboActivity.SelectedItem.Text
+      activity = f.cboActivity.SelectedItem.Text
 
       ' With no order selected, SelectedItem is Nothing, so the worksheet is created with an empty
       ' order number.
@@ -35,7 +35,7 @@ Module Staging
       cm.Parameters.AddWithValue("@CpID", cpid & "")
       cm.Parameters.AddWithValue("@Location", loc & "")
       cm.Parameters.AddWithValue("@Warehouse", GWAREHOUSENM & "")
-      cm.Parameters.AddWithValue("@Activity", sta & "")
+      cm.Parameters.AddWithValue("@Activity", activity & "")
       cm.Parameters.AddWithValue("@OrderNo", pono & "")
       cm.Parameters.AddWithValue("@UserID", GUSERID & "")
       rs = cm.ExecuteReader

@@ -519,7 +519,7 @@ Partial Public Class frmMain
         FormatSave(cmdPRSave, 0)
     End Sub
 
-    Private Sub txtPRReceiveDt_KeyPRess(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPRReceiveDt.KeyPress
+    Private Sub txtPRReceiveDt_KeyPress(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPRReceiveDt.KeyPress
         'Set value for savedReceive to False
         'to determine whether it is saved or not
         SavedReceive = False

@@ -694,7 +694,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub txtPRReceiveDt_KeyPRess(sender As Object, e As KeyPressEventArgs) Handles txtPRReceiveDt.KeyPress
+    Private Sub txtPRReceiveDt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPRReceiveDt.KeyPress
 
     End Sub
 

@@ -13,13 +13,13 @@ Public Class frmScaleReadInput
     Public AsciiFlag As String = String.Empty
 
     ''' <summary>
-    ''' This reads one burst from the scale described by ScaleNum, a '|'-separated settings record,
+    ''' This reads one burst from the scale described by ScaleSettings, a '|'-separated settings record,
     ''' and shows it with control and high characters as tags. Field 8 picks the transport. The
     ''' serial branch uses fields 1 to 5, and every other value uses fields 9 and 10 over TCP. It
     ''' returns True when data was read. It returns False when a setting is missing, when a
     ''' connection error is reported, or in silent mode when too little serial data came back.
     ''' </summary>
-    Public Function ReadScaleData(ByVal ScaleNum As String, f As frmScaleReadInput, Optional ByVal bSilentMode As Boolean = False) As Boolean
+    Public Function ReadScaleData(ByVal ScaleSettings As String, f As frmScaleReadInput, Optional ByVal bSilentMode As Boolean = False) As Boolean
         ReadScaleData = False
 
         Dim SleepAlloc As Integer
@@ -30,7 +30,7 @@ Public Class frmScaleReadInput
         Dim dataOut = ""
         Dim dataLine = ""
 
-        Dim scaleData As String
+        Dim connectionType As String
 
         Dim strPortNum As String
         Dim Baud As String
@@ -38,23 +38,23 @@ Public Class frmScaleReadInput
         Dim DB As String
         Dim SB As String
 
-        scaleData = PublicFunctions.GetField(ScaleNum, 8, "|")
+        connectionType = PublicFunctions.GetField(ScaleSettings, 8, "|")
 
         ' Any exception not handled inside, such as a bad number, a port that will not open or an
         ' out-of-range setting, is logged by General.ErrorHandler. The function then returns what
         ' ReadScaleData held, which is False unless it was already set.
         Try
-            Select Case scaleData
+            Select Case connectionType
                 Case "Serial"
 
                     ' This is set when a pass in silent mode collects fewer than 50 characters.
                     Dim bFlgNoDataReturned As Boolean = False
 
-                    strPortNum = PublicFunctions.GetField(ScaleNum, 1, "|")
-                    Baud = PublicFunctions.GetField(ScaleNum, 2, "|")
-                    Parity = PublicFunctions.GetField(ScaleNum, 3, "|")
-                    DB = PublicFunctions.GetField(ScaleNum, 4, "|")
-                    SB = PublicFunctions.GetField(ScaleNum, 5, "|")
+                    strPortNum = PublicFunctions.GetField(ScaleSettings, 1, "|")
+                    Baud = PublicFunctions.GetField(ScaleSettings, 2, "|")
+                    Parity = PublicFunctions.GetField(ScaleSettings, 3, "|")
+                    DB = PublicFunctions.GetField(ScaleSettings, 4, "|")
+                    SB = PublicFunctions.GetField(ScaleSettings, 5, "|")
                     ' Only the first missing field is reported, in this order. The message box is
                     ' shown even in silent mode, and the function returns False.
                     If strPortNum = "" Then
@@ -350,8 +350,8 @@ Public Class frmScaleReadInput
                     Dim k As Integer = 0
                     Dim tmpDataLine As String = ""
                     ' Field 9 is the host and field 10 the port.
-                    strIP = PublicFunctions.GetField(ScaleNum, 9, "|")
-                    dblPort = PublicFunctions.CnvNum(PublicFunctions.GetField(ScaleNum, 10, "|"))
+                    strIP = PublicFunctions.GetField(ScaleSettings, 9, "|")
+                    dblPort = PublicFunctions.CnvNum(PublicFunctions.GetField(ScaleSettings, 10, "|"))
                     ' VB names are case-insensitive, so inside this Case the local err hides the
                     ' Err object. The filter on the outer Catch lies outside this scope and still
                     ' reads Err.
