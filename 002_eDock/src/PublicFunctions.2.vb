@@ -5,7 +5,7 @@ Imports System.Deployment
 Imports System.DirectoryServices.AccountManagement
 Imports eDock.CustomExceptionHandler
 Imports Telerik.WinControls.UI
-Imports GZipTest
+Imports GZipFile
 Imports AForge.Video.DirectShow
 Imports Infragistics.Win.Misc
 
