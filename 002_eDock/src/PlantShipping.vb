@@ -1002,7 +1002,7 @@ Module PlantShipping
                 lvwi.SubItems.Add(IIf(CnvNum(intUnits) <> 0, intUnits & " ", " ") & PublicFunctions.CnvUnitName(strUnitType))
                 ' A new row's Tag has 13 fields. Field 4 is 0 until Save inserts the row and
                 ' writes the new ID back, and field 5 is net plus total tare.
-                lvwi.Tag = strGradeID & vbTab & strUnitType & vbTab & intUnits & vbTab & ltmpDetailID & vbTab & intNetWt + intEquipAdjWt & vbTab & strGradeName & vbTab & intEquipWt & vbTab & intEquipAdjWt & vbTab & "0" & vbTab & "0" & vbTab & CStr(tmpPPO_ID) & vbTab & tmpPrice & vbTab & tmpPriceUOM
+                lvwi.Tag = strGradeID & vbTab & strUnitType & vbTab & intUnits & vbTab & ltmpDetailID & vbTab & intNetWt + intEquipAdjWt & vbTab & strGradeName & vbTab & intEquipWt & vbTab & intEquipAdjWt & vbTab & "0" & vbTab & "0" & vbTab & tmpPPO_ID & vbTab & tmpPrice & vbTab & tmpPriceUOM
 
 
                 f.lvwPSItems.Items.Add(lvwi)
@@ -1023,7 +1023,7 @@ Module PlantShipping
                 lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 3, CStr(intUnits), vbTab)
                 lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 4, CStr(ltmpDetailID), vbTab)
                 lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 5, CStr(intNetWt + intEquipAdjWt), vbTab)
-                lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 6, CStr(strGradeName), vbTab)
+                lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 6, strGradeName, vbTab)
                 lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 7, CStr(intEquipWt), vbTab)
                 lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 8, CStr(intEquipAdjWt), vbTab)
 
@@ -1031,16 +1031,16 @@ Module PlantShipping
                 ' 11-field case appends price and price UOM so that later saves can read fields 12
                 ' and 13.
                 If GetFieldCount(CStr(lvwi.Tag), vbTab) = 13 Then
-                    lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 11, CStr(tmpPPO_ID), vbTab)
+                    lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 11, tmpPPO_ID, vbTab)
                     lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 12, CStr(tmpPrice), vbTab)
-                    lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 13, CStr(tmpPriceUOM), vbTab)
+                    lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 13, tmpPriceUOM, vbTab)
                 ElseIf GetFieldCount(CStr(lvwi.Tag), vbTab) = 11 Then
                     lvwi.Tag += vbTab & CStr(tmpPrice) & vbTab & tmpPriceUOM
-                    lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 11, CStr(tmpPPO_ID), vbTab)
+                    lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 11, tmpPPO_ID, vbTab)
                 ElseIf GetFieldCount(CStr(lvwi.Tag), vbTab) = 10 Then
-                    lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 11, CStr(tmpPPO_ID), vbTab)
+                    lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 11, tmpPPO_ID, vbTab)
                     lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 12, CStr(tmpPrice), vbTab)
-                    lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 13, CStr(tmpPriceUOM), vbTab)
+                    lvwi.Tag = ReplaceField(CStr(lvwi.Tag), 13, tmpPriceUOM, vbTab)
                 End If
 
             End If
@@ -2071,7 +2071,7 @@ clearhere:
                         ' Storing the returned ID in field 4 makes the next save update this row
                         ' instead of inserting it again.
                         GradeStr_init = ReplaceField(GradeStr_init, 4, CStr(DetailIDl), vbTab)
-                        itmn.Tag = CStr(GradeStr_init)
+                        itmn.Tag = GradeStr_init
 
                     End If
                 End If

@@ -40,7 +40,7 @@ Partial Module PublicFunctions
             BeginOfMth = DateSerial(Year(TradeDate), Month(TradeDate), 1)
             ' Day before the first of the following month, so any trade date maps to its month's
             ' last day, e.g. any February date gives 28 or 29 February by year.
-            TradeDate = DateAdd(DateInterval.Day, -1, DateAdd("m", 1, CDate(BeginOfMth)))
+            TradeDate = DateAdd(DateInterval.Day, -1, DateAdd("m", 1, BeginOfMth))
 
             ' create the command object for Direct Processing Queries
             sp = New SqlCommand

@@ -261,7 +261,7 @@ Partial Module Receiving
                 f.cmdItemGrade.BackColor = Color.Gainsboro
                 f.cmdItemContract.BackColor = Color.White
                 Fill_Grades(f.cboGrade)
-                f.cboGrade.SelectedValue = CType(Grade, String)
+                f.cboGrade.SelectedValue = Grade
                 f.cboUnitType.Enabled = True
             End If
 
