@@ -21,15 +21,11 @@ Public Class GZipFileReaderWrapper
     End Sub
 
     Public Function ReadLine() As String
-        Dim tmp As String
-        tmp = Me.sr.ReadLine()
-        Return tmp
+        Return Me.sr.ReadLine()
     End Function
 
     Public Function ReadToEnd() As String
-        Dim tmp As String
-        tmp = Me.sr.ReadToEnd()
-        Return tmp
+        Return Me.sr.ReadToEnd()
     End Function
 
     ''' <summary>

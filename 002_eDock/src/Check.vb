@@ -915,7 +915,6 @@ Module Check
         Dim Hold As String
         Dim AddrType As String
         Try
-            Dim i As Integer
             Dim NewDocId As Long
             Dim NewParm As SqlClient.SqlParameter
             Dim LabelPreview As frmDocumentViewer
@@ -1332,7 +1331,7 @@ Module Check
                 Call cn.Open()
                 Dim deleteCmd As New SqlClient.SqlCommand(LabelCommandString, cn)
                 deleteCmd.Parameters.AddWithValue("@DocID", NewDocId)
-                i = deleteCmd.ExecuteNonQuery
+                deleteCmd.ExecuteNonQuery()
                 Call cn.Close()
             End If
             Cursor.Current = Cursors.Default

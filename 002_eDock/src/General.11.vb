@@ -352,20 +352,18 @@ Partial Module General
             Dim StartLen As Integer
 
             Dim EndPos As Integer
-            Dim Delimiter2 As String
 
 
-            Delimiter2 = Delimiter
-            StartLen = Delimiter2.Length
+            StartLen = Delimiter.Length
 
             ' InStr is 1-based and returns 0 on no match. Only the first start match is used, so
             ' when the buffer holds several frames the value comes from the earliest one, not the
             ' latest.
-            StartPos = InStr(Buffer, Delimiter2, CompareMethod.Binary)
+            StartPos = InStr(Buffer, Delimiter, CompareMethod.Binary)
             ' Example: Buffer "<2STX>12.50<13CR>", start "<2STX>" (StartLen = 6), end "<13CR>". Then
             ' StartPos = 1, the end search starts at 7 and finds EndPos = 12, so ValueLen = 5 and Mid returns
             ' "12.50". With no start match StartPos is 0 and the end search starts at position StartLen.
-            EndPos = InStr(StartPos + StartLen, Buffer, IIf(EndChar <> "", EndChar, Delimiter2), CompareMethod.Binary)
+            EndPos = InStr(StartPos + StartLen, Buffer, IIf(EndChar <> "", EndChar, Delimiter), CompareMethod.Binary)
 
 
             Dim ValueLen As Integer
@@ -395,7 +393,7 @@ Partial Module General
             ' returning text taken from position StartLen.
             If StartPos = 0 Then
                 If str1 <> "" Then
-                    MsgBox("Unable to find delimiter '" & Delimiter2 & "' to read weight from scale.Buffer='" & Buffer & "'", MsgBoxStyle.Information)
+                    MsgBox("Unable to find delimiter '" & Delimiter & "' to read weight from scale.Buffer='" & Buffer & "'", MsgBoxStyle.Information)
                     Cursor.Current = Cursors.Default
                     Exit Function
                 End If

@@ -21,7 +21,6 @@ Partial Module General
     End Sub
 
     Public Sub WebcamSave(ByVal saveas As String, ByVal BuySellNo As String, ByRef p As System.Windows.Forms.PictureBox, ByRef v As AForge.Controls.VideoSourcePlayer, ByVal RefType As String)
-        Dim lRecsAffected As Integer 'How many records resulted from the SQL call?
         Dim myTrans As SqlClient.SqlTransaction
         Dim TransactionOpen As Boolean = False
         ' When webcams are disabled, the photo is silently not saved.
@@ -110,7 +109,7 @@ Partial Module General
                 cmd.Parameters.AddWithValue("@IncludeOnReport", DBNull.Value)
                 cmd.Parameters.AddWithValue("@UserID", GUSERID)
                 If cn.State <> ConnectionState.Open Then cn.Open()
-                lRecsAffected = cmd.ExecuteNonQuery()
+                cmd.ExecuteNonQuery()
             End Using
             myTrans.Commit()
             TransactionOpen = False

@@ -175,33 +175,28 @@ Partial Module PlantReceiving
                     sqlUpdstr = "DELETE FROM WksGLAcctDist WITH(ROWLOCK) WHERE BuySellNo = @BuySellNo"
                     udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
                     udCmd.Parameters.AddWithValue("@BuySellNo", sDeletedBuySellNo)
-                    Dim iSdRows As Integer
-                    iSdRows = udCmd.ExecuteNonQuery()
+                    udCmd.ExecuteNonQuery()
                 End If
                 ' The line is set to not approved and not invoiced before its BuySell row is
                 ' deleted.
                 sqlUpdstr = "UPDATE BuySell SET Approved = 0, invoiced = 0 WHERE BuySellNo = @BuySellNo"
                 udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
                 udCmd.Parameters.AddWithValue("@BuySellNo", sDeletedBuySellNo)
-                Dim iNuRows As Integer
-                iNuRows = udCmd.ExecuteNonQuery()
+                udCmd.ExecuteNonQuery()
                 sqlUpdstr = "DELETE FROM BuySell WHERE BuySellNo = @BuySellNo"
                 udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
                 udCmd.Parameters.AddWithValue("@BuySellNo", sDeletedBuySellNo)
-                Dim iDsRows As Integer
-                iDsRows = udCmd.ExecuteNonQuery()
+                udCmd.ExecuteNonQuery()
                 sqlUpdstr = "DELETE FROM WksDetailSoldAs WHERE BuySellNo = @BuySellNo"
                 udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
                 udCmd.Parameters.AddWithValue("@BuySellNo", sDeletedBuySellNo)
-                Dim iSaRows As Integer
-                iSaRows = udCmd.ExecuteNonQuery()
+                udCmd.ExecuteNonQuery()
             Next
             For Each sDeletedBinTicketNo As String In f.PlantBinDeleteList
                 sqlUpdstr = "EXEC q_BinTicket_Delete @BinTicketNo"
                 udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
                 udCmd.Parameters.AddWithValue("@BinTicketNo", sDeletedBinTicketNo)
-                Dim iDsRows As Integer
-                iDsRows = udCmd.ExecuteNonQuery()
+                udCmd.ExecuteNonQuery()
             Next
             ' Clear SoldAs
             If f.PlantWksDeleteList.Count > 0 Or f.HasSoldAsGrades Then
@@ -209,15 +204,13 @@ Partial Module PlantReceiving
                     sqlUpdstr = "DELETE FROM WksDetailSoldAs WHERE BuySellNo = @BuySellNo"
                     udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
                     udCmd.Parameters.AddWithValue("@BuySellNo", sDeletedBuySellNo)
-                    Dim iSdRows As Integer
-                    iSdRows = udCmd.ExecuteNonQuery()
+                    udCmd.ExecuteNonQuery()
                 Next
                 'Allow for no Alloc lines by clearing pending SoldAs records
                 sqlUpdstr = "DELETE FROM WksDetailSoldAs WHERE BuySellNo = @BuySellNo"
                 udCmd = New SqlClient.SqlCommand(sqlUpdstr, cn, tran)
                 udCmd.Parameters.AddWithValue("@BuySellNo", Trim(f.BuySellNo))
-                Dim iSdRows1 As Integer
-                iSdRows1 = udCmd.ExecuteNonQuery()
+                udCmd.ExecuteNonQuery()
                 ' Cleared here, then set again per item in the staging loop below.
                 f.HasSoldAsGrades = False
             End If
@@ -665,8 +658,7 @@ Partial Module PlantReceiving
             udCmd.Parameters.AddWithValue("@LogDesc", sLogDesc)
             udCmd.Parameters.AddWithValue("@LogStatus", "" & sPostFlag)
             udCmd.Parameters.AddWithValue("@LogFlag", 0)
-            Dim iLogRowCnt As Integer
-            iLogRowCnt = udCmd.ExecuteNonQuery()
+            udCmd.ExecuteNonQuery()
 
             tran.Commit()
             bTransActive = False

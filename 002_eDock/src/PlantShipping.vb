@@ -1344,7 +1344,6 @@ clearhere:
         Dim TmpSTR As String
         Dim saved As Boolean = False
         Dim sqlTrans As SqlClient.SqlTransaction
-        Dim ipCnt As Integer = 0
         Dim ltmpEditStamp As Long
 
         Try
@@ -1415,7 +1414,7 @@ clearhere:
             ' Save does not undo it.
             cmd = New SqlClient.SqlCommand("EXEC q_ContainerMgt_Reset @BuySellNo", cn)
             cmd.Parameters.AddWithValue("@BuySellNo", BuySellNo)
-            ipCnt = cmd.ExecuteNonQuery
+            cmd.ExecuteNonQuery()
             cn.Close()
 
             'BuySell Info
@@ -1525,7 +1524,7 @@ clearhere:
                 .AddWithValue("@GradeID", If(str2, ""))
                 .AddWithValue("@BuySellNo", BuySellNo)
             End With
-            Dim iBs As Integer = cmd.ExecuteNonQuery
+            cmd.ExecuteNonQuery()
 
             Dim CurrencyCd As String
             cmd = New SqlClient.SqlCommand("EXEC q_GetCurrency @BuySellNo", cn, sqlTrans)
@@ -1567,12 +1566,12 @@ clearhere:
                         .AddWithValue("@InvoiceDesc", If(PaymentDesc, ""))
                         .AddWithValue("@CurrencyCd", If(CurrencyCd, ""))
                     End With
-                    Dim iIns As Integer = cmd.ExecuteNonQuery
+                    cmd.ExecuteNonQuery()
 
                     cmd = New SqlClient.SqlCommand("EXEC q_UpdateWksRefBuckets_Delivery @BuySellNo, @TrailerNo", cn, sqlTrans)
                     cmd.Parameters.AddWithValue("@BuySellNo", BuySellNo)
                     cmd.Parameters.AddWithValue("@TrailerNo", CntNo)
-                    Dim UpRef As Integer = cmd.ExecuteNonQuery
+                    cmd.ExecuteNonQuery()
 
                     ' The new row is found again by worksheet, vendor and trailer, so the read
                     ' sees the uncommitted insert on this transaction.
@@ -1589,7 +1588,7 @@ clearhere:
                     If GISIP = True Then
                         cmd = New SqlClient.SqlCommand("EXEC IP_AssignGLAcctDist @BuySellNo, '', '', ''", cn, sqlTrans)
                         cmd.Parameters.AddWithValue("@BuySellNo", BuySellNo)
-                        Dim Stp1 As Integer = cmd.ExecuteNonQuery
+                        cmd.ExecuteNonQuery()
                     End If
 
                     dr.Close()
@@ -1614,12 +1613,12 @@ clearhere:
                         cmd = New SqlClient.SqlCommand(strSQL, cn, sqlTrans)
                         cmd.Parameters.AddWithValue("@TrailerNo", CntNo)
                         cmd.Parameters.AddWithValue("@InvoiceDesc", If(PaymentDesc, ""))
-                        Dim UpDel As Integer = cmd.ExecuteNonQuery
+                        cmd.ExecuteNonQuery()
 
                         cmd = New SqlClient.SqlCommand("EXEC q_UpdateWksRefBuckets_Delivery @BuySellNo, @TrailerNo", cn, sqlTrans)
                         cmd.Parameters.AddWithValue("@BuySellNo", BuySellNo)
                         cmd.Parameters.AddWithValue("@TrailerNo", CntNo)
-                        Dim UpRef As Integer = cmd.ExecuteNonQuery
+                        cmd.ExecuteNonQuery()
                     Else
                         Dim origPrice As Double
                         Dim origPricePer As String
@@ -1668,12 +1667,12 @@ clearhere:
                             .AddWithValue("@InvoiceDesc", If(PaymentDesc, ""))
                             .AddWithValue("@GLAcct", If(GLAcct, ""))
                         End With
-                        Dim UpDel As Integer = cmd.ExecuteNonQuery
+                        cmd.ExecuteNonQuery()
                     End If
                 Else
                     ' Clearing the carrier removes the existing delivery charge row.
                     strSQL = "DELETE FROM WKSDelivery WHERE ItemID=" & CStr(f.DeliveryItemID)
-                    Dim DelDel As Integer = New SqlClient.SqlCommand(strSQL, cn, sqlTrans).ExecuteNonQuery
+                    Call New SqlClient.SqlCommand(strSQL, cn, sqlTrans).ExecuteNonQuery()
                 End If
             End If
 
@@ -1690,15 +1689,15 @@ clearhere:
             For Each itmx In f.arrShipRemove
                 DetailIDl = CnvStgNum(itmx)
                 strSQL = "Delete from wksdetail where detailid = " & DetailIDl
-                Dim RemItem As Integer = New SqlClient.SqlCommand(strSQL, cn, sqlTrans).ExecuteNonQuery
+                Call New SqlClient.SqlCommand(strSQL, cn, sqlTrans).ExecuteNonQuery()
                 If GISIP = True Then
                     strSQL = "DELETE FROM WksGLAcctDist WITH(ROWLOCK) WHERE WksDetailID = '" & DetailIDl & "'"
                     Dim deleteGLDistCmd As New SqlClient.SqlCommand(strSQL, cn, sqlTrans)
-                    Dim Stp1 As Integer = deleteGLDistCmd.ExecuteNonQuery
+                    deleteGLDistCmd.ExecuteNonQuery()
 
                     Dim assignGLDistCmd As New SqlClient.SqlCommand("EXEC IP_AssignGLAcctDist @BuySellNo, '', '', ''", cn, sqlTrans)
                     assignGLDistCmd.Parameters.AddWithValue("@BuySellNo", BuySellNo)
-                    Dim Stp2 As Integer = assignGLDistCmd.ExecuteNonQuery
+                    assignGLDistCmd.ExecuteNonQuery()
 
                 End If
             Next
@@ -1869,13 +1868,13 @@ clearhere:
                             .AddWithValue("@ContainerNo", CntNo)
                             .AddWithValue("@TareWtPerUnit", CnvStgNum(TareOK))
                         End With
-                        Dim UpDet As Integer = cmd.ExecuteNonQuery
+                        cmd.ExecuteNonQuery()
 
                         If GISIP = True Then
                             'assign shipment
                             Dim assignGLDistCmd As New SqlClient.SqlCommand("EXEC IP_AssignGLAcctDist @BuySellNo, '', '', ''", cn, sqlTrans)
                             assignGLDistCmd.Parameters.AddWithValue("@BuySellNo", BuySellNo)
-                            Dim Stp1Cur As Integer = assignGLDistCmd.ExecuteNonQuery
+                            assignGLDistCmd.ExecuteNonQuery()
                         End If
                     Else
                         Dim Rcv_BasisWt As String
@@ -2092,7 +2091,7 @@ clearhere:
                     ' @WtUOM takes Rcv_SWeightUOM as it was last set in the detail loop above.
                     .AddWithValue("@WtUOM", If(Rcv_SWeightUOM, ""))
                 End With
-                Dim InsCnt As Integer = cmd.ExecuteNonQuery
+                cmd.ExecuteNonQuery()
             End If
 
             'Remember the last unit type used
@@ -2101,7 +2100,7 @@ clearhere:
             'Update BuySell Buckets so reports will work correctly.
             cmd = New SqlClient.SqlCommand("EXEC q_UpdateBuySellBuckets @BuySellNo", cn, sqlTrans)
             cmd.Parameters.AddWithValue("@BuySellNo", BuySellNo)
-            Dim Cnt As Integer = cmd.ExecuteNonQuery
+            cmd.ExecuteNonQuery()
 
             sqlTrans.Commit()
             ' Cleared after Commit so that a failure in the stamp read or the log call below does
@@ -2135,7 +2134,7 @@ clearhere:
                 .AddWithValue("@BuySellNo", BuySellNo)
                 .AddWithValue("@Msg", TmpSTR)
             End With
-            Dim iLogEvent As Integer = cmd.ExecuteNonQuery
+            cmd.ExecuteNonQuery()
 
             cn.Close()
 

@@ -162,7 +162,6 @@ Partial Module Receiving
     Public Sub PrintLabel(ByVal f As frmMain, ByVal isScan As Boolean, Optional ByVal bSkipPreview As Boolean = False)
 
         Dim Printed As Boolean
-        Dim td As Integer
         Dim DocID As Long
         Dim Viewer As frmDocumentViewer
         Dim da As SqlDataAdapter
@@ -588,7 +587,7 @@ Partial Module Receiving
                 'Delete docid
                 sSQL = "xDoc_DeleteDoc " & DocID
                 If cn.State.ToString <> "Open" Then cn.Open()
-                td = New SqlCommand(sSQL, cn).ExecuteNonQuery
+                Call New SqlCommand(sSQL, cn).ExecuteNonQuery()
                 cn.Close()
                 End Try
             End If
