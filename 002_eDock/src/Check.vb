@@ -72,7 +72,6 @@ Module Check
             Dim LotSerial As String
 
             Dim c As SqlCommand
-            Dim cn2 As String
             Dim dr As SqlDataReader
 
             ' Pending edits are saved only on a Yes answer. Any other answer leaves without
@@ -641,7 +640,6 @@ Module Check
         Dim isTrans As Boolean = False
 
         Try
-            Dim ShowPrintButtons As Boolean = False
             Call Declarations.cn.Open()
             isTrans = True
             trans = cn.BeginTransaction
@@ -997,7 +995,6 @@ Module Check
                 Exit Sub
             End If
 
-            Dim LabelTitle As String = "Label"
             Dim DocSource As String = "Label"
             Dim LabelBuySellNo As String = f.txtChkItemId.Text  'FOR ROLL'
             Dim LabelSessionID As String = f.txtChkItemId.Text   'FOR SHEETS'
@@ -1022,7 +1019,6 @@ Module Check
             Dim WhseLoc As String = "" 'FOR ROLL
 
             If LabelSessionID <> "*WASTE" And UCase(LabelSessionID) <> "(WASTE)" Then
-                Dim TransDt As Date = Date.Now
 
 
                 UOM = GSCALEWTUOM

@@ -23,7 +23,6 @@ Partial Module PlantReceiving
         Dim nSelIndex As Integer
         Dim sCpID, sCpLocation As String
         Dim bValue As Boolean = False
-        Dim spe As SqlParameter
 
         Try
             If (f.cboPRItemGrade.SelectedIndex < 0) Then

@@ -308,7 +308,6 @@ Partial Module PlantReceiving
             Dim gradeNo As String = ""
             Dim GradeOrig As String = ""
             Dim itemNo As Integer = 0
-            Dim uf1ChkBox As Boolean = False
             Dim RcvTransID As Long = 0
             Dim Price As Double = 0.0
             Dim ItemCost As Double = 0.0
@@ -471,7 +470,7 @@ Partial Module PlantReceiving
                       & "0" & vbTab _
                       & "0" & vbTab _
                       & poNo & vbTab _
-                      & IIf(uf1ChkBox, "1", "0") _
+                      & "0" _
                       & vbTab & CStr(iAdjNo) _
                       & vbTab & AdjUnitType _
                       & vbTab & sAdjNm _

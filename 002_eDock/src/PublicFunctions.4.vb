@@ -65,7 +65,6 @@ Partial Module PublicFunctions
         CnvUOM_Name = Retval
     End Function
     Public Function CnvUpperCase(ByVal KeyChar As String) As String
-        Dim Retval As String = ""
 
         CnvUpperCase = KeyChar.ToString.ToUpper
     End Function
@@ -139,7 +138,7 @@ Partial Module PublicFunctions
     Function CheckDate(ByVal Dt As Object) As Boolean
         On Error Resume Next
         Dim sDate As String
-        Dim d1, d2, d3, d4, d5, d6 As String
+        Dim d1, d2, d3, d4, d5 As String
         Dim m, dy, yr, Jul As Integer
         Dim Pos As Integer
 
@@ -256,8 +255,6 @@ Partial Module PublicFunctions
         If (BSNo = "" Or BSNo = "(NEW)" Or ItemID = "") Then Exit Function
 
         Dim cmd_ As SqlClient.SqlCommand
-        Dim dr_ As SqlClient.SqlDataReader
-        Dim sQrystring As String
 
         Try
             cmd_ = New SqlClient.SqlCommand("q_CheckPayableXP", cn2)
@@ -294,7 +291,6 @@ Partial Module PublicFunctions
 
 
     Function Check_PostedPayables(ByVal BsNo As String) As Boolean
-        Dim paraMet As Boolean
         Dim cmd_ As SqlClient.SqlCommand
 
         Dim LRetSt As Long

@@ -17,7 +17,6 @@ Partial Module PublicFunctions
         '   If not found, An entry for the Counterparty is automatically added to the combo and highlighted
 
         On Error GoTo Err_Renamed
-        Dim sData As String
 
         Find_InactiveCounterpartyShip = False
         If CpID = "" Then Exit Function
@@ -116,14 +115,8 @@ Err_Renamed:
         Dim AcctCode As String = ""
         Dim AcctNo As String = ""
         Dim AcctDesc As String = ""
-        Dim da As SqlClient.SqlDataAdapter
-        Dim ds As DataSet
-        Dim dr As DataRow
         Dim objCmd As SqlClient.SqlCommand
         Dim dbReader As SqlClient.SqlDataReader
-        Dim x As Integer
-        Dim iNum As Double
-        Dim RecID As String = ""
 
         Try
             sSQL = "EXEC q_GetBWCpExpAC @Key"
@@ -156,14 +149,8 @@ Err_Renamed:
 
     Function GetGLFreightAcct() As Object
         Dim sSQL As String
-        Dim da As SqlClient.SqlDataAdapter
-        Dim ds As DataSet
-        Dim dr As DataRow
         Dim objCmd As SqlClient.SqlCommand
         Dim dbReader As SqlClient.SqlDataReader
-        Dim x As Integer
-        Dim iNum As Double
-        Dim RecID As String = ""
 
         Try
             ' Stays an empty string when there is no FREIGHT category account.
@@ -372,14 +359,8 @@ Err_Renamed:
 
     Function GetUserDefaultWhse(UserID As String) As Object
         Dim sSQL As String
-        Dim da As SqlClient.SqlDataAdapter
-        Dim ds As DataSet
-        Dim dr As DataRow
         Dim objCmd As SqlClient.SqlCommand
         Dim dbReader As SqlClient.SqlDataReader
-        Dim x As Integer
-        Dim iNum As Double
-        Dim RecID As String = ""
 
         Try
             GetUserDefaultWhse = ""
@@ -412,14 +393,8 @@ Err_Renamed:
 
     Public Function GetWarehouseAddrType(CpID As String) As String
         Dim sSQL As String
-        Dim da As SqlClient.SqlDataAdapter
-        Dim ds As DataSet
-        Dim dr As DataRow
         Dim objCmd As SqlClient.SqlCommand
         Dim dbReader As SqlClient.SqlDataReader
-        Dim x As Integer
-        Dim iNum As Double
-        Dim RecID As String = ""
 
         Try
             GetWarehouseAddrType = ""
@@ -455,14 +430,8 @@ Err_Renamed:
     ''' </summary>
     Public Function GetWarehouseCPID(AddressType As String) As String
         Dim sSQL As String
-        Dim da As SqlClient.SqlDataAdapter
-        Dim ds As DataSet
-        Dim dr As DataRow
         Dim objCmd As SqlClient.SqlCommand
         Dim dbReader As SqlClient.SqlDataReader
-        Dim x As Integer
-        Dim iNum As Double
-        Dim RecID As String = ""
 
         Try
             GetWarehouseCPID = ""
@@ -504,17 +473,8 @@ Err_Renamed:
     '   1. Returns the current, open accounting period from the SysSettings table.
     '   2. If the period is closed False is returned, else True is returned
     Public Function InOpenPeriod(Dt) As Boolean
-        Dim sSQL As String
-        Dim da As SqlClient.SqlDataAdapter
-        Dim ds As DataSet
-        Dim dr As DataRow
         Dim objCmd As SqlClient.SqlCommand
         Dim dbReader As SqlClient.SqlDataReader
-        Dim x As Integer
-        Dim iNum As Double
-        Dim RecID As String = ""
-        Dim i As Integer
-        Dim thing
 
         ' True is the default: no open period row, an empty period value, or any exception
         ' (including an unparseable Dt) lets the posting through.

@@ -16,24 +16,14 @@ Partial Module Receiving
     Public Sub PrintLabels(ByVal f As frmMain, Optional ByVal bSkipPreview As Boolean = False)
 
         Dim bExists As Boolean
-        Dim YN As Integer
-        Dim itmIDX As Long
-        Dim param As SqlParameter
         Dim frm As frmDocumentViewer
         Dim da As SqlDataAdapter
         Dim lot As String
-        Dim COIM, SUPL, BOL, BOLM, CONT, WRHS, LABN, FKTS, PURD, EXPD, PONO, RCVD, RCVT, RCVU As String
-        Dim FKGP, FKII, FKAP, FKPC, FKTY, MFCD, FREE, ONUM, CoName, CoCityState As String
-        Dim QNTY, CTNS, UOFM As String
         Dim rpt As C1.C1Report.C1Report
         Dim prtDoc As C1PrintDocument
         Dim pg As Integer
         Dim md() As Metafile
-        Dim rd As C1.C1Preview.RenderImage
-        Dim orient As C1.C1Report.OrientationEnum
         Dim LA As System.Drawing.Printing.PaperKind
-        Dim k, s2, sTID As String
-        Dim dr As SqlDataReader
         Dim cm As SqlCommand
         Dim DocID As Long
         Dim sFormIdSql As String
@@ -44,16 +34,6 @@ Partial Module Receiving
 
         Try
             bExists = False
-            FKGP = 0
-            FKII = 0
-            FKAP = ""
-            FKPC = 0
-            FKTY = ""
-            MFCD = 0
-            FREE = ""
-            ONUM = 0
-            CoName = ""
-            CoCityState = ""
             rpt = New C1.C1Report.C1Report
             pg = -1
             ReDim md(0)
@@ -108,9 +88,6 @@ Partial Module Receiving
             bExists = False
             frm = New frmDocumentViewer
             prtDoc = New C1PrintDocument
-            Dim COID As String = f.txtSupplier.Text.Trim
-            Dim COBL As String = f.txtBOL.Text.Trim
-            Dim CONUM As String = f.PONo
 
             ' Every lot is checked before the template is loaded. A waste lot anywhere in the list
             ' cancels printing with no message, and a blank lot cancels it with one.
@@ -126,7 +103,6 @@ Partial Module Receiving
                 End If
             Next
 
-            Dim WAREHOUSELST As String = Trim(f.lblWarehouse.Text)
 
             ' The file name carries the form ID, so DocID 12 gives "12Label.xml" in the temp
             ' folder.

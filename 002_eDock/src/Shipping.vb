@@ -1419,12 +1419,9 @@ Module Shipping
                 Exit Sub
             End If
 
-            Dim sTitle As String = "Packing List"
-            Dim sDocType As String = "Packing List"
             bSaveAllowed = False
 
             Dim cmdTest As SqlClient.SqlCommand
-            Dim dtRepDate As Date = Now
 
             fRep = New frmDocumentViewer
 
@@ -1588,12 +1585,9 @@ Module Shipping
                     Exit Sub
                 End If
 
-                Dim sTitle As String = "BILL OF LADING SHORT FORM"
-                Dim sDocType As String = "BILL OF LADING SHORT FORM"
                 bSaveAllowed = False
 
                 Dim cmdTest As SqlClient.SqlCommand
-                Dim dtRepDate As Date = Now
 
                 fRep = New frmDocumentViewer
 
@@ -1795,12 +1789,9 @@ Module Shipping
                 Exit Sub
             End If
 
-            Dim sTitle As String = "WAREHOUSE LOAD LIST"
-            Dim sDocType As String = "WAREHOUSE LOAD LIST"
             bSaveAllowed = False
 
             Dim cmdTest As SqlClient.SqlCommand
-            Dim dtRepDate As Date = Now
 
             fRep = New frmDocumentViewer
 
