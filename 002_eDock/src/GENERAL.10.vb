@@ -74,10 +74,10 @@ Partial Module General
 
             Dim dr As SqlDataReader
             Dim varScaleNm, varScaleType As String
-            Dim varScaleBaudRate, varScaleParity, varScaleFlowControl As String
+            Dim varScaleBaudRate, varScaleParity As String
             Dim varScaleStopbits, varScaleDataBits As Integer
             Dim varIPAddress As String, varIPPort As Integer
-            Dim varStartingCharacter, varEndingCharacter, varStringLength As String
+            Dim varStartingCharacter, varEndingCharacter As String
             Dim varScaleID, varScaleStringActual As Integer
 
             Using cmd As New SqlCommand("q_GetScaleList '0', @WarehouseNm", cn)
@@ -182,8 +182,6 @@ Partial Module General
         Try
             Dim sqlstring As String
             Dim dr As SqlDataReader
-            Dim dtWarehouseGroups As New DataTable
-            Dim drwarehouseGroup As DataRow
 
             c.cb.Items.Clear()
             ' "ALL" is always item 0, so the Count check below always passes and the picker starts
@@ -335,8 +333,8 @@ Partial Module General
     ''' </summary>
     Public Sub Scale_Add(ByVal pf As frmMain)
         Try
-            Dim frm As New frmScale, varScaleID As Integer, sqlstring As String
-            Dim varScaleNm, varScaleType, varScaleBaudRate, varScaleParity As String
+            Dim frm As New frmScale, varScaleID As Integer
+            Dim varScaleNm, varScaleBaudRate, varScaleParity As String
             Dim varScaleStopbits, varScaleDataBits As Double
             Dim varIPAddress, varIPPort As String, varStartingCharacter, varEndingCharacter As String, varComPort As String
             frm.ShowDialog()
@@ -418,7 +416,7 @@ Partial Module General
             Dim frm As New frmScale, lvi As ListViewItem, varScaleID As Integer
             lvi = pf.lvwScale.SelectedItems(0)
             With lvi
-                Dim varScaleString As String, varScaleAcutalString As String
+                Dim varScaleString As String
                 varScaleString = .Tag
                 varScaleNm = GetField(varScaleString, 1, vbTab)
                 varScaleType = GetField(varScaleString, 2, vbTab)

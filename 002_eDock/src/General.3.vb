@@ -82,9 +82,6 @@ Partial Module General
             ' Get file extension
             Dim fileExt As String = System.IO.Path.GetExtension(saveas).Replace(".", "")
             Dim fileName As String = FileSystem.Dir(saveas)
-            Dim strTrimDocRefNo As String = Trim(BuySellNo)
-            Dim dtmAddedDate As DateTime = Now()
-            Dim strTrimUserID As String = Trim(GUSERID)
             ' For saveas "C:\Temp\cam.jpg" and BuySellNo " 1234 " this gives "~1234_cam.jpg". Dir
             ' returns the bare file name because the file was just written.
             Dim fileDesc As String = "~" & Trim(BuySellNo) & "_" & fileName
@@ -196,8 +193,8 @@ exitfunction:
     ''' the last row read. With no rows, or on an error, the result is Nothing.
     ''' </summary>
     Public Function CheckLock(ByRef objectID As String) As String
-        Dim drL, drR As SqlClient.SqlDataReader
-        Dim cmdL, cmdR As SqlClient.SqlCommand
+        Dim drL As SqlClient.SqlDataReader
+        Dim cmdL As SqlClient.SqlCommand
         Dim LockFlag As Char
         Dim LockedBy As String
         Try
@@ -238,8 +235,8 @@ exitfunction:
     ''' Same rules as CheckLock, for the SCALETICKET object.
     ''' </summary>
     Public Function CheckLockRec(ByRef objectID As String) As String
-        Dim drL, drR As SqlClient.SqlDataReader
-        Dim cmdL, cmdR As SqlClient.SqlCommand
+        Dim drL As SqlClient.SqlDataReader
+        Dim cmdL As SqlClient.SqlCommand
         Dim LockFlag As Char
         Dim LockedBy As String
         Try

@@ -24,8 +24,8 @@ Partial Module PlantReceiving
             Dim EquipTareWt As Double, GrossWt As Double, NetWt As Double
             Dim PRPONO As String
             Dim GrossDate As Date?, TareDate As Date?
-            Dim PRREFNO As String, PRWTNOTES As String, PRSTATUS As String
-            Dim PRLASTMOD As String, PRSTAMP As String, PRDISPNO As Long
+            Dim PRREFNO As String, PRSTATUS As String
+            Dim PRLASTMOD As String, PRDISPNO As Long
             Dim PRCUST As String
             Dim RouteNo As Long
 
@@ -254,13 +254,11 @@ Partial Module PlantReceiving
                 Dim ItemLocation As String = CnvNum(RcvItem(29))
                 Dim ItemBinTable As String = RcvItem(30)
                 Dim ItemSupplier As String = RcvItem(31)
-                Dim ItemLineDetails As Object = IIf(IsDBNull(RcvItem(32)), False, RcvItem(32))
                 Dim ItemDescripPct As String = CnvNum(RcvItem(33))
                 If bTransfer Then
                     ItemPlant = CnvStgNum(ItemDescripPct)
                     ItemWtMode = "E"
                 End If
-                Dim ItemGrossActualWt As Double = ItemWtPct + ItemSoldEquipWt
                 GrandTotalRcv = GrandTotalRcv + ItemWtPct + ItemSoldEquipWt
                 ' An empty equipment description is built from quantity and units. For example, 3,
                 ' "Bins", 2 and "Pallets" give "3 Bins, 2 Pallets". A unit name of a single space
@@ -409,7 +407,6 @@ Partial Module PlantReceiving
             If periodReader.Read() Then sOpenPeriod = (periodReader.Item(0).ToString.Trim)
             If sOpenPeriod <> "" Then
                 Dim dOpenPeriod As Date? = CDate(DateValue(sOpenPeriod))
-                Dim dOpenPeriodPlusOne As Date? = CDate(DateAdd("m", 1, dOpenPeriod))
 
                 ' A ticket counts as in a closed period only when it is posted and has an invoice
                 ' date earlier than the open period.

@@ -102,13 +102,10 @@ Partial Module PlantReceiving
                 Exit Sub
             End If
 
-            Dim TmpName As String = "Scale Ticket"
-            Dim FromType As String = "Scale Ticket"
 
             bReprint = False
 
             Dim Prn As SqlCommand
-            Dim d As Date = Now
 
             frm = New frmDocumentViewer
             Dim strTmp As String = Path.GetTempPath & TicketID & "ScaleTicket.xml"
@@ -382,10 +379,8 @@ Partial Module PlantReceiving
     End Sub
     Public Sub GetPriceContractNo(ByVal f As frmMain, Optional ByVal MatchDetail As Boolean = False)
 
-        Dim IsBuy As Boolean = False
         Dim CntrctNo As String
         Dim PONo As String
-        Dim PKGGRDName As String
         Dim RcvDt As String
         Dim CpID As String
         Dim AddrType As String

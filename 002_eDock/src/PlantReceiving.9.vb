@@ -4,13 +4,10 @@ Partial Module PlantReceiving
         Try
             Dim GradeCode As String
             Dim CommodityCode As String
-            Dim GradeDesc As String
-            Dim strSupplier As String
             Dim RcvWt As Double
             Dim RcvWtUOM As String
             Dim strExpQty As String
             Dim dblExpQty As Long
-            Dim strBilled As String
             Dim strRefNo As String
 
             ' With no account selected, the form is left as it is.
@@ -194,8 +191,6 @@ Partial Module PlantReceiving
                 End If
 
                 Dim CommCode As String = GetField(f.cboPRItemUnitType.SelectedValue, 1, vbTab)
-                Dim RcvWt As Double = CnvStgNum(f.txtPRItemWt.Text)
-                Dim RcvWtUOM As String = Get_UOMCode(f.txtPRItemUOM.Text)
 
                 ' Nothing is turned into an empty string so every parameter gets a value.
                 Dim cmP As New SqlClient.SqlCommand("EXEC q_GetPOPriceList @PONo, @GradeCode, @CommCode", cn)

@@ -8,7 +8,7 @@ Module PlantShipping
 
     Public Sub Properties(ByVal f As frmMain, ByVal BuySellNo As String, Optional ByVal RelNo As String = "")
         Try
-            Dim SQL, ShipPrompt, ShipNo As String
+            Dim SQL, ShipPrompt As String
             Dim cmd As SqlClient.SqlCommand
             Dim dr As SqlClient.SqlDataReader
 
@@ -60,7 +60,6 @@ Module PlantShipping
             If dr.Read Then
                 Dim TempAddress1, TempAddress2, TempAddress3, TempAddress4 As String
                 Dim TempCity, TempState, TempPostal As String
-                Dim PaymentMsg As String
 
                 BuySellNo = CnvText(dr.Item("BuySellNo"))
                 f.cboPSStatus.Text = "OPEN"
@@ -924,7 +923,6 @@ Module PlantShipping
 
             Dim ilistidx As Integer
 
-            Dim ipCn As Integer = 0
             If f.cboPSItemGrade.SelectedIndex < 0 Then
                 MsgBox("Product required in order to save item.", vbOKOnly + vbInformation, "Checking")
                 ' A validation failure returns False without touching the list, so Item_Cancel
@@ -943,10 +941,8 @@ Module PlantShipping
             SaveSetting("eDock", "Detail", "UnitType", CStr(f.cboPSItemUnittype.SelectedIndex))
             Cursor.Current = Cursors.WaitCursor
 
-            Dim bFXChanged As Boolean = False
             Dim ltmpDetailID As Long
             ltmpDetailID = f.DetailID
-            Dim tmpPONo As String = f.PONo
             Dim tmpPPO_ID As String = f.PPO_ID
             Dim tmpPrice As Double = f.Price
             Dim tmpPriceUOM As String = f.PriceUOM
@@ -1142,13 +1138,11 @@ clearhere:
                 Exit Sub
             End If
 
-            Dim sRptPath As String = "Scale Ticket"
             Dim sRptFile As String = "Scale Ticket"
             bPlantRecapPrinted = False
 
             'common to all
             Dim cmd1 As SqlClient.SqlCommand
-            Dim dtStartTime As Date = Date.Now
             Dim oFrmDocViewer As New frmDocumentViewer
             ' The temp file name includes the form ID, and any leftover copy is removed first so a
             ' stale template is never loaded.
@@ -1353,7 +1347,7 @@ clearhere:
             Dim sParam As SqlClient.SqlParameter
 
             saved = False
-            Dim BuySellNo, ShipToID, CntNo, AcctID, PaymentMsg As String
+            Dim BuySellNo, CntNo As String
             BuySellNo = Trim(f.txtPSBuySellNo.Text.Trim)
 
             ' An equipment number needs a carrier, either picked in the combo or typed in the text
@@ -1422,7 +1416,7 @@ clearhere:
             Dim EquipWt, TotalWt, TotalNetWt As Integer
             Dim ShipWeighBy As String
             Dim CpID As String
-            Dim LotNo, SealNo, Status As String
+            Dim SealNo, Status As String
             Dim DaysToPay As Long
             Dim DueDt As String
             Dim PaymentDesc As String
@@ -1680,7 +1674,7 @@ clearhere:
             Dim GradeStr As String
             GradeStr = GetGradeName(Trim(str2))
             Dim TareWt, TareWtAdj, TareWtPerUnit, TareOK As String
-            Dim UnitsTxt, Units, DetailID, GridRecFromScale, itmx As String
+            Dim UnitsTxt, itmx As String
             Dim DetailIDl As Long
             Dim UnitType As String = ""
 

@@ -53,13 +53,10 @@ Partial Module Receiving
                 Exit Sub
             End If
 
-            Dim sDocTypeNm As String = "Scale Ticket"
-            Dim LabelTemplate As String = "Scale Ticket"
 
             bOK = False
 
 
-            Dim StartDate As Date = Now
 
             v = New frmDocumentViewer
 
@@ -373,7 +370,6 @@ Partial Module Receiving
             Next
 
 
-            Dim Time As Date = DateTime.Now
 
             ' ******************   xDoc_SaveDocument
 
@@ -578,7 +574,6 @@ Partial Module Receiving
             ' values.
             newReport.Render()
 
-            Dim oCurrentOrientation As OrientationEnum = newReport.Layout.Orientation
             Dim oCurPaperSize As PaperKind = newReport.Layout.PaperSize
 
 

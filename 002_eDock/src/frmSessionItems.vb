@@ -26,8 +26,6 @@ Public Class frmSessionItems
             Declarations.cn.Open()
             RdrLot = cmdLot.ExecuteReader
 
-            Dim ps = 0
-            Dim tx = 0
             ListView1.Items.Clear()
             While (RdrLot.Read = True)
                 lvData(0) = RdrLot(0).ToString.Trim
@@ -80,7 +78,6 @@ Public Class frmSessionItems
 
             If Me.ListView1.Items.Count = 0 Then Exit Sub
 
-            Dim timeRun1 = Date.Now
 
             Cursor.Current = Cursors.WaitCursor
 
@@ -125,7 +122,6 @@ Public Class frmSessionItems
             xlBooksXL.Worksheets(1).Columns("A:AZ").AutoFit
 
 
-            Dim timeRun2 = Date.Now
             xlAppXL.Application.Visible = True
 
             ' Only the references are dropped; Excel and the workbook stay open for the user.
