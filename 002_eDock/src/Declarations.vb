@@ -19,7 +19,6 @@ Module Declarations
     Public cn As SqlClient.SqlConnection
     Public cn2 As SqlClient.SqlConnection
     Public cn3 As SqlClient.SqlConnection
-    'BA-633
     Public cnBS As SqlClient.SqlConnection
     Public cnSys As SqlClient.SqlConnection
 #End Region
@@ -78,7 +77,7 @@ Module Declarations
     Public GOSK As Boolean                    'Flag for on-screen keyboard
     Public GWEBCAM As Boolean                 'Flag for webcam
     Public GRESTRICTBOOKNO As Boolean         'restrict booking number or not
-    '>>> 20221011 - ICS-172 - transaction id prefix
+    '>>> 20221011 - transaction id prefix
     Public GORDERPREFIX As String        'Prefix
     '<<<<
 
@@ -128,7 +127,7 @@ Module Declarations
     Public GRECEIVINGLOCKEDDOWN As Boolean  'Used to hide the Search Button in Cancelled Transaction Report
     Public GSECONDSCAN As Boolean
     Public GUSEINVRECEIPTNO As Boolean
-    '>>> 20221011 - ICS-172 - transaction id prefix
+    '>>> 20221011 - transaction id prefix
     Public GINVRECEIPTPREFIX As String   ' Receipt prefix for Direct inventory
     '<<<<
 
@@ -289,10 +288,8 @@ Module Declarations
     Public GISPOTENTIAL As Boolean = False
     Public GISNORKOL As Boolean = False
 
-    'BA-793
     Public GPRLOCATIONUSERACTION As Boolean = False
 
-    'C2F-82
     Public GRESTOREHEADER(33) As String
     ''' <summary>
     ''' VB declares the upper bound, not the length, so the header array above holds 34 slots (0 to
@@ -300,6 +297,6 @@ Module Declarations
     ''' </summary>
     Public GRESTOREITEMSLIST(34) As String
 
-    'BA-1428 disable doUpdateUI after reload for fix page 2 issues
+    'disable doUpdateUI after reload for fix page 2 issues
     Public GCANUPDATEUI As Boolean = True
 End Module

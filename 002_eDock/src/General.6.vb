@@ -102,7 +102,6 @@ Partial Module General
                     Loop
                 End If
             Else
-                'MM-28
                 f.lblWarehouse.Text = GWAREHOUSENM
             End If
 
@@ -130,7 +129,7 @@ Partial Module General
             f.txtCommentDefault.Text = ""
 
             f.lvwItems.Items.Clear()
-            'Include selected unit of measure label for Net Weight (MM-12)
+            'Include selected unit of measure label for Net Weight
             f.lblReceivingWt.Text = "Weight (" & IIf(GSCALEWTUOM = "KG", "KG", IIf(GSCALEWTUOM = "LBS", "LBS", "MT")) & ")"
             f.lblReceivingScaleNet.Text = "Net (" & IIf(GSCALEWTUOM = "KG", "KG", IIf(GSCALEWTUOM = "LBS", "LBS", "MT")) & ")"
             f.lblShippingScaleNet.Text = "Net (" & IIf(GSCALEWTUOM = "KG", "KG", IIf(GSCALEWTUOM = "LBS", "LBS", "MT")) & ")"
@@ -389,7 +388,6 @@ Partial Module General
                 'Load PP Plant PP Melt Dropdown
                 Fill_Grain(f.cboPlasticsMelt)
             Else
-                'US-17
                 Fill_InvClasses(f.cboPRItemClass)
                 Fill_UnitTypes(f.cboPRItemUnitType)
                 'Remove only the weight scale and add the one axle in process receiving
@@ -414,7 +412,6 @@ Partial Module General
 
             End If
 
-            'US-58
             Fill_BasisWeightUOM(f.cboChkRollBWUOM)
             Fill_BasisWeightUOM(f.cboChkSheetBWUOM)
             Fill_CoreSizeUOM(f.cboChkRollCoreSizeUOM)
@@ -489,7 +486,6 @@ Partial Module General
 
             Fill_UnitTypes(f.cboChkUnitType)
 
-            'US-124
             Fill_PhysicalJobs(f.cboChkPhysicalJob)
 
             f.ChkBoxIsChecked = False

@@ -80,7 +80,7 @@ Partial Module Receiving
 			End If
 
 
-			' 1764q Check for invoice only load and force invoice status
+			' Check for invoice only load and force invoice status
 			If GDIRECTINV And f.lvwItems.Items.Count > 0 And f.cboStatus.Text = "POSTED" Then bPrevInvoiced = True
 
 			If bPrevInvoiced = False Then
@@ -236,7 +236,7 @@ Partial Module Receiving
 					.Parameters.AddWithValue("@GrossDt", IIf(IsNothing(f.GrossDtRcv), DBNull.Value, f.GrossDtRcv))
 					'-V3.5.0187 - This date is null-able.
 					.Parameters.AddWithValue("@TareDt", IIf(IsNothing(f.TareDtRcv), DBNull.Value, f.TareDtRcv))
-					.Parameters.AddWithValue("@Invoice", IIf(bPrevInvoiced, 1, 0))	' 1764q
+					.Parameters.AddWithValue("@Invoice", IIf(bPrevInvoiced, 1, 0))
 					.Parameters.AddWithValue("@InvoiceDesc", RTrim(f.cboCarrier.Text)) ' 1765
 
 					.Parameters.AddWithValue("@UpdatePostDate", GUPDATEPOSTDATE)
@@ -515,7 +515,7 @@ Partial Module Receiving
 				Dim VendorID As String
 				Dim COID As String
 				Dim FreightChrgBS As Double
-				Dim DSOID As String	' 1667q
+				Dim DSOID As String
 				Using cmd As New SqlClient.SqlCommand("EXEC q_eDock_GetWks @BuySellNo", cn, sqlTran)
 					Dim s As SqlClient.SqlDataReader
 
@@ -527,7 +527,7 @@ Partial Module Receiving
 						VendorID = s("VendorID")
 						COID = s("COID")
 						FreightChrgBS = CnvNum(s("PFreightChg"))
-						DSOID = Trim(CnvText(s("ReferrerNo2")))	' 1660q
+						DSOID = Trim(CnvText(s("ReferrerNo2")))
 					End If
 					s.Close()
 				End Using
@@ -799,7 +799,7 @@ Partial Module Receiving
 				cmd.ExecuteNonQuery()
 			End Using
 
-			' 1764q Set after updates in case of errors and to check for prev invoiced
+			' Set after updates in case of errors and to check for prev invoiced
 			If bPrevInvoiced = True Then f.PrevInvoiced = True
 
 			' Commit Transaction
@@ -810,7 +810,7 @@ Partial Module Receiving
 			cn.Close()
 
 			' Print scaleticket if necessary
-			' Bug 1421, 1991 print scaleticket if necessary
+			' print scaleticket if necessary
 			If GISREPOLY Then PrintScaleTicket(f.ID, "Receiving", False, True)
 
 			'**************************** Post Update processing ************************************
