@@ -147,7 +147,7 @@ CREATE TABLE IF NOT EXISTS BuySell (
   EditStamp INT NOT NULL DEFAULT 1 -- the load stamp; each save checks it (q_GetTimeStamp) and moves it on
 );
 
--- Shared by several issues' files (schema/NN_*.sql): each of them adds the columns it uses with
+-- Shared by the per-tab files (schema/NN_*.sql): each of them adds the columns it uses with
 -- ALTER TABLE ... ADD COLUMN IF NOT EXISTS. BuySell also gets NetWt here (q_UpdateBuySellBuckets).
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS NetWt DECIMAL(18,4) NOT NULL DEFAULT 0;
 -- Worksheet lines: PWeight on receiving (purchase) lines, SWeight on shipping (sale) lines.

@@ -1,12 +1,12 @@
 USE eDock;
--- Open Tickets tab (issue 11): find a ticket by number, search by order number, and the seed the
+-- Open Tickets tab: find a ticket by number, search by order number, and the seed the
 -- list's filters, the warehouse change and the warehouse group need (tickets 1100-1199, WH02).
 
 DELIMITER //
 
 -- Ticket by number for txtSearch: (ticket, RECEIVING/SHIPPING, warehouse name, WksStatus), or a
 -- single 'No Results' row. Serial mode finds worksheets; bulk mode finds shipping worksheets (its
--- receiving tickets are plant receiving tickets: the lead joins issue 14's table here).
+-- receiving tickets are plant receiving tickets: the lead joins 14_plant_receiving.sql's table here).
 CREATE OR REPLACE PROCEDURE q_eDock_WksLookup(p_Search VARCHAR(30), p_Recycling VARCHAR(5))
 BEGIN
   IF EXISTS (SELECT 1 FROM BuySell WHERE BuySellNo = TRIM(p_Search)

@@ -1,5 +1,5 @@
 USE eDock;
--- Serial receiving (issue 12): ticket header, item lines, lots, contracts, expenses, and the procedures the Receiving tab calls.
+-- Serial receiving: ticket header, item lines, lots, contracts, expenses, and the procedures the Receiving tab calls.
 
 -- Receiving ticket header columns (BuySell). ShippingDt is the receive date; ShippingOK the eDock status.
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS ShippingDt DATETIME NULL;

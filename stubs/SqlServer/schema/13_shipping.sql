@@ -1,5 +1,5 @@
 USE eDock;
--- Issue 13, serial Shipping tab: the shipping ticket (BuySell header, WksDetail pick lines), inventory
+-- Serial Shipping tab: the shipping ticket (BuySell header, WksDetail pick lines), inventory
 -- picking by lot or serial, inventory look-ups, and seed rows (tickets 1300-1399, lots L13-*, serials S13-*).
 
 -- Shipping header columns on BuySell (q_eDock_SaveShipment / q_eDock_GetShipment).

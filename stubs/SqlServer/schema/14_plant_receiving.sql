@@ -1,4 +1,4 @@
--- Issue 14, plant receiving (bulk mode): scale tickets and their lines, dispatch jobs, routes and
+-- Plant receiving (bulk mode): scale tickets and their lines, dispatch jobs, routes and
 -- stops, purchase contracts with price lists, their procedures, and seed tickets 1400-1499.
 USE eDock;
 
@@ -77,7 +77,7 @@ CREATE TABLE IF NOT EXISTS DispatchRouteStop (
   PRIMARY KEY (RouteID, StopNo)
 );
 
--- Purchase contracts (issue 12's PurchaseContract / PurchaseContractGrade, shared): a plant
+-- Purchase contracts (12_receiving.sql's PurchaseContract / PurchaseContractGrade, shared): a plant
 -- contract also names the supplier's location, department, validity dates, contract number and
 -- currency; its grade rows are its price list (PO_ID the PPO_ID the code reads).
 CREATE TABLE IF NOT EXISTS PurchaseContract (PONumber VARCHAR(30) NOT NULL PRIMARY KEY, VendorID VARCHAR(20), PODesc VARCHAR(100));
@@ -450,13 +450,13 @@ INSERT IGNORE INTO PlantRcvTicket (ScaleTicketNo, ScaleTicketType, Status, COID,
   CpLocation, PONumber, DispatchJobNo, CarrierID, EquipmentType, EquipmentNo, TruckNo, Driver, WarehouseNm, TareWt,
   GrossWt, NetWt, WeightUOM, Notes, RefNo, BuySellNo) VALUES
   (1400, '1', 'OPEN', '01', 'STANDARD', CURDATE(), 'admin', 'S14-SUPP', 'MAIN', 'PO14-001', 1403, 'C14-CARR', 'Trailer',
-   'TR-1403', 'T-100', 'John Driver', 'Main Warehouse', 15000, 45000, 30000, 'L', 'Seed ticket of issue 14', 'REQ-1403', 'PR1400');
+   'TR-1403', 'T-100', 'John Driver', 'Main Warehouse', 15000, 45000, 30000, 'L', 'Seed ticket', 'REQ-1403', 'PR1400');
 INSERT IGNORE INTO PlantRcvLine (DetailID, ScaleTicketNo, SeqNo, BuySellNo, AllocType, CpID, Location, Price, PriceUOM,
   Amount, PONumber, POID, Units, UnitType, GradeID, GradeDesc, Weight, UserID) VALUES
   (1400, 1400, 1, 'PR1400', 0, 'S14-SUPP', 'MAIN', 85, 'S', 850, 'PO14-001', 1401, 20, 'BALE', 'OCC', 'Old Corrugated Containers', 20000, 'admin'),
   (1401, 1400, 2, 'PR1400', 0, 'S14-SUPP', 'MAIN', 60, 'S', 300, 'PO14-001', 1402, 10, 'BALE', 'ONP', 'Old Newsprint', 10000, 'admin');
 INSERT IGNORE INTO BuySell (BuySellNo, OrderType, OrderNo, CpID, ShipFromID, COID, RefPONo, RefEquipNo, Notes, NetWt, ScaleTicketNo) VALUES
-  ('PR1400', 'RECEIVING', 'PO14-001', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 'TR-1403', 'Seed ticket of issue 14', 30000, 1400);
+  ('PR1400', 'RECEIVING', 'PO14-001', 'S14-SUPP', 'S14-SUPP', '01', 'PO14-001', 'TR-1403', 'Seed ticket', 30000, 1400);
 -- Ticket 1499 (COMPLETED, one item) holds job 1402 and route 1452, so they show as linked elsewhere.
 INSERT IGNORE INTO PlantRcvTicket (ScaleTicketNo, ScaleTicketType, Status, COID, ReceiveDtTm, UserID, CpID, CpLocation,
   DispatchJobNo, WarehouseNm, GrossWt, TareWt, NetWt, WeightUOM, BuySellNo) VALUES

@@ -1,5 +1,5 @@
 USE eDock;
--- Plant shipping (bulk mode, issue 15): sales orders shipped by release, the plant shipment (a BuySell
+-- Plant shipping (bulk mode): sales orders shipped by release, the plant shipment (a BuySell
 -- row of OrderType 'SHIPPING' with its lines in WksDetail), its delivery (WKSDelivery), containers and
 -- GL distribution; the procedures PlantShipping.vb reaches; seed tickets 1500-1599.
 
@@ -47,7 +47,7 @@ CREATE TABLE IF NOT EXISTS ContainerShipping (
 );
 
 -- Deliveries (the carrier's freight row of a worksheet) and GL distribution: made here if absent,
--- then each column added, so another issue's file may hold them too.
+-- then each column added, so another tab's file may hold them too.
 CREATE TABLE IF NOT EXISTS WKSDelivery (
   ItemID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   BuySellNo VARCHAR(20) NOT NULL,

@@ -1,4 +1,4 @@
--- Check tab (issue 16): checking an inventory item in, physical counts against a job, missing
+-- Check tab: checking an inventory item in, physical counts against a job, missing
 -- items, count sessions and their items. MariaDB dialect; parameters are p_<T-SQL name>.
 USE eDock;
 

@@ -1,5 +1,5 @@
 USE eDock;
--- Staging tab (issue 17): the order list of an account and a new (staged) receiving or shipping
+-- Staging tab: the order list of an account and a new (staged) receiving or shipping
 -- worksheet made from an order with its lines; seed accounts and orders 17. The orders are those of
 -- the other tabs: a purchase order is a purchase contract (PurchaseContract, VendorID the supplier)
 -- with its grades (PurchaseContractGrade: 12_receiving.sql); a sales order is a SalesOrder of the

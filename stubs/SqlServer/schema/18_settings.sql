@@ -1,5 +1,5 @@
 USE eDock;
--- Settings tab (issue 18): scale set-up procedures and seed scales (stubs/Scale answers on 127.0.0.1:5001).
+-- Settings tab: scale set-up procedures and seed scales (stubs/Scale answers on 127.0.0.1:5001).
 
 DELIMITER //
 

@@ -1,5 +1,5 @@
 USE eDock;
--- Ticket photos (issue 19): the main database's own DocumentImage table, the photo procedures of
+-- Ticket photos: the main database's own DocumentImage table, the photo procedures of
 -- frmPictureHomevb (General.3.vb WebcamSave, GetTicketImages, DeleteImage) and tickets to try them on.
 -- The documents are kept in valneFen_Documents.DocumentImage when that database exists (eDock's own
 -- test for GUSEIMAGEDATABASE, General.2.vb:460), else in this database's DocumentImage.

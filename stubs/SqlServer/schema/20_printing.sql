@@ -1,4 +1,4 @@
--- Printing (issue 20): report templates, label document values and documents attached to tickets.
+-- Printing: report templates, label document values and documents attached to tickets.
 -- Templates are stubs/C1's plain XML (see stubs/C1/Report.vb), one per form name the code asks for.
 USE eDock;
 
@@ -75,12 +75,12 @@ CREATE TABLE IF NOT EXISTS xDocLabelValues (
   GradeID TEXT
 );
 -- Documents attached to a worksheet (AttachDocument): RefFile is the DocumentImage DocID.
--- Ticket columns the reports read (issue 13's shipping header and pick lines add the same ones).
+-- Ticket columns the reports read (13_shipping.sql's shipping header and pick lines add the same ones).
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS ShippingDt DATETIME NULL;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS CarrierID VARCHAR(20) NULL;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS BOL VARCHAR(30) NULL;
-ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS BLNo VARCHAR(30) NULL; -- a receipt's BOL (issue 12)
-ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS RefCarrierID VARCHAR(20) NULL; -- a plant shipment's carrier (issue 15)
+ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS BLNo VARCHAR(30) NULL; -- a receipt's BOL (receiving)
+ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS RefCarrierID VARCHAR(20) NULL; -- a plant shipment's carrier
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS TareWt DECIMAL(18,4) NOT NULL DEFAULT 0;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS GrossWt DECIMAL(18,4) NOT NULL DEFAULT 0;
 ALTER TABLE BuySell ADD COLUMN IF NOT EXISTS SealNo VARCHAR(30) NULL;
@@ -222,7 +222,7 @@ END//
 
 -- The hold flag (bit: the code reads "False" as not held) and the address type of a label's ticket;
 -- one row even for a number that is no ticket (the label code passes both values on).
--- Reached by the label routines of Receiving (issue 12) and Check (issue 16).
+-- Reached by the label routines of Receiving and Check.
 CREATE OR REPLACE PROCEDURE q_WksLabelInfoEdock(p_BuysellNo VARCHAR(30))
 BEGIN
   DECLARE h BOOLEAN DEFAULT FALSE; -- a BOOLEAN variable reaches the client as bit
@@ -279,7 +279,7 @@ BEGIN
   CALL eDock_TicketRows(p_WksNo);
 END//
 
--- The plant receiving ticket (issue 14's PlantRcvTicket and its lines) of a worksheet; a worksheet
+-- The plant receiving ticket (PlantRcvTicket and its lines) of a worksheet; a worksheet
 -- with no plant ticket prints from its own lines.
 CREATE OR REPLACE PROCEDURE q_eDock_GetPlantRcvTicket(p_WksNo VARCHAR(20))
 BEGIN
