@@ -75,7 +75,7 @@ Public Class CheckTests
         Return i
     End Function
 
-    ' Job 1: an item found by roll number, edited and saved; found again by item id, it shows the edits.
+    ' An item found by roll number, edited and saved; found again by item id, it shows the edits.
     <Fact>
     Public Sub ItemFoundByRollNoIsEditedSavedAndShownByItemId()
         Dim oldSetting As String = Nothing, f As frmMain = Nothing
@@ -117,7 +117,7 @@ Public Class CheckTests
         End Try
     End Sub
 
-    ' Job 2: with physical job J16-0001 chosen, an item checked in is counted against the job, in the
+    ' With physical job J16-0001 chosen, an item checked in is counted against the job, in the
     ' session typed, whose totals come back; chosen again for the loaded item, the job shows it counted.
     <Fact>
     Public Sub ItemCheckedInAPhysicalJobIsCountedAgainstItInTheSession()
@@ -156,7 +156,7 @@ Public Class CheckTests
         End Try
     End Sub
 
-    ' Job 3: an unknown serial in a job may become a missing item (Search asks, then opens
+    ' An unknown serial in a job may become a missing item (Search asks, then opens
     ' frmMissingItem in add mode). Saved as the dialog saves it, the serial is then found as a missing
     ' item of that job, opens in edit mode with its values, and is gone once deleted.
     <Fact>
@@ -224,7 +224,7 @@ Public Class CheckTests
         End Try
     End Sub
 
-    ' Job 4: a session id typed (txtSessionID's Leave) shows the session's totals; its items are
+    ' A session id typed (txtSessionID's Leave) shows the session's totals; its items are
     ' listed, and exported to the Excel stand-in, whose window shows the headings and the rows.
     <Fact>
     Public Sub SessionItemsAreListedAndExportedToExcel()

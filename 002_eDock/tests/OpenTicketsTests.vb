@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-' The Open Tickets tab (issue 11) against the stand-in: seed tickets 1101-1112 of
+' The Open Tickets tab against the stand-in: seed tickets 1101-1112 of
 ' schema/11_open_tickets.sql (warehouses Main Warehouse / WH01 and North Warehouse / WH02).
 Public Class OpenTicketsTests
     Private Shared ReadOnly FilterKeys As String() = {"OpenSearchDate", "OpenSearchTypeReceiving", "OpenSearchTypeShipping",

@@ -1,6 +1,6 @@
 Imports Xunit
 
-' Ticket photos (issue 19): the photo window (frmPictureHomevb) as frmMain's image buttons open it,
+' Ticket photos: the photo window (frmPictureHomevb) as frmMain's image buttons open it,
 ' on the stand-in camera (stubs/AForge) switched on in Settings, against the SQL Server stand-in.
 ' Seed tickets 1903 (receiving) and 1904 (shipping); every test leaves them without photos and puts
 ' the webcam settings back.
@@ -99,7 +99,7 @@ Public Class PhotoTests
         pb.Image.Dispose()
     End Sub
 
-    ' Job 2: a photo taken in the window of a receiving ticket is stored gzip-compressed and comes
+    ' A photo taken in the window of a receiving ticket is stored gzip-compressed and comes
     ' back through BlobToFile byte for byte as the stamped JPEG WebcamSave wrote; the list shows it.
     <Fact>
     Public Sub PhotoTakenInTheWindowIsStoredAndReadBackByteForByte()
@@ -139,7 +139,7 @@ Public Class PhotoTests
         End Try
     End Sub
 
-    ' Job 1: the window lists a ticket's two photos as thumbnails and none for another ticket; a
+    ' The window lists a ticket's two photos as thumbnails and none for another ticket; a
     ' click on one enlarges it.
     <Fact>
     Public Sub WindowListsTheTicketsPhotosAndEnlargesOne()
@@ -170,7 +170,7 @@ Public Class PhotoTests
         End Try
     End Sub
 
-    ' Job 3: DELETE removes the selected photo; the list and the ticket keep the other.
+    ' DELETE removes the selected photo; the list and the ticket keep the other.
     <Fact>
     Public Sub DeleteRemovesTheSelectedPhoto()
         Dim f As frmMain = TestSession.LoggedOnMain()
@@ -193,7 +193,7 @@ Public Class PhotoTests
         End Try
     End Sub
 
-    ' Job 4: shipping, plant receiving and plant shipping windows (mode and reference as their
+    ' Shipping, plant receiving and plant shipping windows (mode and reference as their
     ' buttons pass them) take, list and delete their own photos: receiving kinds as RefType D under
     ' ID, shipping kinds as W under ShipID.
     <Fact>

@@ -1,6 +1,6 @@
 Imports Xunit
 
-' Plant receiving in bulk mode (issue 14), against the stand-in with the seed of
+' Plant receiving in bulk mode, against the stand-in with the seed of
 ' stubs/SqlServer/schema/14_plant_receiving.sql: supplier S14-SUPP with contract PO14-001, dispatch
 ' jobs 1401-1403 (1402 held by ticket 1499), routes 1451-1452 (1452 held by 1499), ticket 1400.
 Public Class PlantReceivingTests

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports Xunit
 
-' Plant shipping in bulk mode (issue 15), against the stand-in with the seed of
+' Plant shipping in bulk mode, against the stand-in with the seed of
 ' stubs/SqlServer/schema/15_plant_shipping.sql: sales order S15-0001 (release 1 = shipment 1501 with
 ' two lines and carrier CARR01), S15-0002 on hold, release 3 on the closed shipment 1503. A test that
 ' saves works on a release of its own (T15), which it adds and takes away again.

@@ -5,7 +5,7 @@ Imports Xunit
 
 ' Printing against the stand-ins (schema/20_printing.sql): shipping ticket 2001 (two lots picked,
 ' gross 34,390, net 2,390) and receiving ticket 2002 (lots L20-0011 OCC and L20-0012 MIX, net 2,150);
-' the check label uses issue 16's bale 16003. Every print here goes to the preview (frmDocumentViewer,
+' the check label uses bale 16003. Every print here goes to the preview (frmDocumentViewer,
 ' shown modeless and closed again) or only to the attached PDF; the PDFs a print attaches are read
 ' back from the database and removed in a Finally.
 Public Class PrintingTests
@@ -37,7 +37,7 @@ Public Class PrintingTests
         Assert.Equal(1, t.Rows.Count)
         Assert.Equal("1", t.Rows(0)("IsCompressed").ToString)
         ' Read back as the code reads an attached document (General.BlobToFile).
-        Dim file As String = Path.Combine(Path.GetTempPath(), "i20-attached.pdf")
+        Dim file As String = Path.Combine(Path.GetTempPath(), "edock-print-attached.pdf")
         General.BlobToFile(CType(t.Rows(0)("Blob_Image"), Byte()), CInt(t.Rows(0)("Blob_Size")), file)
         Dim pdf As Byte() = IO.File.ReadAllBytes(file)
         IO.File.Delete(file)
@@ -49,7 +49,7 @@ Public Class PrintingTests
     Private Function PreviewText() As String
         Dim v As frmDocumentViewer = System.Windows.Forms.Application.OpenForms.OfType(Of frmDocumentViewer).LastOrDefault()
         Assert.NotNull(v)
-        Dim file As String = Path.Combine(Path.GetTempPath(), "i20-preview.pdf")
+        Dim file As String = Path.Combine(Path.GetTempPath(), "edock-print-preview.pdf")
         v.C1Report1.RenderToFile(file, C1.C1Report.FileFormatEnum.PDF)
         v.Close() : v.Dispose()
         Dim text As String = PdfText(IO.File.ReadAllBytes(file))
@@ -63,7 +63,7 @@ Public Class PrintingTests
         Next
     End Sub
 
-    ' Jobs 4 and 8: the shipping ticket (file only), BOL, packing list and pick list of ticket 2001; the
+    ' The shipping ticket (file only), BOL, packing list and pick list of ticket 2001; the
     ' PDFs attached to it are the ones written, and the text shows the ticket, its weights and grades.
     <Fact>
     Public Sub ShippingTicketBolPackingListAndPickListPrintFromTheTicket()
@@ -126,7 +126,7 @@ Public Class PrintingTests
         End Try
     End Sub
 
-    ' Jobs 1, 3 and 5: the receiving scale ticket of 2002 in both formats and its breakdown sheet with
+    ' The receiving scale ticket of 2002 in both formats and its breakdown sheet with
     ' the weights the screen shows; a plant receiving ticket.
     <Fact>
     Public Sub ReceivingTicketsAndBreakdownSheetPrintFromTheTicket()
@@ -151,7 +151,7 @@ Public Class PrintingTests
             Assert.Contains("MIX", text)
             Assert.Contains("L20-0011", PreviewText())
 
-            ' Job 5: issue 14's plant ticket 1400 (worksheet PR1400), previewed.
+            ' Plant ticket 1400 (worksheet PR1400), previewed.
             GPRINTFORMAT = "Ticket"
             PlantReceiving.PrintScaleTicket("PR1400", "Receiving", False)
             text = PdfText(AttachedPdf("PR1400", "Receiving Ticket"))
@@ -179,7 +179,7 @@ Public Class PrintingTests
         End Try
     End Sub
 
-    ' Jobs 7 and 2: the check label of item 16003 saves its values as a document, the label reads them
+    ' The check label of item 16003 saves its values as a document, the label reads them
     ' through xDoc_GetDocValues, and the document is deleted after; the labels of a receipt's lots
     ' with each lot's gross and tare.
     <Fact>
@@ -217,7 +217,7 @@ Public Class PrintingTests
                 Assert.Equal(0, Rows("SELECT DocID FROM xDocument WHERE DocID = @d", "@d", CInt(m.Groups(1).Value)).Rows.Count)
             Next
 
-            ' Job 2's LABELS: one label a lot of receipt 2002, lot number as text and between '*'.
+            ' LABELS: one label a lot of receipt 2002, lot number as text and between '*'.
             f.ID = "2002"
             For Each lot In {"L20-0011", "L20-0012"}
                 f.lvwItems.Items.Add(New Telerik.WinControls.UI.ListViewDataItem(lot) With {.Tag = lot & vbTab & "2002"})
@@ -262,7 +262,7 @@ Public Class PrintingTests
                     Dim id As Long = New SqlCommand("xDoc_GetFormIDbyName '" & form & "'", Declarations.cn).ExecuteScalar
                     Assert.NotEqual(0L, id)
                     Dim name As String = New SqlCommand("xDoc_GetReportName " & id, Declarations.cn).ExecuteScalar
-                    Dim file As String = Path.Combine(Path.GetTempPath(), "i20-" & form & ".xml")
+                    Dim file As String = Path.Combine(Path.GetTempPath(), "edock-print-" & form & ".xml")
                     IO.File.WriteAllBytes(file, CType(Rows("select * from xDocForm where DocFormID=@id", "@id", id).Rows(0)("XMLTemplate"), Byte()))
                     Using r As New C1.C1Report.C1Report
                         r.Load(file, name)

@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 Imports Microsoft.Win32
 Imports Xunit
 
-' The Settings tab (issue 18). Needs the SQL Server stand-in with the seed data and a display
+' The Settings tab. Needs the SQL Server stand-in with the seed data and a display
 ' (.ci/run starts both), and stubs/Scale and stubs/osk built (dotnet test eDock.sln builds them).
 ' Each test puts back the registry values and rows it changes.
 Public Class SettingsTests

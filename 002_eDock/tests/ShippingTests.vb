@@ -28,7 +28,7 @@ Public Class ShippingTests
         Return f.lvwShipItems.Items.Select(Function(li) GetField(li.Tag, 1, vbTab)).ToList()
     End Function
 
-    ' Job 1: the header is edited, saved and read back by a refresh; the edit stamp moves on.
+    ' The header is edited, saved and read back by a refresh; the edit stamp moves on.
     <Fact>
     Public Sub SavedHeaderReadsBack()
         Dim f = TestSession.LoggedOnMain()
@@ -91,7 +91,7 @@ Public Class ShippingTests
         End Try
     End Sub
 
-    ' Jobs 3 and 5: a lot picked by its number (Pick Item's dialog) and one by its serial (the
+    ' A lot picked by its number (Pick Item's dialog) and one by its serial (the
     ' scanner's list, serial search) are saved onto the ticket; a removed item (as Item_Delete leaves
     ' it for Save) goes back to stock.
     <Fact>
@@ -182,7 +182,7 @@ Public Class ShippingTests
         End Try
     End Sub
 
-    ' Job 4: the look-up by grade and by the customer's reserved order, the chosen lines added to the
+    ' The look-up by grade and by the customer's reserved order, the chosen lines added to the
     ' ticket as Item_AddByLkup adds them, and why a scanned item is not on the list.
     <Fact>
     Public Sub LookupByGradeAndByOrderAddsLines()
@@ -234,7 +234,7 @@ Public Class ShippingTests
         End Try
     End Sub
 
-    ' Job 2: gross and tare read from the truck scale (the scale stand-in on $SCALE_PORT, a scale row
+    ' Gross and tare read from the truck scale (the scale stand-in on $SCALE_PORT, a scale row
     ' of this test pointing at it) by the Gross and Tare buttons, then saved with their times.
     <Fact>
     Public Sub TruckWeighedOnTheScaleStandIn()
