@@ -1,5 +1,5 @@
-' Stands in for two ComponentOne namespaces eDock only imports (C1.C1Excel in GENERAL.10.vb,
-' C1.Win.C1Report in General.6.vb) and never uses; the real library can't be had here. One empty
+' Stands in for two ComponentOne namespaces eDock only imports (C1.C1Excel in General.ScalesAndWarehouses.vb,
+' C1.Win.C1Report in General.InitForm.vb) and never uses; the real library can't be had here. One empty
 ' type each lets those Imports resolve.
 
 Namespace C1.C1Excel

@@ -1,5 +1,5 @@
 ' Stands in for a truck or floor scale (a device that can't be had here): the scale's indicator
-' on the network, as eDock's IP scale mode reads it (General.11.vb Scale_GetWt). It listens on
+' on the network, as eDock's IP scale mode reads it (General.ScaleRead.vb Scale_GetWt). It listens on
 ' 127.0.0.1 and on each connection sends the weight now on the scale as one frame, then closes:
 '     <start character> <weight> <end character>
 ' The start and end characters are those set for the scale in eDock's Settings (ScaleSetting

@@ -28,7 +28,7 @@ Namespace Telerik.WinControls
     End Enum
 
     Public Enum ValueResetFlags
-        ' 32 is the value eDock passes in CType form (frmMain.4.vb).
+        ' 32 is the value eDock passes in CType form (frmMain.TabsAndOpenTickets.vb).
         Local = 32
     End Enum
 

@@ -1,8 +1,8 @@
 USE eDock;
 -- Ticket photos: the main database's own DocumentImage table, the photo procedures of
--- frmPictureHomevb (General.3.vb WebcamSave, GetTicketImages, DeleteImage) and tickets to try them on.
+-- frmPictureHomevb (General.WebcamLocksAndImages.vb WebcamSave, GetTicketImages, DeleteImage) and tickets to try them on.
 -- The documents are kept in valneFen_Documents.DocumentImage when that database exists (eDock's own
--- test for GUSEIMAGEDATABASE, General.2.vb:460), else in this database's DocumentImage.
+-- test for GUSEIMAGEDATABASE, General.SetUp.vb), else in this database's DocumentImage.
 
 CREATE TABLE IF NOT EXISTS DocumentImage (
   DocID BIGINT NOT NULL PRIMARY KEY,
