@@ -9,11 +9,11 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 root=$(pwd)
-dotnet build 002_eDock/src/eDock.vbproj -v q -nologo > /dev/null
+dotnet build eDock/src/eDock.vbproj -v q -nologo > /dev/null
 dotnet build stubs/SqlServer/SqlServer.vbproj -v q -nologo > /dev/null
 dotnet build stubs/Scale/Scale.vbproj -v q -nologo > /dev/null
 dotnet build stubs/osk/osk.vbproj -v q -nologo > /dev/null
-cp stubs/osk/bin/Debug/net48/osk.exe 002_eDock/src/bin/Debug/net48/
+cp stubs/osk/bin/Debug/net48/osk.exe eDock/src/bin/Debug/net48/
 dotnet build stubs/BarcodeFont/BarcodeFont.vbproj -v q -nologo > /dev/null
 # The labels' barcode font (stubs/BarcodeFont) into ~/.fonts, where Mono's font list finds it.
 mono stubs/BarcodeFont/bin/Debug/net48/BarcodeFont.exe > /dev/null && fc-cache "$HOME/.fonts"
@@ -24,5 +24,5 @@ mono stubs/Scale/bin/Debug/net48/Scale.exe "${SCALE_PORT:-5001}" "$weight" > "$(
 scale=$!
 trap 'kill $scale 2> /dev/null; bash "$root/stubs/SqlServer/db.sh" stop' EXIT
 bash stubs/printer.sh
-cd 002_eDock/src/bin/Debug/net48
+cd eDock/src/bin/Debug/net48
 LANG=en_US.UTF-8 MONO_IOMAP=all mono eDock.exe "$@"
