@@ -47,7 +47,7 @@ Module PlantShipping
                 ShipPrompt = CnvText(dr.Item(0))
                 If ShipPrompt <> "" Then
                     cn.Close()
-                    If GPESSLOCKING And BuySellNo <> GLASTSHIPPING Then ReleaseLock(BuySellNo)
+                    If GPESSLOCKING Then ReleaseLock(BuySellNo) : ReleaseLock(GLASTSHIPPING)
                     MsgBox(ShipPrompt, vbOKOnly + vbExclamation, "Checking")
                     Call Clear(f)
                     Exit Sub
@@ -143,7 +143,7 @@ Module PlantShipping
                 f.BSTimeStamp = CnvNum(dr.Item("LastEdit"))
             Else
                 cn.Close()
-                If GPESSLOCKING And BuySellNo <> GLASTSHIPPING Then ReleaseLock(BuySellNo)
+                If GPESSLOCKING Then ReleaseLock(BuySellNo) : ReleaseLock(GLASTSHIPPING)
                 MsgBox("Selected pickup worksheet is not available for shipping.", vbOKOnly + vbExclamation, "Checking")
                 Call Clear(f)
                 Exit Sub
@@ -273,6 +273,7 @@ Module PlantShipping
             ' another department stays on screen.
             If GlAcct <> GDEFDEPT And GLOCKDEFDEPT = True Then
                 cn.Close()
+                If GPESSLOCKING Then ReleaseLock(BuySellNo) : ReleaseLock(GLASTSHIPPING)
                 Clear(f)
                 MsgBox("You do not have permission to view Receiving Tickets of other departments.", vbOKOnly + vbExclamation, "Shipping")
                 Exit Sub
