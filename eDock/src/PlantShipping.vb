@@ -2083,8 +2083,8 @@ clearhere:
                     .AddWithValue("@CntNo", CntNo)
                     .AddWithValue("@SealNo", SealNo)
                     .AddWithValue("@BookingNo", BookingNo)
-                    ' @WtUOM takes Rcv_SWeightUOM as it was last set in the detail loop above.
-                    .AddWithValue("@WtUOM", If(Rcv_SWeightUOM, ""))
+                    ' TotalNetWt is in the scale unit, so @WtUOM is its one-letter code.
+                    .AddWithValue("@WtUOM", Left(GSCALEWTUOM, 1))
                 End With
                 cmd.ExecuteNonQuery()
             End If
