@@ -68,6 +68,7 @@ Partial Module PlantReceiving
             GRESTOREHEADER(30) = CnvText(f.txtPRTruckNo.Text)
             GRESTOREHEADER(31) = CnvText(f.TicketType)
             GRESTOREHEADER(32) = CnvText(f.BuySellNo)
+            GRESTOREHEADER(33) = IIf(f.IsManualContract, "T", "")
 
             Dim s As String = ""
 

@@ -30,7 +30,7 @@ Partial Module PlantReceiving
             Dim RouteNo As Long
 
 
-            ' Header fields are split on "~" and read by position, 0 through 32. A shorter header
+            ' Header fields are split on "~" and read by position, 0 through 33. A shorter header
             ' throws on the first missing index, and the outer Catch handles it.
             Dim RestoreHeader As String() = Split(CType(My.Computer.Registry.GetValue( _
             "HKEY_CURRENT_USER\Software\Valnefen\eDock", "RestoreHeader", ""), String), "~")
@@ -133,7 +133,7 @@ Partial Module PlantReceiving
             f.ScaleTicketNotes = RestoreHeader(26).ToString
             f.InvoiceDt = RestoreHeader(27).ToString
             f.IsManualContract = False
-            If RestoreHeader(22).ToString = "T" Then f.IsManualContract = True
+            If RestoreHeader(33).ToString = "T" Then f.IsManualContract = True
 
             ' These keep the weights as loaded, separate from later edits on the form.
             f.OldGrossWt = GrossWt
