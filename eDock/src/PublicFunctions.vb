@@ -106,7 +106,7 @@ Partial Module PublicFunctions
                 ElseIf InStr(1, GetAMPM, "PM") >= 1 Then
                     AMPM = " PM"
                 Else
-                    AMPM = " " & IIf(hr >= 12, "PM", "AM")
+                    AMPM = " " & IIf(Hour(Dt) >= 12, "PM", "AM")
                 End If
                 TimeDisplay = hour12 & ":" & min & ":" & sec & AMPM
             Else
