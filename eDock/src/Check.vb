@@ -655,10 +655,10 @@ Module Check
 
 
             ' The net weight is shown in the scale unit, so it is converted back to the item's own
-            ' unit and rounded to a whole number before saving. This overwrites txtChkNet, so the
+            ' unit and rounded to five decimals before saving. This overwrites txtChkNet, so the
             ' field shows the item-unit value afterwards unless the form is cleared.
             If ItemUOM <> Left(GSCALEWTUOM, 1) Then
-                f.txtChkNet.Text = CStr(Math.Round(CnvToUom(CDbl(f.txtChkNet.Text), GSCALEWTUOM, ItemUOM)))
+                f.txtChkNet.Text = CStr(Math.Round(CnvToUom(CDbl(f.txtChkNet.Text), GSCALEWTUOM, ItemUOM), 5))
             End If
 
 
