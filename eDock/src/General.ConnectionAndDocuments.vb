@@ -215,7 +215,7 @@ Partial Module General
             Dim cmd As New SqlClient.SqlCommand(sSelectSQL, cn)
             cmd.Parameters.AddWithValue("@RefID", If(WksNo, ""))
             cmd.Parameters.AddWithValue("@DocName", If(DocNm, ""))
-            cmd.Parameters.AddWithValue("@WksNo", WksNo.Trim)
+            cmd.Parameters.AddWithValue("@WksNo", CStr(CnvStgNum(WksNo)))
             cn.Open()
             ' If no row matches, ExecuteScalar returns Nothing, which gives 0 here. The link
             ' delete below is then skipped.
@@ -224,7 +224,7 @@ Partial Module General
             cmd = New SqlClient.SqlCommand(sSQL, cn)
             cmd.Parameters.AddWithValue("@RefID", If(WksNo, ""))
             cmd.Parameters.AddWithValue("@DocName", If(DocNm, ""))
-            cmd.Parameters.AddWithValue("@WksNo", WksNo.Trim)
+            cmd.Parameters.AddWithValue("@WksNo", CStr(CnvStgNum(WksNo)))
             iRes = cmd.ExecuteNonQuery
 
             ' Only WksDocument rows that point to this one image are removed.
