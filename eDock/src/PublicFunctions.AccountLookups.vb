@@ -182,7 +182,7 @@ Err_Renamed:
 
         Return "Provider=SQLOLEDB;Data Source=" & GetSetting("eDock", "Connection", "ServerNm", "") & _
                 ";Initial Catalog=" & GetSetting("eDock", "Connection", "DatabaseNm", "") & _
-                ";User ID=REPORT_USER;Password=REPORT_PASSWORD"
+                ";User ID=" & GetSetting("eDock", "Connection", "UserNm", "valnefenuser") & ";Password=" & DeCrypt(GetSetting("eDock", "Connection", "Password", ""), "ENCRYPTION_KEY_PLACEHOLDER")
 
     End Function
 
