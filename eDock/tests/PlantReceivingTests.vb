@@ -364,6 +364,7 @@ Public Class PlantReceivingTests
                 EnterItem(f, "OCC", 5000, 5)
                 PlantReceiving.Item_Insert(f, False, False)
                 EnterItem(f, "G14-SOP", 2500, 0)
+                f.IsManualContract = True ' a contract entered by hand: the restore keeps the mark
                 PlantReceiving.Item_Insert(f, True, False)
                 Assert.StartsWith(id & "~", CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Valnefen\eDock", "RestoreHeader", "")))
                 f.Dispose()
@@ -379,6 +380,7 @@ Public Class PlantReceivingTests
                 Assert.Equal("PO14-001", g.lblPROrder.Text)
                 Assert.Equal(2, g.lvwPRItems.Items.Count)
                 Assert.Equal("7,500 LBS", g.lblPRTotalNetWt.Text)
+                Assert.True(g.IsManualContract)
                 Assert.Equal("admin", CStr(Scalar("SELECT UserID FROM SystemLocking WHERE ObjectNm = 'SCALETICKET' AND ObjectID = '" & id & "'")))
                 ' Calc takes Allocation% of the recovered net (40,000 - 10,000).
                 PlantReceiving.Item_Add(g)
