@@ -159,6 +159,11 @@ Public Class PrintingTests
             Assert.Contains("30,000", text)
             Assert.Contains("Old Newsprint", text)
             Assert.Contains("Plant Supplier 14", PreviewText())
+            ' Printed again, the plant ticket keeps one attached PDF.
+            PlantReceiving.PrintScaleTicket("PR1400", "Receiving", False)
+            PreviewText()
+            Assert.Equal(1, Rows("SELECT DocID FROM " & If(GUSEIMAGEDATABASE, "valneFen_Documents.DocumentImage", "DocumentImage") &
+                                 " WHERE RefID = 'PR1400' AND DocName = 'Receiving Ticket'").Rows.Count)
 
             f.ID = "2002"
             f.txtGross.Text = "30150" : f.txtTare.Text = "28000" : f.txtNet.Text = "2150"
