@@ -76,6 +76,7 @@ Public Class CheckTests
     End Function
 
     ' An item found by roll number, edited and saved; found again by item id, it shows the edits.
+    ' The same item kept in metric tons keeps its fractional net when saved from pounds.
     <Fact>
     Public Sub ItemFoundByRollNoIsEditedSavedAndShownByItemId()
         Dim oldSetting As String = Nothing, f As frmMain = Nothing
@@ -111,6 +112,17 @@ Public Class CheckTests
             Assert.Equal("41", f.txtChkRollDiameter.Text)
             Assert.Equal("Checked in by test", f.txtChkRollComments.Text)
             Assert.Equal("1850", f.txtChkNet.Text)
+
+            ' An item kept in metric tons ("M") shows its net in the scale unit, pounds, and is saved
+            ' back in tons with its fraction: 1.5 MT stays 1.5, not a whole 2.
+            Check.ClearClicked(f)
+            Assert.Equal("LBS", GSCALEWTUOM)
+            Rows("UPDATE Inventory SET WtUOM = 'M', NetWt = 1.5 WHERE LotNo = @LotNo", "@LotNo", "16001")
+            f.txtChkRollNo.Text = "R16-0001"
+            Check.Search(f)
+            Assert.Equal("3307", f.txtChkNet.Text)
+            Check.Save(f, True)
+            Assert.Equal(1.5, CDbl(Rows("SELECT NetWt FROM Inventory WHERE LotNo = @LotNo", "@LotNo", "16001").Rows(0)(0)), 3)
         Finally
             If seed IsNot Nothing Then Restore(seed)
             Finish(f, oldSetting)
