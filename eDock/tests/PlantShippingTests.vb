@@ -111,6 +111,11 @@ Public Class PlantShippingTests
             Assert.Equal(TestRel, f.txtPSRelNo.Text)
             Assert.Equal("S15-0001", f.lblPSOrder.Text)
             Assert.Equal(0, f.lvwPSItems.Items.Count)
+            ' Carrier, equipment, seal and booking filled in before any item.
+            f.cboPSCarrier.SelectedIndex = Find_ComboValueField(f.cboPSCarrier, "CARR01", 1)
+            f.txtPSEquipNo.Text = "TRL-15"
+            f.txtPSSealNo.Text = "SEAL-15"
+            f.txtPSBooking.Text = "BK-15"
 
             ' First item: the order's OCC line, 1,500 gross, 2 units with 45 tare each.
             PlantShipping.Item_Add(f)
@@ -125,6 +130,8 @@ Public Class PlantShippingTests
             Assert.Equal("90", f.txtPSItemEquipAdjWt.Text)
             Assert.Equal("1,410", f.txtPSItemNetWt.Text)
             Assert.True(PlantShipping.Item_Insert(f, False, False))
+            ' Its save, with only this new line, writes the container record in the scale's unit (LBS: L).
+            Assert.Equal("L", Scalar("SELECT WtUOM FROM ContainerShipping WHERE BuySellNo = '" & no & "' AND ContainerNo = 'TRL-15'"))
             ' Second item: ONP, 800 with no adjustment; the detail closes.
             f.cboPSItemGrade.SelectedIndex = 1
             f.chkPSItemAdjust.Checked = False
