@@ -248,10 +248,12 @@ Public Class PlantShippingTests
     ' The first result set of q_GetDispatchWksInfoMulti, as Properties reads it before its message:
     ' a prompt stops the load (order on hold, release not on the order, closed shipment); an
     ' unknown number has no prompt and no header ("not available for shipping"). With pessimistic
-    ' locking a shipment another user holds is refused (CheckLock names the holder, CreateLock fails).
+    ' locking a shipment another user holds is refused (CheckLock names the holder, CreateLock fails),
+    ' and a shipment refused on opening leaves no lock on itself or on the shipment open before it.
     <Fact>
     Public Sub PromptOrAnotherUsersLockStopsTheLoad()
         Dim oldMode = GetSetting("eDock", "Settings", "GEDOCKRECYCLINGMODE", Absent), oldGlobal = GEDOCKRECYCLINGMODE
+        Dim oldPess = GPESSLOCKING, oldLockDept = GLOCKDEFDEPT, oldDept = GDEFDEPT, oldLast = GLASTSHIPPING
         Dim f As frmMain = Nothing
         Try
             f = BulkMain()
@@ -278,9 +280,45 @@ Public Class PlantShippingTests
             Assert.Equal("TrueQ", CheckLock("1501"))
             Assert.True(CreateLock("1501"))
             Assert.Equal("TrueQ", CheckLock("1501"))
+            Exec("DELETE FROM SystemLocking WHERE ObjectNm = 'BUYSELL' AND ObjectID = '1501'")
+
+            ' The test release's shipment, of another department (02).
+            RemoveTestShipment()
+            Exec("INSERT INTO SalesOrderRelease (SalesOrderNo, RelNo, WarehouseID) VALUES ('S15-0001', '" & TestRel & "', 'WH01')")
+            PlantShipping.Properties(f, "S15-0001", TestRel)
+            Dim other = f.ShipID
+            Assert.True(CLng(other) >= 10000)
+            Exec("UPDATE BuySell SET COID = '02' WHERE BuySellNo = '" & other & "'")
+            ' With pessimistic locking and the user kept to department 01, shipment 1501 is opened
+            ' (and locked), then a refused one: another department's, one on hold, an unknown number.
+            ' Its message is answered; the form is cleared and neither shipment stays locked.
+            GPESSLOCKING = True : GLOCKDEFDEPT = True : GDEFDEPT = "01"
+            For Each c In {({other, "Shipping"}), ({"S15-0002", "Checking"}), ({"S15-9999", "Checking"})}
+                PlantShipping.Properties(f, "1501", "")
+                Assert.Equal("1501", f.ShipID)
+                Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM SystemLocking WHERE ObjectNm = 'BUYSELL' AND ObjectID = '1501'")))
+                Dim shown As New List(Of String)
+                Dim answer As New System.Windows.Forms.Timer With {.Interval = 100}
+                AddHandler answer.Tick,
+                    Sub()
+                        For Each box In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).Where(Function(x) x.Visible AndAlso x.Modal).ToList()
+                            shown.Add(box.Text)
+                            box.DialogResult = System.Windows.Forms.DialogResult.OK
+                        Next
+                    End Sub
+                answer.Start()
+                PlantShipping.Properties(f, c(0), "")
+                answer.Dispose()
+                Assert.Equal({c(1)}, shown)
+                Assert.Equal("", f.txtPSBuySellNo.Text)
+                Assert.Equal("", GLASTSHIPPING)
+                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SystemLocking WHERE ObjectID IN ('1501', '" & c(0) & "')")))
+            Next
         Finally
+            GPESSLOCKING = oldPess : GLOCKDEFDEPT = oldLockDept : GDEFDEPT = oldDept : GLASTSHIPPING = oldLast
             If f IsNot Nothing Then
-                Exec("DELETE FROM SystemLocking WHERE ObjectNm = 'BUYSELL' AND ObjectID = '1501'")
+                Exec("DELETE FROM SystemLocking WHERE ObjectNm = 'BUYSELL' AND ObjectID IN ('1501', 'S15-0002', 'S15-9999')")
+                RemoveTestShipment()
                 f.Dispose()
             End If
             PutBack(oldMode, oldGlobal)
